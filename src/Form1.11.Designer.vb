@@ -1,0 +1,62 @@
+Partial Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TPassword As System.Windows.Forms.TextBox
+    Friend WithEvents GrpOps16 As System.Windows.Forms.GroupBox
+    Friend WithEvents ChCustomHyper As System.Windows.Forms.CheckBox
+    Friend WithEvents GrpLinks As System.Windows.Forms.GroupBox
+    Friend WithEvents TContLink As System.Windows.Forms.TextBox
+    Friend WithEvents ChContentLink As System.Windows.Forms.CheckBox
+    Friend WithEvents ChTextLink As System.Windows.Forms.CheckBox
+    Friend WithEvents ChPicLink As System.Windows.Forms.CheckBox
+    Friend WithEvents CmbLinkStyle As System.Windows.Forms.ComboBox
+    Friend WithEvents TNewLink As System.Windows.Forms.TextBox
+    Friend WithEvents RReplLink As System.Windows.Forms.RadioButton
+    Friend WithEvents RClsLink As System.Windows.Forms.RadioButton
+    Friend WithEvents ChKeepLinks As System.Windows.Forms.CheckBox
+    Friend WithEvents ChRemoveLink As System.Windows.Forms.CheckBox
+    Friend WithEvents ChTextBoxShape As System.Windows.Forms.CheckBox
+    Friend WithEvents ChHyperDeep As System.Windows.Forms.CheckBox
+    Friend WithEvents ChForce As System.Windows.Forms.CheckBox
+    Friend WithEvents ChLooSpeed As System.Windows.Forms.CheckBox
+    Friend WithEvents GrpOps17 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label43 As System.Windows.Forms.Label
+    Friend WithEvents ChToTitle As System.Windows.Forms.CheckBox
+    Friend WithEvents ChToSubTitle As System.Windows.Forms.CheckBox
+    Friend WithEvents ChBoldPara As System.Windows.Forms.CheckBox
+    Friend WithEvents ChAlignBoth As System.Windows.Forms.CheckBox
+    Friend WithEvents ChIndent As System.Windows.Forms.CheckBox
+    Friend WithEvents ChDelblank As System.Windows.Forms.CheckBox
+    Friend WithEvents ChDelSpace As System.Windows.Forms.CheckBox
+    Friend WithEvents CmbTitleFont As System.Windows.Forms.ComboBox
+    Friend WithEvents CmbTitleFontsize As System.Windows.Forms.ComboBox
+    Friend WithEvents ChTitleBold As System.Windows.Forms.CheckBox
+    Friend WithEvents CmbSubTitleFontsize As System.Windows.Forms.ComboBox
+    Friend WithEvents CmbSubTitleFont As System.Windows.Forms.ComboBox
+    Friend WithEvents ChSubTitleBold As System.Windows.Forms.CheckBox
+    Friend WithEvents ChAutoMove As System.Windows.Forms.CheckBox
+    Friend WithEvents LAbout As System.Windows.Forms.Label
+    Friend WithEvents BLogin As System.Windows.Forms.Button
+    Friend WithEvents ChZipAfter As System.Windows.Forms.CheckBox
+    Friend WithEvents ChSingleZip As System.Windows.Forms.CheckBox
+    Friend WithEvents ChDelZip As System.Windows.Forms.CheckBox
+    Friend WithEvents ChOffline As System.Windows.Forms.Label
+    Friend WithEvents LPrice As System.Windows.Forms.Label
+    Friend WithEvents GrpRegType As System.Windows.Forms.Label
+    Friend WithEvents GrpOps18 As System.Windows.Forms.GroupBox
+    Friend WithEvents LImgRep As System.Windows.Forms.Label
+    Friend WithEvents LDot As System.Windows.Forms.Label
+    Friend WithEvents Label45 As System.Windows.Forms.Label
+    Friend WithEvents TMergeList As System.Windows.Forms.TextBox
+    Friend WithEvents ChFields As System.Windows.Forms.CheckBox
+    Friend WithEvents TMergeRecords As System.Windows.Forms.TextBox
+    Friend WithEvents Label46 As System.Windows.Forms.Label
+    Friend WithEvents BInputMerge As System.Windows.Forms.Button
+    Friend WithEvents ChToHyper As System.Windows.Forms.CheckBox
+    Friend WithEvents ChRepAsImg As System.Windows.Forms.CheckBox
+    Friend WithEvents LRepImg As System.Windows.Forms.Label
+    Friend WithEvents LImgField As System.Windows.Forms.Label
+    Friend WithEvents ChHighMerge As System.Windows.Forms.CheckBox
+    Friend WithEvents Label44 As System.Windows.Forms.Label
+
+End Class

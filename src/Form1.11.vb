@@ -1,0 +1,661 @@
+Imports System.Text.RegularExpressions
+Imports System.Drawing.Printing
+Imports System.IO
+Imports Microsoft.Office.Interop
+
+Partial Public Class Form1
+    Inherits Form
+
+    Private Function PrntOrMerge(ByVal sFile As String)
+        Return Nothing
+    End Function
+
+    Private Sub PrintBreaks(ByRef ObjWordP As Object, ByVal myRange As String, Optional ByVal Copies As Long = 1)
+    End Sub
+    ''' <summary>
+    ''' Runs one source file through every task checked in ChListWord, in a fixed order, on a single
+    ''' Aspose document, then saves it to OutFile or converts it, and deletes or lists the original.
+    ''' HasDelCopyMove and FailNum are ByRef counters that the caller carries across files. Pi and
+    ''' Total only feed the status text. GoOn is never set to True, so every exit returns False.
+    ''' Whole-batch tasks set Abrt instead, so the caller can stop after the first file.
+    ''' </summary>
+    Private Function DCWordHandle(ByVal sFile As String, ByVal OutFile As String, Optional ByRef HasDelCopyMove As Long = 0, Optional ByVal Pi As Long = 0, Optional ByVal Total As Long = 0, Optional ByRef FailNum As Long = 0, Optional ByVal CmdLine As String = "") As Boolean
+        ' Writes the path into the per-user VB settings store before any work, so the file last
+        ' attempted stays recorded even if processing fails later.
+        SaveSetting("DCDocBatDo", "Default", "DCDocBatDo", sFile)
+
+        Dim doc As Aspose.Words.Document = Nothing
+        Dim builder As Aspose.Words.DocumentBuilder = Nothing
+        Dim GoOn As Boolean = False, HasFanning As Boolean
+        Dim OoxmlOptions As Aspose.Words.Saving.OoxmlSaveOptions
+        Dim DocName As String
+        Dim FName As String
+        Dim NameMag As String = Path.GetFileName(sFile)
+        Dim Di As Double
+        Dim bVagueFile As Boolean, bMoveOk As Boolean, hasError As Boolean
+        Dim VagueFilePath As String
+        Dim mOriFileDate As Date
+
+        ' Keeps the original path because renaming at 224 or 257 can rewrite sFile. The deletion
+        ' at 502 and 521 uses this copy.
+        VagueFilePath = sFile
+        ' Read before anything is saved, so that 496 can stamp the source file's time onto the
+        ' output when CmbDateSet index 1 is chosen.
+        mOriFileDate = File.GetLastWriteTime(sFile)
+
+        '处理文档的背景
+        If _
+            ChListWord.GetItemCheckState(27) = CheckState.Checked Then
+            ' Item 27 works on the whole batch, not on this file. BackHasDone makes BackDocHandle
+            ' run once, and here doc and builder are still Nothing. Setting Abrt tells the caller
+            ' not to go on to the next file.
+            DrawPic = True
+            If Not BackHasDone Then BackDocHandle(sFile, OutFile, CmdLine, doc, builder)
+            BackHasDone = True
+            Abrt = True
+            Return GoOn
+        End If
+
+        Dim FPos As Long
+
+        ' Item 26 without ChToHyper runs one merge over the LDir folder with the LDot template and
+        ' no loaded document, then aborts the batch. With ChToHyper checked, the merge runs per
+        ' document at 301 instead.
+        If _
+            ChListWord.GetItemCheckState(26) = CheckState.Checked And ChToHyper.Checked = False Then
+            MailMerge = True
+            DCMailMerge(LDir.Text, LDot.Text, False, "", "", Nothing, Nothing)
+            Abrt = True
+            Return GoOn
+        End If
+        ' Shared flag, reset to False for every file that gets this far.
+        LineBreakToParaBreak = False
+
+        ' Dir returns an empty string when the file is gone, so a missing file is skipped without
+        ' being counted in FailNum.
+        If Dir(sFile, FileAttribute.Normal) = "" Then Return GoOn
+        If _
+            ChListWord.GetItemCheckState(21) = CheckState.Checked Then PrntOrMerge(sFile) : Return GoOn
+
+        ' Base name without the last extension. For example, "a.b.docx" gives FPos 4 and DocName
+        ' "a.b". Step 19 at 273 reuses this value.
+        FPos = InStrRev(NameMag, ".")
+        DocName = Strings.Left(NameMag, FPos - 1)
+        BackDo = False
+        HasFanToJ = False
+
+        NewFileName = ""
+        ' FName keeps the dot, so ".docx" has length 5 and sets bVagueFile, while ".doc" has
+        ' length 4 and does not. That flag later picks Docx or Doc format when saving.
+        FPos = InStrRev(sFile, ".")  '检测文件的扩展名
+        FName = Mid(sFile, FPos)
+        bVagueFile = FName.Length > 4
+
+        ' FileMoveCopyDel gets doc and builder as well. If doc is still Nothing afterwards, it is
+        ' loaded at 90. When HasFanning comes back True the file has been handled there, so the
+        ' counter is incremented and no editing or saving follows. The failure count appears in
+        ' the status only when bMoveOk is set.
+        If ChListWord.GetItemCheckState(0) = CheckState.Checked Then
+            bMoveOk = FileMoveCopyDel(sFile, HasFanning, OutPath, doc, builder, FailNum)
+            If HasFanning Then
+                HasDelCopyMove += 1
+                If bMoveOk Then Me.LSt.Text = "正在处理中..." & Pi + 1 & "/" & Total & "；已删除/移动/复制" & HasDelCopyMove & "；异常文档数：" & FailNum : Return GoOn
+                Me.LSt.Text = "正在处理中..." & Pi + 1 & "/" & Total & "；已删除/移动/复制" & HasDelCopyMove
+                Return GoOn
+            End If
+        End If
+
+        If ChOmitFiles.Checked And ChListWord.GetItemCheckState(21) = CheckState.Unchecked Then
+            ' Size in megabytes. For example, 3,145,728 bytes gives 3.0 and is skipped when
+            ' NFileSize is 3, because the test is "at or above".
+            Di = FileLen(sFile) / 1024 / 1024
+            If Di >= Convert.ToDouble(NFileSize.Value) Then
+                Return GoOn
+            End If
+        End If
+
+        If doc Is Nothing Then
+            ' On Error Resume Next stays active for the rest of this procedure, so later failures
+            ' never throw. Err keeps the last error number, which the disk-full checks below read.
+            ' A file Aspose cannot open, such as a damaged one, is counted in FailNum and skipped.
+            On Error Resume Next
+            doc = New Aspose.Words.Document(sFile)
+            hasError = Err.Number <> 0
+            If (hasError = True) Or Dir(sFile, FileAttribute.Normal) = "" Then
+                FailNum += 1
+                Me.LSt.Text = "正在处理中..." & Pi + 1 & "/" & Total & "；异常文档数：" & FailNum
+                Return GoOn
+            End If
+            On Error Resume Next
+            builder = New Aspose.Words.DocumentBuilder(doc)
+        End If
+
+        ' Checks again after loading, so a file that vanished in the meantime is counted as a
+        ' failure and left unsaved.
+        If Dir(sFile, FileAttribute.Normal) = "" Then
+            hasError = Err.Number <> 0
+            FailNum += 1
+            If (hasError = True) Or Dir(sFile, FileAttribute.Normal) = "" Then
+                Me.LSt.Text = "正在处理中..." & Pi + 1 & "/" & Total & "；异常文档数：" & FailNum
+                Return GoOn
+            End If
+        End If
+
+        If ChListWord.GetItemCheckState(22) = CheckState.Checked Then
+            ReadDetectDoc(sFile, OutFile, doc, builder)
+        End If
+
+        ' A nonzero FormatStyle runs the background step once per batch, this time with the loaded
+        ' document. Unlike item 27 at 41, it does not abort, and processing of this file goes on.
+        If FormatStyle <> 0 Then '处理文档背景
+            If Not BackHasDone Then BackDocHandle(sFile, OutFile, CmdLine, doc, builder)
+            BackHasDone = True
+        End If
+
+        ' Every editing block below first calls Unprotect, with errors ignored, so a protected
+        ' source does not block the change. The block order is the order in which edits are
+        ' applied to the same document: page setup, layout, pictures, cleanup, headers and
+        ' footers, watermarks, and only then text replacement.
+        If ChListWord.GetItemCheckState(16) = CheckState.Checked Then
+            On Error Resume Next
+            doc.Unprotect()
+            PageSetupAndFormat(sFile, OutFile, doc, builder)
+        End If
+        If ChListWord.GetItemCheckState(7) = CheckState.Checked Then '排版文档
+            On Error Resume Next
+            doc.Unprotect()
+            FormatDocument(sFile, OutFile, doc, builder)
+        End If
+
+        On Error Resume Next
+        ' Item 18 only removes protection. The document is saved unprotected unless item 20 or
+        ' password mode 2 protects it again at 294.
+        If ChListWord.GetItemCheckState(18) = CheckState.Checked Then doc.Unprotect()
+
+        If ChListWord.GetItemCheckState(12) = CheckState.Checked Then '删除图片
+            On Error Resume Next
+            doc.Unprotect()
+            ' Pictures are deleted here unless item 13 is also checked while CmbPicSize index 0 is
+            ' chosen.
+            If (ChListWord.GetItemCheckState(13) = CheckState.Unchecked) Or (ChListWord.GetItemCheckState(13) = CheckState.Checked And Not CmbPicSize.SelectedIndex = 0) Then
+                DelPics(sFile, OutFile, doc, builder)
+            End If
+        End If
+
+        If ChListWord.GetItemCheckState(13) = CheckState.Checked Then '转换多余内容
+            On Error Resume Next
+            doc.Unprotect()
+            Call MulDelOps(sFile, OutFile, doc, builder)
+        End If
+
+        If ChListWord.GetItemCheckState(11) = CheckState.Checked Then '删除可能的空白文档
+            On Error Resume Next
+            doc.Unprotect()
+            DelBlankParaAndPage(sFile, OutFile, doc, builder)
+        End If
+
+        If ChListWord.GetItemCheckState(10) = CheckState.Checked Then '删除隐藏文本和白色文本
+            On Error Resume Next
+            doc.Unprotect()
+            DelHideWhiteText(sFile, OutFile, doc, builder)
+        End If
+
+        If ChListWord.GetItemCheckState(1) = CheckState.Checked Then '页眉页脚处理 序号1
+            On Error Resume Next
+            doc.Unprotect()
+            HeaderFooter(sFile, OutFile, doc, builder)
+        End If
+
+        If ChListWord.GetItemCheckState(2) = CheckState.Checked Then  '水印处理 序号2
+            On Error Resume Next
+            doc.Unprotect()
+            WaterAddClear(sFile, OutFile, doc, builder)
+        End If
+
+        If ChListWord.GetItemCheckState(4) = CheckState.Checked Then  '段尾加标记符号
+            On Error Resume Next
+            doc.Unprotect()
+            AddRndCharsToParasEnds(sFile, OutFile, doc, builder)
+        End If
+
+        If ChListWord.GetItemCheckState(5) = CheckState.Checked Then   '段尾加隐藏汉字序号5
+            On Error Resume Next
+            doc.Unprotect()
+            AddRndHideText(sFile, OutFile, doc, builder)
+        End If
+
+        If ChListWord.GetItemCheckState(8) = CheckState.Checked Then   '去文档属性
+            PropertiesClsSet(sFile, OutFile, doc, builder)
+        End If
+
+        If ChListWord.GetItemCheckState(9) = CheckState.Checked Then
+            On Error Resume Next
+            doc.Unprotect()
+            FanToJ(sFile, OutFile, doc, builder)
+        End If
+
+        If ChListWord.GetItemCheckState(14) = CheckState.Checked Then   '文档内容批量替换
+            On Error Resume Next
+            doc.Unprotect()
+            MulReplaceOps(sFile, OutFile, doc, builder)
+        End If
+
+        ' Item 13 also picks a new file name when no earlier step has set NewFileName. It takes
+        ' the first non-blank line of the document text, cut to 50 characters, so text "\r\r
+        ' Annual Report\r..." yields "Annual Report".
+        If ChListWord.GetItemCheckState(13) = CheckState.Checked Then
+            If NewFileName = "" Then
+                Dim ArrayRange As String, R1() As String
+                Dim lR As Long
+                ArrayRange = builder.Document.Range.Text
+                ArrayRange = Replace(ArrayRange, vbCrLf, vbCrLf)
+                ' Turning CR into CRLF and then splitting on CR leaves a leading LF on each piece,
+                ' which Trim removes before the blank test.
+                ArrayRange = Replace(ArrayRange, vbCr, vbCrLf)
+                R1 = ArrayRange.Split(ControlChars.Cr)
+
+                lR = UBound(R1)
+                ' The loop stops at lR - 1, so the last piece after the final CR is never used as
+                ' a name. Pi is reused as the loop variable here.
+                For Pi = 0 To lR - 1
+                    If Not R1(Pi).Trim = "" And Not R1(Pi).Trim = vbCr Then
+                        NewFileName = Strings.Left(R1(Pi).Trim, 50)
+                        NewFileName = Replace(NewFileName, vbCr, "")
+                        Exit For
+                    End If
+                Next
+            End If
+
+            ' With overwrite on, the source is deleted before the save and both paths are
+            ' redirected into the source folder. For example, "C:\in\a.docx" with name "Report"
+            ' becomes "C:\in\Report.docx". Otherwise only the name part of OutFile changes, and
+            ' its folder stays.
+            If ChOverWR.Checked Then
+                On Error Resume Next
+                Kill(sFile)
+                FPos = InStrRev(sFile, "\")
+                sFile = Strings.Left(sFile, FPos) & NewFileName & FName
+                OutFile = sFile
+            Else
+                FPos = InStrRev(OutFile, "\")
+                OutFile = Strings.Left(OutFile, FPos) & NewFileName & FName
+            End If
+        Else
+            ' Item 19 starts from the source base name and applies one of three edits. The first
+            ' replaces TDelName regex matches with TNewName. The second inserts TNewName at
+            ' position NNameMid. The third deletes the matches. An invalid pattern throws inside
+            ' Regex.Replace, so the assignment is skipped and the name stays as it was.
+            If ChListWord.GetItemCheckState(19) = CheckState.Checked Then
+
+                FPos = InStrRev(sFile, "\")
+                NewFileName = Mid(sFile, FPos + 1)
+                FPos = InStrRev(NewFileName, ".")
+                NewFileName = Strings.Left(NewFileName, FPos - 1)
+
+                If ChNameReplace.Checked Then
+                    On Error Resume Next
+                    NewFileName = Regex.Replace(NewFileName, TDelName.Text, TNewName.Text)
+                ElseIf ChFilenameAdd.Checked Then
+                    If NNameMid.Value <= 1 Then
+                        NewFileName = TNewName.Text & NewFileName
+                    Else
+                        ' Insertion is 1-based. "report" with NNameMid 3 and TNewName "X" gives
+                        ' Left 2 = "re" plus "X" plus Mid from 3 = "port", so "reXport".
+                        NewFileName = Strings.Left(NewFileName, Convert.ToInt32(NNameMid.Value - 1)) & TNewName.Text &
+                                      Mid(NewFileName, Convert.ToInt32(NNameMid.Value))
+                    End If
+                Else
+                    On Error Resume Next
+                    NewFileName = Regex.Replace(NewFileName, TDelName.Text, "")
+                End If
+
+                If ChOverWR.Checked Then
+                    On Error Resume Next
+                    Kill(sFile)
+                    FPos = InStrRev(sFile, "\")
+                    sFile = Strings.Left(sFile, FPos) & NewFileName & FName
+                    OutFile = sFile
+                Else
+
+                    FPos = InStrRev(OutFile, "\")
+                    OutFile = Strings.Left(OutFile, FPos) & NewFileName & FName
+                End If
+            End If
+        End If
+
+        ' Runs after renaming, so InsertDocToHeadEnd receives the final output path.
+        If ChListWord.GetItemCheckState(15) = CheckState.Checked Then  '插入文件于首尾
+            On Error Resume Next
+            doc.Unprotect()
+            InsertDocToHeadEnd(sFile, OutFile, doc, builder)
+        End If
+
+        ' The output name is rebuilt from DocName with the TDelName matches removed, keeping
+        ' OutFile's current folder and extension. For example, "draft_a" with pattern "draft_"
+        ' gives "...\a.docx". This name replaces the one formed at 238-262.
+        If ChListWord.GetItemCheckState(19) = CheckState.Checked Then
+            DocName = Regex.Replace(DocName, TDelName.Text, "")
+            FPos = InStrRev(OutFile, ".")
+            FName = Mid(OutFile, FPos)
+            FPos = InStrRev(OutFile, "\")
+            OutFile = Strings.Left(OutFile, FPos)
+            OutFile = OutFile & DocName & FName
+        End If
+
+        If ChListWord.GetItemCheckState(23) = CheckState.Checked Then
+            On Error Resume Next
+            doc.Unprotect()
+            ' RenameFile returns the path to use from here on. The second argument is True for any
+            ' CmbAfterRename choice past the first.
+            OutFile = RenameFile(OutFile, CmbAfterRename.SelectedIndex > 0, doc, builder)
+        End If
+
+        If ChListWord.GetItemCheckState(25) = CheckState.Checked Then '加文档版权标记 序号25
+            On Error Resume Next
+            doc.Unprotect()
+            AddCopyRights(sFile, OutFile, doc, builder)
+        End If
+
+        ' Protection comes after all content steps, because each of those calls Unprotect and
+        ' would otherwise remove it. Password mode 2 applies read-only protection with ProtectPWD
+        ' even when item 20 is off.
+        If (ChListWord.GetItemCheckState(20) = CheckState.Checked) Or CmbPassword.SelectedIndex = 2 Then
+            On Error Resume Next
+            doc.Unprotect()
+            On Error Resume Next
+            doc.Protect(Aspose.Words.ProtectionType.ReadOnly, ProtectPWD)
+        End If
+
+        If ChListWord.GetItemCheckState(26) = CheckState.Checked And ChToHyper.Checked Then
+            DCMailMerge(LDir.Text, LDot.Text, False, sFile, OutFile, doc, builder)
+        End If
+
+        ' The loop exists only to repeat the save after VB runtime error 61, disk full. Any other
+        ' outcome, success or a different error, leaves the loop once.
+        Do
+            If ChListWord.GetItemCheckState(17) = CheckState.Checked Then ''序号17
+                ' Item 17 swaps the extension. Left keeps the dot, so "C:\out\a.docx" with "pdf"
+                ' becomes "C:\out\a.pdf". On a retry this gives the same path again.
+                FPos = InStrRev(OutFile, ".") '把原先老的扩展名换掉
+                OutFile = Strings.Left(OutFile, FPos)
+                OutFile = OutFile & CmbSaveas.Text
+
+                ' Choice 4 renders pages to JPEG files in a folder named after the output without
+                ' its extension, as 0.jpeg, 1.jpeg and so on, at 300 dpi and quality 90.
+                If CmbSaveas.SelectedIndex = 4 Then
+                    Dim Di2 As Long
+                    Dim pgCur As Aspose.Words.Saving.ImageSaveOptions
+                    Dim PageCount As Long
+                    Dim doc2 As Aspose.Words.Document
+                    Dim builder2 As Aspose.Words.DocumentBuilder
+                    Dim DirName As String
+                    Dim hasError2 As Boolean
+
+                    PageCount = doc.PageCount
+                    pgCur = New Aspose.Words.Saving.ImageSaveOptions(Aspose.Words.SaveFormat.Jpeg)
+                    doc2 = New Aspose.Words.Document()
+                    builder2 = New Aspose.Words.DocumentBuilder(doc2)
+
+                    If ChImgDoc.Checked Then
+                        ' Builds a second document to collect the page images. The 0.19685039...
+                        ' inch margins equal 5 mm on A4 paper.
+                        builder2.PageSetup.DifferentFirstPageHeaderFooter = False
+                        builder2.PageSetup.LeftMargin = Aspose.Words.ConvertUtil.InchToPoint(0.19685039370078738)
+                        builder2.PageSetup.TopMargin = Aspose.Words.ConvertUtil.InchToPoint(0.19685039370078738)
+                        builder2.PageSetup.RightMargin = Aspose.Words.ConvertUtil.InchToPoint(0.19685039370078738)
+                        builder2.PageSetup.BottomMargin = Aspose.Words.ConvertUtil.InchToPoint(0.19685039370078738)
+                        builder2.PageSetup.PaperSize = Aspose.Words.PaperSize.A4
+                    End If
+                    ' With PageCount 1, each Save call renders only the page set in PageIndex.
+                    pgCur.PageCount = 1
+
+                    FPos = InStrRev(OutFile, ".")
+                    DirName = Strings.Left(OutFile, FPos - 1)
+                    On Error Resume Next
+                    Directory.CreateDirectory(DirName & "\")
+
+                    pgCur.Resolution = 300
+                    pgCur.UseHighQualityRendering = True
+                    pgCur.UseAntiAliasing = True
+                    pgCur.JpegQuality = 90
+
+                    For Di2 = 0 To PageCount - 1
+                        pgCur.PageIndex = Di2
+                        Do
+                            On Error Resume Next
+                            doc.Save(DirName & "\" & Di2 & ".jpeg", pgCur)
+                            If Err.Number = 61 Then
+                                Dim result As Microsoft.VisualBasic.MsgBoxResult = _
+                                    MsgBox(Microsoft.VisualBasic.Left(OutFile, 1) & "盘磁盘空间不足，请释放空间后重试保存！",
+                                           MsgBoxStyle.Critical Or MsgBoxStyle.YesNo Or MsgBoxStyle.OkCancel, "消息")
+                                If (result = MsgBoxResult.Retry) Then
+                                Else
+                                    ' hasError2 is never cleared, so after one abandoned page no
+                                    ' later page image is inserted into doc2.
+                                    hasError2 = True
+                                    Exit Do
+                                End If
+                            Else
+                                Exit Do
+                            End If
+                        Loop
+
+                        If ChImgDoc.Checked And Not hasError2 Then builder2.InsertImage(DirName & "\" & Di2 & ".jpeg")
+                        LSt.Text = "状态：当前文档转图片中..." & Di2 + 1 & "/" & PageCount
+
+                        ' Without VLD or VIPVld, rendering stops once the page index passes half
+                        ' the page count. For 10 pages, index 6 is the first above 5, so pages 0
+                        ' to 6 give 7 images. A one-page document renders fully.
+                        If Not VLD And Not VIPVld Then
+                            If Di2 > PageCount / 2 Then
+                                Exit For
+                            End If
+                        End If
+                    Next
+                    ' The image-only document replaces doc. It is saved as the folder name plus
+                    ' ".docx" or ".doc", chosen by the source extension, with the optional
+                    ' password. The JPEG folder is then deleted with its contents. Without
+                    ' ChImgDoc, the folder of images is the result, and nothing is written to
+                    ' OutFile.
+                    If ChImgDoc.Checked Then
+                        doc = doc2.Clone
+                        doc2 = Nothing
+                        builder2 = Nothing
+
+                        Do
+                            If bVagueFile Then
+                                OutFile = DirName & ".docx"
+                                OoxmlOptions = New Aspose.Words.Saving.OoxmlSaveOptions(Aspose.Words.SaveFormat.Docx)
+                                If CmbPassword.SelectedIndex > 0 Then '加密文档
+                                    OoxmlOptions.Compliance = _
+                                        Aspose.Words.Saving.OoxmlCompliance.Iso29500_2008_Transitional
+                                    OoxmlOptions.Password = TPassword.Text
+                                End If
+
+                                On Error Resume Next
+                                doc.Save(OutFile, OoxmlOptions)
+                            Else
+                                OutFile = DirName & ".doc"
+                                OoxmlOptions = New Aspose.Words.Saving.OoxmlSaveOptions(Aspose.Words.SaveFormat.Doc)
+                                If CmbPassword.SelectedIndex > 0 Then '加密文档
+                                    OoxmlOptions.Compliance = _
+                                        Aspose.Words.Saving.OoxmlCompliance.Iso29500_2008_Transitional
+                                    OoxmlOptions.Password = TPassword.Text
+                                End If
+
+                                On Error Resume Next
+                                doc.Save(OutFile, OoxmlOptions)
+                            End If
+                            If Err.Number = 61 Then
+                                Dim result As Microsoft.VisualBasic.MsgBoxResult = _
+                                    MsgBox(Microsoft.VisualBasic.Left(OutFile, 1) & "盘磁盘空间不足，请释放空间后重试保存！",
+                                           MsgBoxStyle.Critical Or MsgBoxStyle.YesNo Or MsgBoxStyle.OkCancel, "消息")
+                                If (result = MsgBoxResult.Retry) Then
+                                Else
+                                    Abrt = True
+                                    Exit Do
+                                End If
+                            Else
+                                Exit Do
+                            End If
+                        Loop
+
+                        On Error Resume Next
+                        Directory.Delete(DirName, True)
+                        ' Clears any error left by the folder deletion, so the disk-full check at
+                        ' 479 does not react to it.
+                        Err.Clear()
+                    End If
+                Else
+                    ' Choice 7 writes one multi-page TIFF. ChGrayTiff selects CCITT3 compression,
+                    ' otherwise LZW is used.
+                    If CmbSaveas.SelectedIndex = 7 Then
+                        Dim TiffOptions As Aspose.Words.Saving.ImageSaveOptions
+                        TiffOptions = New Aspose.Words.Saving.ImageSaveOptions(Aspose.Words.SaveFormat.Tiff)
+                        TiffOptions.Resolution = 300
+                        TiffOptions.UseHighQualityRendering = True
+                        TiffOptions.UseAntiAliasing = True
+                        TiffOptions.JpegQuality = 90
+                        If ChGrayTiff.Checked Then
+                            TiffOptions.TiffCompression = Aspose.Words.Saving.TiffCompression.Ccitt3
+                        Else
+                            TiffOptions.TiffCompression = Aspose.Words.Saving.TiffCompression.Lzw
+                        End If
+                        On Error Resume Next
+                        doc.Save(OutFile, TiffOptions)
+                    ElseIf CmbSaveas.SelectedIndex > 1 Then
+                        On Error Resume Next
+                        ' Every other choice above 1 calls Save with CmbSaveAs2's text as the
+                        ' second argument.
+                        doc.Save(OutFile, CmbSaveAs2.Text)
+                    Else
+                        ' Choice 0 saves as Doc and choice 1 as Docx. A password adds ISO 29500
+                        ' Transitional compliance.
+                        If CmbSaveas.SelectedIndex = 0 Then
+                            OoxmlOptions = New Aspose.Words.Saving.OoxmlSaveOptions(Aspose.Words.SaveFormat.Doc)
+                        ElseIf CmbSaveas.SelectedIndex = 1 Then
+                            OoxmlOptions = _
+                                New Aspose.Words.Saving.OoxmlSaveOptions(Aspose.Words.SaveFormat.Docx)
+                        End If
+
+                        If CmbPassword.SelectedIndex > 0 Then '加密文档
+                            OoxmlOptions.Compliance = _
+                                Aspose.Words.Saving.OoxmlCompliance.Iso29500_2008_Transitional
+                            OoxmlOptions.Password = TPassword.Text
+                        End If
+
+                        On Error Resume Next
+                        doc.Save(OutFile, OoxmlOptions)
+                    End If
+                End If
+
+            Else
+                ' Without conversion, the format follows the extension length worked out at 71.
+                ' ".docx" saves as Docx, and any four-character extension, ".rtf" included, saves
+                ' in Doc format under its own name.
+                If bVagueFile Then
+                    OoxmlOptions = New Aspose.Words.Saving.OoxmlSaveOptions(Aspose.Words.SaveFormat.Docx)
+
+                    If CmbPassword.SelectedIndex > 0 Then '加密文档
+                        OoxmlOptions.Compliance = Aspose.Words.Saving.OoxmlCompliance.Iso29500_2008_Transitional
+                        OoxmlOptions.Password = TPassword.Text
+                    End If
+
+                    On Error Resume Next
+                    doc.Save(OutFile, OoxmlOptions)
+                Else
+                    OoxmlOptions = New Aspose.Words.Saving.OoxmlSaveOptions(Aspose.Words.SaveFormat.Doc)
+
+                    If CmbPassword.SelectedIndex > 0 Then '加密文档
+                        OoxmlOptions.Compliance = Aspose.Words.Saving.OoxmlCompliance.Iso29500_2008_Transitional
+                        OoxmlOptions.Password = TPassword.Text
+                    End If
+                    On Error Resume Next
+                    doc.Save(OutFile, OoxmlOptions)
+                End If
+            End If
+            ' Runs after whichever save branch ran. Err 61 asks the user, and giving up sets Abrt
+            ' so the batch stops after this file.
+            If Err.Number = 61 Then
+                Dim result As Microsoft.VisualBasic.MsgBoxResult = _
+                    MsgBox(Microsoft.VisualBasic.Left(OutFile, 1) & "盘磁盘空间不足，请释放空间后重试保存！",
+                           MsgBoxStyle.Critical Or MsgBoxStyle.YesNo Or MsgBoxStyle.OkCancel, "消息")
+                If (result = MsgBoxResult.Retry) Then
+
+                Else
+                    Abrt = True
+                    Exit Do
+                End If
+            Else
+                Exit Do
+            End If
+        Loop
+
+        On Error Resume Next
+        ' Restores the source file's last-write time onto the output, read at 36, when CmbDateSet
+        ' index 1 is chosen.
+        If CmbDateSet.SelectedIndex = 1 Then
+            File.SetLastWriteTime(OutFile, mOriFileDate)
+        End If
+        ' Deletes the original by the path kept at 35. It goes to the Recycle Bin when ChToBin is
+        ' checked, showing only error dialogs, and is otherwise removed permanently with Kill.
+        If ChDelOri.Checked Then
+            If ChToBin.Checked Then
+                Do
+                    On Error Resume Next
+                    My.Computer.FileSystem.DeleteFile(VagueFilePath, FileIO.UIOption.OnlyErrorDialogs,
+                                                      FileIO.RecycleOption.SendToRecycleBin, FileIO.UICancelOption.DoNothing)
+                    If Err.Number = 61 Then
+                        Dim result As Microsoft.VisualBasic.MsgBoxResult = _
+                            MsgBox("系统回收站空间不足，请清理回收站后重试删除操作！",
+                                   MsgBoxStyle.Critical Or MsgBoxStyle.YesNo Or MsgBoxStyle.OkCancel, "消息")
+                        If (result = MsgBoxResult.Retry) Then
+
+                        Else
+                            ' Giving up here also disables BStop along with aborting the batch.
+                            Abrt = True
+                            BStop.Enabled = False
+                            Exit Do
+                        End If
+                    Else
+                        Exit Do
+                    End If
+                Loop
+            Else
+                On Error Resume Next
+                Kill(VagueFilePath)
+            End If
+        End If
+
+        ' Collects the output path for a later zip, one line per file, only when zipping per batch
+        ' rather than per file. Dir skips outputs that were never written, such as a failed save.
+        If ChZipAfter.Checked And Not ChSingleZip.Checked Then
+            If Not Dir(OutFile) = "" Then Me.MyWrZip.WriteLine(OutFile)
+        End If
+
+        ' GoOn is still False here, as at every other exit.
+        Return GoOn
+    End Function
+    ''' <summary>
+    ''' Double-clicking selects the whole path so it can be replaced in one go.
+    ''' </summary>
+    Private Sub TDir_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TDir.DoubleClick
+        TDir.SelectionStart = 0
+        TDir.SelectionLength = Len(TDir.Text)
+    End Sub
+    ''' <summary>
+    ''' LDir, the folder DCMailMerge uses, only takes the trimmed text when it names an existing
+    ''' directory. Otherwise the previous LDir stays.
+    ''' </summary>
+    Private Sub TDir_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TDir.LostFocus
+        TDir.Text = TDir.Text.Trim
+        If Not Dir(TDir.Text, FileAttribute.Directory) = "" Then LDir.Text = TDir.Text
+    End Sub
+    ''' <summary>
+    ''' Selects the whole text on double-click, as TDir does.
+    ''' </summary>
+    Private Sub TIn_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TIn.DoubleClick
+        TIn.SelectionStart = 0
+        TIn.SelectionLength = Len(TIn.Text)
+    End Sub
+End Class

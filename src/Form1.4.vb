@@ -1,0 +1,337 @@
+Imports Microsoft.Win32
+Imports System.Text
+Imports System.IO
+Imports WelroRa.通用声明
+Partial Public Class Form1
+
+    Inherits System.Windows.Forms.Form
+
+    ''' <summary>
+    ''' Saves or loads the tool's settings, depending on SetParams. With False, it passes
+    ''' 通用声明.Params through a fixed chain of 通用声明 calls and NewAddParams, writes the result to
+    ''' Params.ini under StrDir, and returns Nothing. With True, it reads Params.ini, splits it into
+    ''' positional fields and assigns each field to a form control. It also fills several text boxes
+    ''' and ListBox3 from companion files: RepLookFors.txt, DelHFKeys.txt, RndCopyList.txt, and two
+    ''' files whose paths are stored in the ini. Every field is found only by its index, so the save
+    ''' chain and the load indices must stay aligned.
+    ''' </summary>
+    Private Function SaveOrSetParams(Optional ByVal SetParams As Boolean = False)
+        ' In load mode this holds the whole text of Params.ini. It is reused later for the text of
+        ' RepLookFors.txt and RndCopyList.txt.
+        Dim SameParams As String 'SetParams=false时表示保存，Params参数的值为默认值；
+        ' SetParams=True时表示执行，Params参数的值，读取设置参数保存到Params
+        If SetParams = False Then '此时调用函数时为保存默认参数
+            Dim FileW2 As System.IO.StreamWriter
+
+            ' Passing False for append means an existing Params.ini is overwritten, not extended.
+            ' UTF8 here matches the encoding the load branch reads with.
+            FileW2 = New System.IO.StreamWriter(StrDir & "\Params.ini", False, Encoding.UTF8)
+            通用声明.CommomParams(通用声明.Params)
+            通用声明.Params1(通用声明.Params)
+            通用声明.Params2(通用声明.Params)
+            通用声明.Params3(通用声明.Params)
+            通用声明.Params4(通用声明.Params)
+            通用声明.Params5(通用声明.Params)
+            通用声明.Params6(通用声明.Params)
+            通用声明.Params7(通用声明.Params)
+            通用声明.Params8(通用声明.Params)
+            通用声明.Params9(通用声明.Params)
+            通用声明.Params10(通用声明.Params)
+            通用声明.Params11(通用声明.Params)
+            通用声明.Params12(通用声明.Params)
+            通用声明.Params13(通用声明.Params)
+            通用声明.Params14(通用声明.Params)
+            通用声明.Params15(通用声明.Params)
+            通用声明.Params16(通用声明.Params)
+            通用声明.Params17(通用声明.Params)
+            通用声明.Params18(通用声明.Params)
+            通用声明.Params19(通用声明.Params)
+            通用声明.Params20(通用声明.Params)
+            通用声明.Params21(通用声明.Params)
+            通用声明.Params22(通用声明.Params)
+            通用声明.Params23(通用声明.Params)
+            通用声明.Params24(通用声明.Params)
+            通用声明.Params25(通用声明.Params)
+            通用声明.Params26(通用声明.Params)
+            NewAddParams(Params)
+            ' The whole settings text is written in one call and flushed before the writer is
+            ' closed.
+            FileW2.Write(Params) : FileW2.Flush()
+            FileW2.Close() : FileW2.Dispose()
+            ' Returning here keeps the save branch from falling through into the load code below.
+            Return Nothing
+        End If
+
+
+        ' From here on, any statement that raises an error is skipped and execution continues with
+        ' the next one. A field that fails to convert leaves its control unchanged while later
+        ' fields still load.
+        On Error Resume Next
+        Dim StrPath2 As System.IO.StreamReader
+        StrPath2 = New System.IO.StreamReader(StrDir & "\Params.ini", Encoding.UTF8)
+        SameParams = ""
+        Do
+            On Error Resume Next
+            ' Each line read gets vbCrLf appended. For example, lines "True" and "False" become
+            ' "True" & vbCrLf & "False" & vbCrLf, which the split below breaks back into fields.
+            SameParams = SameParams & StrPath2.ReadLine + vbCrLf
+            ' Lets the form keep handling messages while the file is read line by line.
+            Application.DoEvents()
+        Loop Until StrPath2.EndOfStream = True
+        StrPath2.Close() : StrPath2.Dispose()
+
+        '****************Params部分***************
+        Dim GetParams() As String
+        ' Fields are addressed by zero-based position, so GetParams(0) is the first line of
+        ' Params.ini.
+        GetParams = SameParams.Split(vbCrLf)
+        ' Assigning a string to Checked relies on implicit conversion of text such as "True" or
+        ' "False" to Boolean.
+        ChBat.Checked = GetParams(0) : ChSub.Checked = GetParams(1) : ChOverWR.Checked = GetParams(2)
+        ChDelOri.Checked = GetParams(3)
+        ChToBin.Checked = GetParams(4)
+        ChKeepDir.Checked = GetParams(5) : ChReadAndDo.Checked = GetParams(6) : ChResume.Checked = GetParams(7)
+        ChShutDown.Checked = GetParams(8) : ChShutDown.Checked = GetParams(9) : ChOmitFiles.Checked = GetParams(10)
+        ChStep.Checked = GetParams(11)
+        ' SetItemCheckState takes the numeric CheckState: 0 unchecked, 1 checked, 2 indeterminate.
+        ' Val turns the stored text into that number.
+        ChListWord.SetItemCheckState(0, Val(GetParams(12)))
+        ChMoveFileInclude.Checked = GetParams(13) : ChMoveFileExclude.Checked = GetParams(14)
+        TFilenameMove.Text = GetParams(15) : ChMoveFileContenInclude.Checked = GetParams(16)
+        ChMoveFileContenIExclude.Checked = GetParams(17) : TFileContentMove.Text = GetParams(18)
+        ChMoveFilenameLess.Checked = GetParams(19) : NFNamaLess.Value = GetParams(20)
+        ChFilenameChLess.Checked = GetParams(21) : NFilenameChLess.Value = GetParams(22)
+        ChMoveFileWordCountLess.Checked = GetParams(23) : NFContenLess.Value = GetParams(24)
+        ' This is a three-way choice. "0" selects move, "1" selects copy, and any other value
+        ' selects delete.
+        If GetParams(25) = "0" Then
+            RFileMove.Checked = True
+        ElseIf GetParams(25) = "1" Then
+            RFileCopy.Checked = True
+        Else
+            RFileDelete.Checked = True
+        End If
+        ChDelToBin.Checked = GetParams(26)
+        LMoveDir.Text = GetParams(27)
+        ' SetItemChecked gets Val's number converted to Boolean, so any nonzero value such as "1"
+        ' or "2" checks item 1 and "0" unchecks it.
+        ChListWord.SetItemChecked(1, Val(GetParams(28)))
+        If GetParams(29) = "0" Then RHFDel.Checked = True Else RHFAddMod.Checked = True
+        ChHeadOnly.Checked = GetParams(30) : ChFooterOnly.Checked = GetParams(31)
+        THeader.Text = GetParams(32) : CmbPosH.SelectedIndex = GetParams(33)
+        TFooter.Text = GetParams(34) : CmbPosF.SelectedIndex = GetParams(35)
+        CmbFontname.Text = GetParams(36) : NFontsize.Value = GetParams(37)
+        CmbFontShape.SelectedIndex = GetParams(38) : ChNoSame.Checked = GetParams(39)
+        ChNoFirst.Checked = GetParams(40) : ChU.Checked = GetParams(41) : ChDel.Checked = GetParams(42)
+        '***color
+        Dim ColorGet() As String
+        ' Colours are stored as "R/G/B" text. For example, "255/0/0" gives opaque red, since alpha
+        ' is always fixed at 255.
+        ColorGet = Split(GetParams(43), "/")
+        LColor.BackColor = Color.FromArgb(255, CInt(ColorGet(0)), CInt(ColorGet(1)), CInt(ColorGet(2)))
+        ChAddPageNum.Checked = GetParams(44)
+        ChListWord.SetItemChecked(2, Val(GetParams(45)))
+        ' "1" selects a text watermark, "0" selects watermark removal, and anything else selects
+        ' an image watermark.
+        If GetParams(46) = "1" Then
+            RSYText.Checked = True
+        ElseIf GetParams(46) = "0" Then
+            RDelWater.Checked = True
+        Else
+            RImgWater.Checked = True
+        End If
+        CmbSY.Text = GetParams(47)
+        CmbFontnameSY.Text = GetParams(48) : CmbAngle.SelectedIndex = GetParams(49)
+
+
+        ColorGet = Split(GetParams(50), "/")
+        LColorSY.BackColor = Color.FromArgb(255, CInt(ColorGet(0)), CInt(ColorGet(1)), CInt(ColorGet(2)))
+        LSYPic.Text = GetParams(51) : ChListWord.SetItemChecked(3, Val(GetParams(52)))
+        ChListWord.SetItemChecked(4, Val(GetParams(53)))
+        ChListWord.SetItemChecked(5, Val(GetParams(54)))
+
+        '**********随机插入***********
+        Dim TxtFile1 As System.IO.StreamReader = New System.IO.StreamReader(GetParams(55), Encoding.UTF8)  '如果中文乱码修正时，就要加Encoding.Default
+        TRndAdds.Text = TxtFile1.ReadToEnd.ToString
+        ChListWord.SetItemChecked(6, Val(GetParams(56)))
+        ChCustomHyper.Checked = GetParams(57) : ChContentLink.Checked = GetParams(58) : ChTextLink.Checked = GetParams(59)
+        ChPicLink.Checked = GetParams(60) : If GetParams(61) = "1" Then RReplLink.Checked = True Else RClsLink.Checked = True
+        ChKeepLinks.Checked = GetParams(62) : ChTextBoxShape.Checked = GetParams(63) : ChHyperDeep.Checked = GetParams(64)
+        ChLooSpeed.Checked = GetParams(65)
+        ChListWord.SetItemChecked(7, Val(GetParams(66))) : ChFont.Checked = GetParams(67)
+        ChFontSize.Checked = GetParams(68) : ChParaBefore.Checked = GetParams(69) : ChParaAfter.Checked = GetParams(70)
+        ChRowSpace.Checked = GetParams(71) : ChBreakRep.Checked = GetParams(72)
+        ChAlignBoth.Checked = GetParams(73) : ChIndent.Checked = GetParams(74)
+        ' Tag receives the raw field text with no conversion.
+        ChIndent.Tag = GetParams(75) : ChDelblank.Checked = GetParams(76) : ChDelSpace.Checked = GetParams(77)
+        ChToTitle.Checked = GetParams(78) : ChTitleBold.Checked = GetParams(79)
+        ChToSubTitle.Checked = GetParams(80) : ChSubTitleBold.Checked = GetParams(81)
+        ChListWord.SetItemChecked(8, Val(GetParams(82))) : RPropertiesDel.Checked = GetParams(82)
+        ChVoid.Checked = GetParams(83)
+        ChProBack.Checked = GetParams(84)
+        ChFilenameToTitle.Checked = GetParams(85)
+        ChListWord.SetItemChecked(9, Val(GetParams(86)))
+        ChListWord.SetItemChecked(10, Val(GetParams(87)))
+        ChListWord.SetItemChecked(11, Val(GetParams(88)))
+        ChListWord.SetItemChecked(12, Val(GetParams(89)))
+        ChListWord.SetItemChecked(13, Val(GetParams(90)))
+        ChDelFontsizeLess.Checked = GetParams(91) : NFontsizeLess.Value = GetParams(92)
+        ChDelLightGray.Checked = GetParams(93) : ChDelFirst.Checked = GetParams(94)
+        ChDelAllPics.Checked = GetParams(95) : CmbPicSize.Text = GetParams(96)
+        CDelPages.Checked = GetParams(97) : TDelPages.Text = GetParams(98)
+        ChDelNoAsc.Checked = GetParams(99) : ChHighSpeed.Checked = GetParams(100)
+        ChDelAfter.Checked = GetParams(101) : TDelAfter.Text = GetParams(102)
+        ChDelUrls.Checked = GetParams(103) : ChDelEMail.Checked = GetParams(104)
+        ChDelPhone.Checked = GetParams(105) : ChClearStyle.Checked = GetParams(106)
+        ChDelKeys.Checked = GetParams(107) : ChTextBox.Checked = GetParams(108)
+        On Error Resume Next
+        ' Field 109 is likewise a path; that file's text becomes the keyword list in TDelKeys.
+        TxtFile1 = New System.IO.StreamReader(GetParams(109), Encoding.UTF8)
+        On Error Resume Next
+        TDelKeys.Text = TxtFile1.ReadToEnd.ToString
+        On Error Resume Next
+        TxtFile1.Close() : On Error Resume Next : TxtFile1.Dispose()
+        ChHeadDel.Checked = GetParams(110) : ChFootDel.Checked = GetParams(111)
+        On Error Resume Next
+        ' The header and footer keyword list comes from a fixed file name under StrDir, not from a
+        ' path stored in the ini.
+        TxtFile1 = New System.IO.StreamReader(StrDir & "\DelHFKeys.txt", Encoding.UTF8)
+        On Error Resume Next
+        TDelKeysHF.Text = TxtFile1.ReadToEnd.ToString
+        On Error Resume Next
+        TxtFile1.Close() : On Error Resume Next : TxtFile1.Dispose()
+        ChListWord.SetItemChecked(14, Val(GetParams(112))) : ChReplace.Checked = GetParams(113)
+
+        ChRepBox.Checked = GetParams(114) : ChRepHeader.Checked = GetParams(115) : ChRepFooter.Checked = GetParams(116)
+        Dim SubParams() As String
+        On Error Resume Next
+        StrPath2 = New System.IO.StreamReader(StrDir & "\RepLookFors.txt", Encoding.UTF8)
+        On Error Resume Next
+        SameParams = StrPath2.ReadToEnd.ToString
+        On Error Resume Next
+        ' RepLookFors.txt holds four sections separated by the letter v: body find, body replace,
+        ' header/footer find, header/footer replace. For example, "avbvcvd" yields "a", "b", "c"
+        ' and "d".
+        SubParams = SameParams.Split("v")
+        On Error Resume Next
+        TLookRepBody.Text = SubParams(0)
+        On Error Resume Next
+        On Error Resume Next
+        TForRepBody.Text = SubParams(1)
+        On Error Resume Next
+        TLookRepHF.Text = SubParams(2)
+        On Error Resume Next
+        TForRepHF.Text = SubParams(3)
+        On Error Resume Next
+        StrPath2.Close() : On Error Resume Next
+        StrPath2.Dispose()
+        ChListWord.SetItemChecked(15, Val(GetParams(117)))
+        ChInsertHead.Checked = GetParams(118) : LDocHead.Text = GetParams(119)
+        ChInsertRear.Checked = GetParams(120) : LDocRear.Text = GetParams(121)
+        CmbInsertBreaks.SelectedIndex = GetParams(122)
+        ' From here on, Boolean fields are converted explicitly with CBool.
+        ChInsertMid.Checked = CBool(GetParams(123)) : NInsertMid.Value = GetParams(124)
+        ChListWord.SetItemChecked(16, Val(GetParams(124)))
+        ChPageSetup.Checked = CBool(GetParams(125)) : ChOmitEdge.Checked = CBool(GetParams(126))
+        ChStyleSet.Checked = CBool(GetParams(127))
+        ChListWord.SetItemChecked(17, Val(GetParams(128)))
+        CmbSaveas.SelectedIndex = GetParams(129) : ChImgDoc.Checked = CBool(GetParams(130))
+        ChGrayTiff.Checked = CBool(GetParams(131))
+        ChListWord.SetItemChecked(18, Val(GetParams(132)))
+        ChListWord.SetItemChecked(19, Val(GetParams(133)))
+        ChListWord.SetItemChecked(20, Val(GetParams(134)))
+        ChListWord.SetItemChecked(21, Val(GetParams(135)))
+        RprintOnly.Checked = CBool(GetParams(136)) : NMergeMax.Value = GetParams(137)
+        ChSinglePrnt.Checked = CBool(GetParams(138)) : TMergeName.Text = GetParams(139)
+        ChMergeAndPrnt.Checked = CBool(GetParams(140)) : NCopy.Value = GetParams(141)
+        CmbInsertBreak.SelectedIndex = CInt(GetParams(142)) : ChAllPage.Checked = CBool(GetParams(143))
+        ChEven.Checked = CBool(GetParams(144)) : ChOdd.Checked = CBool(GetParams(145))
+        If GetParams(146) = "1" Then RPrntAll.Checked = True Else RPrntCustom.Checked = True
+        TPrntCustom.Text = GetParams(147) : ChPrntBrk.Checked = CBool(GetParams(148))
+        CmbPrnt.SelectedIndex = CInt(GetParams(149))
+        ChListWord.SetItemChecked(22, Val(GetParams(150)))
+        ChReadPages.Checked = CBool(GetParams(151)) : ChReadWCCount.Checked = CBool(GetParams(152))
+        ChDetectProtect.Checked = CBool(GetParams(153))
+        ChListWord.SetItemChecked(23, Val(GetParams(154)))
+        ChNameRepDel.Checked = CBool(GetParams(155)) : ChNameAdd.Checked = CBool(GetParams(156))
+        CmbAfterRename.SelectedIndex = CInt(GetParams(157)) : CmbNameAddFont.SelectedIndex = CInt(GetParams(158))
+        NNameAddFontsize.Value = GetParams(160)
+        ChNameAddBold.Checked = CBool(GetParams(161)) : ChNameAddItalic.Checked = CBool(GetParams(162))
+        ChNameAddU.Checked = CBool(GetParams(163)) : ChNameAddDel.Checked = CBool(GetParams(164))
+        ' This colour is split with a Char separator and read in the same "R/G/B" format as the
+        ' earlier colour fields.
+        SubParams = GetParams(165).Split("/"c)
+        LNameAddColor.BackColor = Color.FromArgb(255, CInt(SubParams(0)), CInt(SubParams(1)), CInt(SubParams(2)))
+        ChListWord.SetItemChecked(24, Val(GetParams(166)))
+        If GetParams(167) = "1" Then RAllShape.Checked = True Else RShapeCustom.Checked = True
+        ChPicWid.Checked = CBool(GetParams(168)) : ChPicHeight.Checked = CBool(GetParams(169))
+        ChOriSize.Checked = CBool(GetParams(170)) : ChAlternativeText.Checked = CBool(GetParams(171))
+        ChHyperOri.Checked = CBool(GetParams(172)) : ChScreenTips.Checked = CBool(GetParams(173))
+        ' "0" selects deleting pictures, "1" selects replacing them, and any other value selects
+        ' resetting them.
+        If GetParams(174) = "0" Then
+            RDelPics.Checked = True
+        ElseIf GetParams(174) = "1" Then
+            RPicReplace.Checked = True
+        Else
+            RResetPic.Checked = True
+        End If
+        ChResetW.Checked = CBool(GetParams(175)) : ChResetH.Checked = CBool(GetParams(176))
+        ChZoom.Checked = CBool(GetParams(177)) : ChCrop.Checked = CBool(GetParams(178))
+        ChResetALt.Checked = CBool(GetParams(179)) : ChResetHyper.Checked = CBool(GetParams(180))
+        ChScreenTip.Checked = CBool(GetParams(181)) : ChInLine.Checked = CBool(GetParams(182))
+        ChFloat.Checked = CBool(GetParams(183)) : ChHorizone.Checked = CBool(GetParams(184))
+        ChVertical.Checked = CBool(GetParams(185)) : ChConBrt.Checked = CBool(GetParams(186))
+        ChPercent.Checked = CBool(GetParams(187))
+        ChListWord.SetItemChecked(25, Val(GetParams(188)))
+        ChCopyRightText.Checked = CBool(GetParams(189)) : ChRndCopyRightText.Checked = CBool(GetParams(190))
+        ChCopyMessChars.Checked = CBool(GetParams(191)) : ChCopyRightImg.Checked = CBool(GetParams(192))
+        SubParams = GetParams(193).Split("/"c)
+        LCopyColor.BackColor = Color.FromArgb(255, CInt(SubParams(0)), CInt(SubParams(1)), CInt(SubParams(2)))
+        ChCopyMul.Checked = CBool(GetParams(194))
+        On Error Resume Next
+        StrPath2 = New System.IO.StreamReader(StrDir & "\RndCopyList.txt", Encoding.UTF8)
+        On Error Resume Next
+        SameParams = StrPath2.ReadToEnd.ToString
+        On Error Resume Next
+        SubParams = SameParams.Split("v")
+        On Error Resume Next
+        TCopyTextList.Text = SubParams(0)
+        On Error Resume Next
+        Dim ACopys() As String
+        ACopys = SubParams(1).Split(vbCrLf)
+        Dim End_Ubound As Long
+        Dim Zi1 As Long
+        ' Split always returns at least one element, so UBound is at least 0 and the loop runs at
+        ' least once.
+        End_Ubound = UBound(ACopys, 1)
+        For Zi1 = 0 To End_Ubound
+            On Error Resume Next
+            ' Items are appended without clearing ListBox3 first, so loading twice duplicates its
+            ' entries.
+            ListBox3.Items.Add(ACopys(Zi1))
+        Next
+        On Error Resume Next
+        StrPath2.Close() : On Error Resume Next : StrPath2.Dispose()
+
+        ' These are the zip options applied after processing, read as Booleans like the preceding
+        ' fields.
+        ChZipAfter.Checked = CBool(GetParams(195))
+        ChSingleZip.Checked = CBool(GetParams(196))
+        ChDelZip.Checked = CBool(GetParams(197))
+        ChListWord.SetItemChecked(26, Val(GetParams(198)))
+        ChFields.Checked = CBool(GetParams(199))
+        ChRepAsImg.Checked = CBool(GetParams(200))
+        ChNameReplace.Checked = CBool(GetParams(201))
+        ChFilenameAdd.Checked = CBool(GetParams(202))
+        ' Like list item 0, item 27 is restored with its full CheckState, so it can come back
+        ' indeterminate as well as checked or unchecked.
+        ChListWord.SetItemCheckState(27, Val(GetParams(203)))
+        ChSrcSize.Checked = CBool(GetParams(204))
+        ChSmallSize.Checked = CBool(GetParams(205))
+        ChToGray.Checked = CBool(GetParams(206))
+        ChToWhiteBlack.Checked = CBool(GetParams(207))
+        ChKeepExif.Checked = CBool(GetParams(208))
+
+    End Function
+End Class

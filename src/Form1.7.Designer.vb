@@ -1,0 +1,56 @@
+Partial Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents ThyperUrl As System.Windows.Forms.TextBox
+    Friend WithEvents TDelName As System.Windows.Forms.TextBox
+    Friend WithEvents GrpOps6 As System.Windows.Forms.GroupBox
+    Friend WithEvents ChDelFontsizeLess As System.Windows.Forms.CheckBox
+    Friend WithEvents NFontsizeLess As System.Windows.Forms.NumericUpDown
+    Friend WithEvents ChDelFirst As System.Windows.Forms.CheckBox
+    Friend WithEvents ChDelLightGray As System.Windows.Forms.CheckBox
+    Friend WithEvents ChDelAllPics As System.Windows.Forms.CheckBox
+    Friend WithEvents CmbPicSize As System.Windows.Forms.ComboBox
+    Friend WithEvents CDelPages As System.Windows.Forms.CheckBox
+    Friend WithEvents TDelPages As System.Windows.Forms.TextBox
+    Friend WithEvents ChDelAfter As System.Windows.Forms.CheckBox
+    Friend WithEvents TDelAfter As System.Windows.Forms.TextBox
+    Friend WithEvents ChFooterOnly As System.Windows.Forms.CheckBox
+    Friend WithEvents ChDelUrls As System.Windows.Forms.CheckBox
+    Friend WithEvents ChDelEMail As System.Windows.Forms.CheckBox
+    Friend WithEvents ChDelPhone As System.Windows.Forms.CheckBox
+    Friend WithEvents ChClearStyle As System.Windows.Forms.CheckBox
+    Friend WithEvents ChDelNoAsc As System.Windows.Forms.CheckBox
+    Friend WithEvents ChDelKeys As System.Windows.Forms.CheckBox
+    Friend WithEvents TDelKeys As System.Windows.Forms.TextBox
+    Friend WithEvents ChTextBox As System.Windows.Forms.CheckBox
+    Friend WithEvents ChFootDel As System.Windows.Forms.CheckBox
+    Friend WithEvents ChHeadDel As System.Windows.Forms.CheckBox
+    Friend WithEvents TDelKeysHF As System.Windows.Forms.TextBox
+    Friend WithEvents ChHighSpeed As System.Windows.Forms.CheckBox
+    Friend WithEvents GrpOps7 As System.Windows.Forms.GroupBox
+    Friend WithEvents ChRepFooter As System.Windows.Forms.CheckBox
+    Friend WithEvents ChRepHeader As System.Windows.Forms.CheckBox
+    Friend WithEvents ChRepBox As System.Windows.Forms.CheckBox
+    Friend WithEvents ChReplace As System.Windows.Forms.CheckBox
+    Friend WithEvents TLookRepBody As System.Windows.Forms.TextBox
+    Friend WithEvents TForRepBody As System.Windows.Forms.TextBox
+    Friend WithEvents TForRepHF As System.Windows.Forms.TextBox
+    Friend WithEvents TLookRepHF As System.Windows.Forms.TextBox
+    Friend WithEvents GrpOps8 As System.Windows.Forms.GroupBox
+    Friend WithEvents ChInsertHead As System.Windows.Forms.CheckBox
+    Friend WithEvents LDocHead As System.Windows.Forms.Label
+    Friend WithEvents ChInsertRear As System.Windows.Forms.CheckBox
+    Friend WithEvents LDocRear As System.Windows.Forms.Label
+    Friend WithEvents GrpOps9 As System.Windows.Forms.GroupBox
+    Friend WithEvents ChPageSetup As System.Windows.Forms.CheckBox
+    Friend WithEvents ChStyleSet As System.Windows.Forms.CheckBox
+    Friend WithEvents GrpPage As System.Windows.Forms.GroupBox
+    Friend WithEvents TPageBottom As System.Windows.Forms.TextBox
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents TPageTop As System.Windows.Forms.TextBox
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents TPageLeft As System.Windows.Forms.TextBox
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents TPageRight As System.Windows.Forms.TextBox
+End Class
