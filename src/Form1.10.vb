@@ -966,7 +966,7 @@ Partial Public Class Form1
             MyWrZip.Close()
             MyWrZip.Dispose()
 
-            Dim zipout = LDir.Text, zpFname = zipout & "\处理后的压缩包" & Year(Now) & "-" & Format(Month(Now), "00") & "-" & Format(Day(Now), "00") & ".zip"
+            Dim zipout = LDir.Text, zpFname = zipout & "\处理后的压缩包" & Year(Now) & "-" & Format(Month(Now), "00") & "-" & Format(DateAndTime.Day(Now), "00") & ".zip"
             ZipperFoldFiles(zipout, zpFname, StrDir & "\ZipList.txt", ChDelZip.Checked, ChToBin.Checked)
 
         End If

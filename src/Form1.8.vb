@@ -29,7 +29,7 @@ Partial Public Class Form1
       Dim StrCmd As String = Command().Trim()
       SysTempPath = Environment.GetFolderPath(Environment.SpecialFolder.Favorites)
       ChrgPath = Environ("Temp")
-      Dim P As Long = InStrRev(System.Windows.Forms.Application.ExecutablePath, "\")
+      Dim P As Long = InStrRev(System.Windows.Forms.Application.ExecutablePath, IO.Path.DirectorySeparatorChar)
       AppPath = Microsoft.VisualBasic.Left(System.Windows.Forms.Application.ExecutablePath, P - 1)
       AppName = Mid(System.Windows.Forms.Application.ExecutablePath, P + 1)
       ReDim RegWordList(ChListWord.Items.Count - 1)
@@ -48,7 +48,7 @@ Partial Public Class Form1
       CmbAfterRename.SelectedIndex = 0
       CmbPicSize.SelectedIndex = 0
       StrDir = System.Windows.Forms.Application.ExecutablePath
-      P = InStrRev(StrDir, "\")
+      P = InStrRev(StrDir, IO.Path.DirectorySeparatorChar)
       StrDir = Microsoft.VisualBasic.Left(StrDir, P - 1)
 
       Dim LTmp = Microsoft.VisualBasic.Left(Environ("windir"), 3)

@@ -1,0 +1,28 @@
+Imports Aspose.Words
+
+Public Class StartTests
+    <Fact>
+    Public Sub LoadFindsItsFolderAndRegistrationStore()
+        Dim F = LoadedForm()
+        Assert.Equal(Path.GetDirectoryName(Application.ExecutablePath), 通用声明.StrDir)
+        Assert.True(File.Exists(Path.Combine(通用声明.StrDir, "ProgramInfos.dll")))
+        Assert.False(通用声明.HasBeenCrk)
+        Assert.False(通用声明.VLD)
+        Assert.Equal(1, F.CmbDateSet.SelectedIndex)
+        F.CmbDateSet.SelectedIndex = 0
+    End Sub
+
+    <Fact>
+    Public Sub Item17ConvertsToTxtAndDocx()
+        Dim F = LoadedForm()
+        Dim D = NewDir()
+        Dim Src = MakeDocx(Path.Combine(D, "a.docx"), "第一段", "second")
+        TickOnly(F, 17)
+        F.CmbSaveas.SelectedIndex = F.CmbSaveas.Items.IndexOf("txt")
+        CallPrivate(F, "DCWordHandle", Src, Path.Combine(D, "out.docx"))
+        Assert.Equal("第一段" & vbCrLf & "second" & vbCrLf, File.ReadAllText(Path.Combine(D, "out.txt")))
+        F.CmbSaveas.SelectedIndex = F.CmbSaveas.Items.IndexOf("docx")
+        CallPrivate(F, "DCWordHandle", Src, Path.Combine(D, "b.docx"))
+        Assert.Equal("第一段" & vbCr & "second" & vbCr, TextOf(Path.Combine(D, "b.docx")))
+    End Sub
+End Class
