@@ -21,7 +21,6 @@ Friend Module Harness
             Dim T = AnswerMsgBoxes(DialogResult.OK)
             CallPrivate(Loaded, "Form1_Load", Loaded, EventArgs.Empty)
             T.Dispose()
-            SaveSetting("DCDocBatDo", "Defautl", "CmbDateSet", 0)
         End If
         Return Loaded
     End Function
