@@ -240,10 +240,10 @@ Partial Public Class Form1
             MulReplaceOps(sFile, OutFile, doc, builder)
         End If
 
-        ' Item 13 also picks a new file name when no earlier step has set NewFileName. It takes
-        ' the first non-blank line of the document text, cut to 50 characters, so text "\r\r
-        ' Annual Report\r..." yields "Annual Report".
-        If ChListWord.GetItemCheckState(13) = CheckState.Checked Then
+        ' Item 3 picks a new file name when no earlier step has set NewFileName. It takes the
+        ' first non-blank line of the document text, cut to 50 characters, without the characters
+        ' a file name cannot hold, so text "\r\r Annual Report?\r..." yields "Annual Report".
+        If ChListWord.GetItemCheckState(3) = CheckState.Checked Then
             If NewFileName = "" Then
                 Dim ArrayRange As String, R1() As String
                 Dim lR As Long
@@ -261,6 +261,7 @@ Partial Public Class Form1
                     If Not R1(Pi).Trim = "" And Not R1(Pi).Trim = vbCr Then
                         NewFileName = Strings.Left(R1(Pi).Trim, 50)
                         NewFileName = Replace(NewFileName, vbCr, "")
+                        NewFileName = Regex.Replace(NewFileName, "[\""\<\>\\\|\/\*\?\:]", "").Trim
                         Exit For
                     End If
                 Next
@@ -273,7 +274,7 @@ Partial Public Class Form1
             If ChOverWR.Checked Then
                 On Error Resume Next
                 Kill(sFile)
-                FPos = InStrRev(sFile, "\")
+                FPos = InStrRev(sFile, Path.DirectorySeparatorChar)
                 sFile = Strings.Left(sFile, FPos) & NewFileName & FName
                 OutFile = sFile
             Else
@@ -287,7 +288,7 @@ Partial Public Class Form1
             ' Regex.Replace, so the assignment is skipped and the name stays as it was.
             If ChListWord.GetItemCheckState(19) = CheckState.Checked Then
 
-                FPos = InStrRev(sFile, "\")
+                FPos = InStrRev(sFile, Path.DirectorySeparatorChar)
                 NewFileName = Mid(sFile, FPos + 1)
                 FPos = InStrRev(NewFileName, ".")
                 NewFileName = Strings.Left(NewFileName, FPos - 1)
@@ -312,7 +313,7 @@ Partial Public Class Form1
                 If ChOverWR.Checked Then
                     On Error Resume Next
                     Kill(sFile)
-                    FPos = InStrRev(sFile, "\")
+                    FPos = InStrRev(sFile, Path.DirectorySeparatorChar)
                     sFile = Strings.Left(sFile, FPos) & NewFileName & FName
                     OutFile = sFile
                 Else
@@ -330,10 +331,10 @@ Partial Public Class Form1
             InsertDocToHeadEnd(sFile, OutFile, doc, builder)
         End If
 
-        ' The output name is rebuilt from DocName with the TDelName matches removed, keeping
-        ' OutFile's current folder and extension. For example, "draft_a" with pattern "draft_"
-        ' gives "...\a.docx". This name replaces the one formed at 238-262.
-        If ChListWord.GetItemCheckState(19) = CheckState.Checked Then
+        ' Only when item 19's edit above left no name, the output name is rebuilt from DocName
+        ' with the TDelName matches removed, keeping OutFile's current folder and extension. The
+        ' name item 19 chose above (replace, insert or delete) otherwise stands.
+        If ChListWord.GetItemCheckState(19) = CheckState.Checked And NewFileName = "" Then
             DocName = Regex.Replace(DocName, TDelName.Text, "")
             FPos = InStrRev(OutFile, ".")
             FName = Mid(OutFile, FPos)
@@ -529,13 +530,13 @@ Partial Public Class Form1
                         ' second argument.
                         doc.Save(OutFile, CmbSaveAs2.Text)
                     Else
-                        ' Choice 0 saves as Doc and choice 1 as Docx. A password adds ISO 29500
+                        ' Choice 0 saves as Doc and choice 1 as Docm. A password adds ISO 29500
                         ' Transitional compliance.
                         If CmbSaveas.SelectedIndex = 0 Then
                             OoxmlOptions = New Aspose.Words.Saving.OoxmlSaveOptions(Aspose.Words.SaveFormat.Doc)
                         ElseIf CmbSaveas.SelectedIndex = 1 Then
                             OoxmlOptions = _
-                                New Aspose.Words.Saving.OoxmlSaveOptions(Aspose.Words.SaveFormat.Docx)
+                                New Aspose.Words.Saving.OoxmlSaveOptions(Aspose.Words.SaveFormat.Docm)
                         End If
 
                         If CmbPassword.SelectedIndex > 0 Then '加密文档

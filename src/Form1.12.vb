@@ -164,9 +164,9 @@ Partial Public Class Form1
     ''' operation itself.
     ''' </summary>
     Private Function RenameFile(ByVal InputFile As String, Optional ByVal AddToDoc As Boolean = False, Optional ByRef Doc As Aspose.Words.Document = Nothing, Optional ByRef Builder As DocumentBuilder = Nothing) As String
-        ' The folder part keeps its trailing backslash, so it can be put back in front of the new
-        ' name unchanged.
-        Dim tmp As Long = InStrRev(InputFile, "\") : Dim Dpath As String = Strings.Left(InputFile, tmp)
+        ' The folder part keeps its trailing separator ("\" or "/"), so it can be put back in front
+        ' of the new name unchanged.
+        Dim tmp As Long = Math.Max(InStrRev(InputFile, "\"), InStrRev(InputFile, "/")) : Dim Dpath As String = Strings.Left(InputFile, tmp)
         InputFile = Mid(InputFile, tmp + 1)
         ' The extension starts at the last dot, so "C:\d\report.v1.docx" gives Dpath "C:\d\", base
         ' "report.v1" and EXT ".docx"; the file name must contain a dot for Mid and Left to get
@@ -174,18 +174,21 @@ Partial Public Class Form1
         tmp = InStrRev(InputFile, ".") : Dim EXT As String = Mid(InputFile, tmp)
         InputFile = Strings.Left(InputFile, tmp - 1)
         Dim SrcName As String = InputFile
-        ' Pattern replacements run first, and only while ChNameAdd is checked; SrcName keeps the
-        ' untouched base name as a fallback.
-        If ChNameAdd.Checked Then
+        ' Pattern replacements run first, and only while ChNameRepDel is checked; SrcName keeps the
+        ' untouched base name as a fallback. Until TNameAdd has been validated the lines are taken
+        ' from its text as they stand.
+        If ChNameRepDel.Checked Then
             '多项替换对象
+            If ReplDelNameOps Is Nothing Then ReplDelNameOps = TNameAdd.Text.Split(vbCrLf)
             tmp = UBound(ReplDelNameOps)
             For t As Integer = 0 To tmp
                 If ReplDelNameOps(t).Trim <> "" Then
-                    ' Each non-blank entry must read "pattern/replacement" with a slash, so a
-                    ' pattern cannot itself contain "/"; text after a second slash is ignored.
-                    Dim Item() As String = ReplDelNameOps(t).Split("/")
+                    ' Each non-blank entry reads "pattern///replacement"; an entry without "///"
+                    ' deletes its matches. The line feed left by splitting the text on vbCr is
+                    ' not part of the pattern.
+                    Dim Item() As String = Split(ReplDelNameOps(t).TrimStart(vbLf) & "///", "///")
                     ' Every regex match is replaced, and the replacement may use group references;
-                    ' "^draft/final" turns "draft_a" into "final_a".
+                    ' "^draft///final" turns "draft_a" into "final_a".
                     InputFile = Regex.Replace(InputFile, Item(0), Item(1))
                 End If
             Next
@@ -216,7 +219,7 @@ Partial Public Class Form1
             '设置字体
             Builder.Font.Name = CmbNameAddFont.Text : Builder.Font.Color = LNameAddColor.BackColor
             Builder.Font.Size = NNameAddFontsize.Value : Builder.Font.Bold = ChNameAddBold.Checked : Builder.Font.Italic = ChNameAddItalic.Checked
-            If ChNameAddItalic.Checked Then Builder.Font.Underline = Underline.DashHeavy
+            If ChNameAddU.Checked Then Builder.Font.Underline = Underline.DashHeavy
             Builder.Font.StrikeThrough = ChNameAddDel.Checked
             ' CmbAfterRename picks where the name goes: 1 at the document start, 2 at the end, 3
             ' in place of the first non-blank paragraph's text; any other index writes nothing and
@@ -231,10 +234,10 @@ Partial Public Class Form1
                 ' Walks every paragraph in the document, nested ones included, in document order.
                 For Each pp As Paragraph In Doc.GetChildNodes(NodeType.Paragraph, True)
                     If pp.Range.Text.Trim <> "" Then
-                        ' The paragraph's own text is the search string, matched
-                        ' case-insensitively and not as a whole word; the loop stops after the
-                        ' first non-blank paragraph.
-                        pp.Range.Replace(pp.Range.Text, InputFile, False, False)
+                        ' The paragraph's own text without its paragraph mark is the search
+                        ' string, matched case-insensitively and not as a whole word; the loop
+                        ' stops after the first non-blank paragraph.
+                        pp.Range.Replace(pp.Range.Text.TrimEnd(vbCr), InputFile, False, False)
                         Exit For
                     End If
                 Next

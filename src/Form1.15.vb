@@ -477,10 +477,10 @@ Label1:
         TNameAdd.Text = ""
         For I = 0 To M
             If Sa(I).Trim <> "" Then
-                ' Appending "///" before splitting guarantees Sb(1) exists. "abc/x" splits to
-                ' "abc","x",... and becomes "abc///x"; "abc" becomes "abc///", meaning an empty
-                ' replacement.
-                Sb = (Sa(I) & "///").Split("/")
+                ' Appending "///" before splitting guarantees Sb(1) exists. "abc///x" and "abc/x"
+                ' split to "abc","x",... and become "abc///x"; "abc" becomes "abc///", meaning an
+                ' empty replacement.
+                Sb = (Sa(I).Replace("///", "/") & "///").Split("/")
                 TNameAdd.Text = TNameAdd.Text & Sb(0) & "///" & Sb(1) & vbCrLf
             End If
         Next

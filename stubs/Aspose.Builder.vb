@@ -413,7 +413,9 @@ Namespace Aspose.Words
         Public Function Write(ByVal Text As String) As Run
             Dim R = NewRun()
             InsertAtCursor(R)
-            Range.SetRunText(R, Text)
+            Dim Last = Range.SetRunText(R, Text)
+            ' After a paragraph break in the text the cursor follows into the new paragraph.
+            If Last IsNot R Then CurPara = Last.Parent : CurBefore = Last.NextSibling
             Return New Run(R, Doc)
         End Function
 
@@ -446,7 +448,7 @@ Namespace Aspose.Words
         ''' <summary>Inserts a picture inline at its own size (96 dpi where the file gives none), shrunk to the page's text width.</summary>
         Public Function InsertImage(ByVal FileName As String) As Drawing.Shape
             Dim Wd, Ht As Double
-            Using Img = System.Drawing.Image.FromFile(FileName)
+            Using Fs = File.OpenRead(FileName), Img = System.Drawing.Image.FromStream(Fs)
                 Dim Dpi = If(Img.HorizontalResolution > 1, Img.HorizontalResolution, 96)
                 Wd = Img.Width * 72 / Dpi : Ht = Img.Height * 72 / If(Img.VerticalResolution > 1, Img.VerticalResolution, 96)
             End Using

@@ -290,7 +290,7 @@ Namespace Aspose.Words
         Public Function Replace(ByVal Pattern As String, ByVal Replacement As String, ByVal IsMatchCase As Boolean, ByVal IsMatchWholeWord As Boolean) As Integer
             Dim Rx As String = System.Text.RegularExpressions.Regex.Escape(Pattern)
             If IsMatchWholeWord Then Rx = "\b" & Rx & "\b"
-            Return Replace(New System.Text.RegularExpressions.Regex(Rx, If(IsMatchCase, System.Text.RegularExpressions.RegexOptions.None, System.Text.RegularExpressions.RegexOptions.IgnoreCase)), Replacement)
+            Return Replace(New System.Text.RegularExpressions.Regex(Rx, If(IsMatchCase, System.Text.RegularExpressions.RegexOptions.None, System.Text.RegularExpressions.RegexOptions.IgnoreCase)), Replacement.Replace("$", "$$"))
         End Function
 
         ''' <summary>Replaces regular-expression matches paragraph by paragraph; the replaced text keeps the format of the run where the match starts.</summary>
@@ -344,9 +344,9 @@ Namespace Aspose.Words
             Next
         End Sub
 
-        ''' <summary>Writes text into a run: vbCr/&amp;p start a new paragraph, vbVerticalTab/&amp;l a line break, vbFormFeed/&amp;m a page break.</summary>
-        Friend Shared Sub SetRunText(ByVal R As W.Run, ByVal S As String)
-            S = S.Replace("&p", vbCr).Replace("&l", vbVerticalTab).Replace("&m", vbFormFeed)
+        ''' <summary>Writes text into a run: vbCr (or vbCrLf)/&amp;p start a new paragraph, vbVerticalTab/&amp;l a line break, vbFormFeed/&amp;m a page break. Returns the run the text ends in.</summary>
+        Friend Shared Function SetRunText(ByVal R As W.Run, ByVal S As String) As W.Run
+            S = S.Replace(vbCrLf, vbCr).Replace("&p", vbCr).Replace("&l", vbVerticalTab).Replace("&m", vbFormFeed)
             For Each C In R.ChildElements.ToList
                 If TypeOf C Is W.Text OrElse TypeOf C Is W.Break OrElse TypeOf C Is W.TabChar Then C.Remove()
             Next
@@ -362,7 +362,8 @@ Namespace Aspose.Words
                     Case Else : Target.AppendChild(New W.Text(Piece) With {.Space = SpaceProcessingModeValues.Preserve})
                 End Select
             Next
-        End Sub
+            Return Target
+        End Function
 
         ''' <summary>Ends the paragraph after run R; what followed R moves to a new paragraph, which gets an empty run of R's format to write into.</summary>
         Private Shared Function SplitParagraphAfter(ByVal R As W.Run) As W.Run
