@@ -9,8 +9,7 @@ Public Class WrittenOpsTests
     Private Shared Function Prep(ByVal F As Form1, ByVal ParamArray Items() As Integer) As String
         TickOnly(F, Items)
         F.ChOverWR.Checked = False : F.ChDelOri.Checked = False : F.ChOmitFiles.Checked = False : F.ChZipAfter.Checked = False
-        F.CmbPassword.SelectedIndex = 0 : F.CmbDateSet.SelectedIndex = 0
-        SetField(F, "NewFileName", "")
+        F.CmbPassword.SelectedIndex = 0
         Return NewDir()
     End Function
 
