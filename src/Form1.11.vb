@@ -185,6 +185,7 @@ Partial Public Class Form1
         If ChListWord.GetItemCheckState(13) = CheckState.Checked Then '转换多余内容
             On Error Resume Next
             doc.Unprotect()
+            If CDelPages.Checked Then DelPages(sFile, OutFile, doc, builder)
             Call MulDelOps(sFile, OutFile, doc, builder)
         End If
 

@@ -99,19 +99,213 @@ Partial Public Class Form1
 
     End Function
 
+    ''' <summary>
+    ''' Deletes the pages listed in TDelPages, written as for printing ("1,3-5,8-0"; 0 is the last
+    ''' page). The numbers are the page numbers the footers show (a section that restarts its
+    ''' numbering counts again from its own first number), or the pages in natural order with
+    ''' ChDelNoAsc. A lone group "0-N" deletes the last N pages; a group written downwards, such as
+    ''' "0-5" among others (read as "last-5"), deletes nothing. Returns the natural page list that
+    ''' was handed to DeletePageRange.
+    ''' </summary>
     Private Function DelPages(ByVal sFile As String, ByVal OutFile As String, Optional ByRef doc As Aspose.Words.Document = Nothing, Optional ByRef builder As DocumentBuilder = Nothing, Optional ByVal BakDelPage As Boolean = False) As String
+        Dim Pi As Long, No As Long, LastNo As Long, PageFrom As Long, PageTo As Long
+        Dim PageRange As String = TDelPages.Text.Trim, RealPages As String = ""
+        Dim Groups() As String, Ab() As String
+        Dim PageNos As New List(Of Long)
 
+        If doc Is Nothing Then
+            doc = New Aspose.Words.Document(sFile)
+            builder = New DocumentBuilder(doc)
+        End If
+        ' The number shown on every page, in natural page order.
+        Dim Lc As New Aspose.Words.Layout.LayoutCollector(doc)
+        For Each Sect As Section In doc.Sections
+            If ChDelNoAsc.Checked Then
+                No = PageNos.Count + 1
+            ElseIf Sect.PageSetup.RestartPageNumbering Or PageNos.Count = 0 Then
+                No = Sect.PageSetup.PageStartingNumber
+            Else
+                No = PageNos(PageNos.Count - 1) + 1
+            End If
+            For Pi = Lc.GetStartPageIndex(Sect) To Lc.GetEndPageIndex(Sect)
+                PageNos.Add(No) : No += 1
+            Next
+        Next
+        LastNo = PageNos(PageNos.Count - 1)
+
+        Groups = PageRange.Split(",")
+        If UBound(Groups) = 0 And Strings.Left(PageRange, 2) = "0-" Then
+            PageFrom = PageNos.Count - Val(Mid(PageRange, 3)) + 1
+            If PageFrom < 1 Then PageFrom = 1
+            RealPages = PageFrom & "-" & PageNos.Count
+        Else
+            For Each Grp As String In Groups
+                Ab = Grp.Split("-")
+                PageFrom = Val(Ab(0)) : PageTo = Val(Ab(UBound(Ab)))
+                If PageFrom = 0 Then PageFrom = LastNo
+                If PageTo = 0 Then PageTo = LastNo
+                For Pi = 0 To PageNos.Count - 1
+                    If PageNos(Pi) >= PageFrom And PageNos(Pi) <= PageTo Then RealPages &= "," & (Pi + 1)
+                Next
+            Next
+            RealPages = Mid(RealPages, 2)
+        End If
+
+        DeletePageRange(sFile, RealPages, "", doc, builder)
+        Return RealPages
     End Function
 
+    ''' <summary>
+    ''' Replaces, for each line i, the matches of the regular expression on line i of the find list
+    ''' with line i of the replacement list ($1 and the like refer to its groups), one pair after
+    ''' the other, and only as many pairs as both lists have. The body pair works in the body
+    ''' (ChReplace) and, with ChRepBox, in its text boxes; the header/footer pair works in headers
+    ''' (ChRepHeader) and footers (ChRepFooter). An empty find line or an invalid pattern is skipped.
+    ''' </summary>
     Private Function MulReplaceOps(ByVal sFile As String, ByVal OutFile As String, Optional ByRef doc As Aspose.Words.Document = Nothing, Optional ByRef builder As DocumentBuilder = Nothing)
+        Dim Finds() As String, Reps() As String, Ri As Long
+        Dim InBox As Boolean, Up As Node
+        On Error Resume Next
 
+        If ChReplace.Checked Then
+            Finds = Split(TLookRepBody.Text, vbCrLf)
+            Reps = Split(TForRepBody.Text, vbCrLf)
+            For Each Para As Paragraph In doc.GetChildNodes(NodeType.Paragraph, True)
+                InBox = False
+                Up = Para.ParentNode
+                Do Until Up Is Nothing
+                    If Up.NodeType = NodeType.Shape Then InBox = True : Exit Do
+                    Up = Up.ParentNode
+                Loop
+                If ChRepBox.Checked Or Not InBox Then
+                    For Ri = 0 To Math.Min(UBound(Finds), UBound(Reps))
+                        If Finds(Ri) <> "" Then Para.Range.Replace(New Regex(Finds(Ri)), Reps(Ri))
+                    Next
+                End If
+            Next
+        End If
+
+        If ChRepHeader.Checked Or ChRepFooter.Checked Then
+            Finds = Split(TLookRepHF.Text, vbCrLf)
+            Reps = Split(TForRepHF.Text, vbCrLf)
+            For Each Sect As Section In doc.Sections
+                For Each Hf As Aspose.Words.HeaderFooter In Sect.HeadersFooters
+                    If (Hf.IsHeader And ChRepHeader.Checked) Or (Not Hf.IsHeader And ChRepFooter.Checked) Then
+                        For Ri = 0 To Math.Min(UBound(Finds), UBound(Reps))
+                            If Finds(Ri) <> "" Then Hf.Range.Replace(New Regex(Finds(Ri)), Reps(Ri))
+                        Next
+                    End If
+                Next
+            Next
+        End If
     End Function
 
+    ''' <summary>
+    ''' Applies every deletion rule ticked on item 13's panel: all pages after the first page that
+    ''' matches TDelAfter, the first non-empty paragraph, text of size up to NFontsizeLess, grey or
+    ''' light text, pictures within CmbPicSize, URLs, e-mail addresses, phone numbers, the text
+    ''' formatting, the TDelKeys patterns (one regular expression a line) in the body and, with
+    ''' ChTextBox, in text boxes, and the TDelKeysHF patterns in headers and footers. A pattern that
+    ''' is no valid regular expression is skipped. The pages of CDelPages are deleted before, by
+    ''' DelPages.
+    ''' </summary>
     Private Function MulDelOps(ByVal sFile As String, ByVal OutFile As String, Optional ByRef doc As Aspose.Words.Document = Nothing, Optional ByRef builder As DocumentBuilder = Nothing)
+        Dim Keys() As String, Ki As Long, Pi As Long, Txt As String, Found As Boolean
+        Dim InBox As Boolean, Up As Node, Clr As System.Drawing.Color, Small As Boolean, Light As Boolean
+        On Error Resume Next
 
+        If ChDelAfter.Checked Then
+            For Pi = 1 To doc.PageCount - 1
+                Txt = ""
+                For Each N As Node In GetNodesByPage(Pi, doc)
+                    Txt &= N.GetText()
+                Next
+                Found = False
+                Found = Regex.IsMatch(Txt, TDelAfter.Text)
+                If Found Then
+                    DeletePageRange(sFile, Pi + 1 & "-" & doc.PageCount, "", doc, builder)
+                    Exit For
+                End If
+            Next
+        End If
+
+        If ChDelFirst.Checked Then
+            For Each Para As Paragraph In doc.GetChildNodes(NodeType.Paragraph, True)
+                If Para.GetText().Trim <> "" Then
+                    Para.Remove()
+                    Exit For
+                End If
+            Next
+        End If
+
+        If ChDelFontsizeLess.Checked Or ChDelLightGray.Checked Or ChClearStyle.Checked Then
+            For Each R As Run In doc.GetChildNodes(NodeType.Run, True)
+                ' Worked out first, so that a failure under Resume Next leaves the run as it is.
+                Small = False : Light = False : Clr = System.Drawing.Color.Empty
+                Clr = R.Font.Color
+                Small = ChDelFontsizeLess.Checked And R.Font.Size <= NFontsizeLess.Value
+                ' Light colours, and greys from 606060 up.
+                Light = ChDelLightGray.Checked And Not Clr.IsEmpty And (Clr.GetBrightness >= 0.75 Or (Math.Abs(CInt(Clr.R) - Clr.G) < 16 And Math.Abs(CInt(Clr.G) - Clr.B) < 16 And Clr.R >= 96))
+                If R.GetText().Trim <> "" And (Small Or Light) Then
+                    R.Remove()
+                ElseIf ChClearStyle.Checked Then
+                    R.Font.ClearFormatting()
+                End If
+            Next
+        End If
+
+        If ChDelAllPics.Checked Then DelPics(sFile, OutFile, doc, builder)
+
+        If ChDelUrls.Checked Then doc.Range.Replace(New Regex("(https?://|ftp://|www\.)[^\s""'<>\u3000-\u303f\u4e00-\u9fa5\uff01-\uff5e]+", RegexOptions.IgnoreCase), "")
+        If ChDelEMail.Checked Then doc.Range.Replace(New Regex("[\w.+-]+@[\w-]+(\.[\w-]+)+"), "")
+        If ChDelPhone.Checked Then doc.Range.Replace(New Regex("(?<!\d)((\+?86[- ]?)?1[3-9]\d{9}|(\(0\d{2,3}\)|0\d{2,3}-?)\d{7,8}(-\d{1,6})?|400-?\d{3}-?\d{4})(?!\d)"), "")
+
+        If ChDelKeys.Checked Then
+            Keys = Split(TDelKeys.Text, vbCrLf)
+            For Each Para As Paragraph In doc.GetChildNodes(NodeType.Paragraph, True)
+                InBox = False
+                Up = Para.ParentNode
+                Do Until Up Is Nothing
+                    If Up.NodeType = NodeType.Shape Then InBox = True : Exit Do
+                    Up = Up.ParentNode
+                Loop
+                If ChTextBox.Checked Or Not InBox Then
+                    For Ki = 0 To UBound(Keys)
+                        If Keys(Ki) <> "" Then Para.Range.Replace(New Regex(Keys(Ki)), "")
+                    Next
+                End If
+            Next
+        End If
+
+        If ChHeadDel.Checked Or ChFootDel.Checked Then
+            Keys = Split(TDelKeysHF.Text, vbCrLf)
+            For Each Sect As Section In doc.Sections
+                For Each Hf As Aspose.Words.HeaderFooter In Sect.HeadersFooters
+                    If (Hf.IsHeader And ChHeadDel.Checked) Or (Not Hf.IsHeader And ChFootDel.Checked) Then
+                        For Ki = 0 To UBound(Keys)
+                            If Keys(Ki) <> "" Then Hf.Range.Replace(New Regex(Keys(Ki)), "")
+                        Next
+                    End If
+                Next
+            Next
+        End If
     End Function
+    ''' <summary>
+    ''' Deletes the pictures (logos, QR codes, adverts) of the body, headers and footers whose
+    ''' width and height in points are both within DelW x DelH, the size chosen in CmbPicSize; its
+    ''' first entry "0x0" sets 9999999, so every picture goes.
+    ''' </summary>
     Private Function DelPics(ByVal sFile As String, ByVal OutFile As String, Optional ByRef doc As Aspose.Words.Document = Nothing, Optional ByRef builder As DocumentBuilder = Nothing)
-
+        Dim Shps As New List(Of Node)
+        Shps.AddRange(doc.GetChildNodes(NodeType.Shape, True))
+        For Each Sect As Section In doc.Sections
+            For Each Hf As Aspose.Words.HeaderFooter In Sect.HeadersFooters
+                Shps.AddRange(Hf.GetChildNodes(NodeType.Shape, True))
+            Next
+        Next
+        For Each Shp As Shape In Shps
+            If Shp.HasImage And Shp.Width <= DelW And Shp.Height <= DelH Then Shp.Remove()
+        Next
     End Function
     Private Function PicsOps(ByVal sFile As String, ByVal OutFile As String, Optional ByRef doc As Aspose.Words.Document = Nothing, Optional ByRef builder As DocumentBuilder = Nothing)
 
@@ -127,16 +321,69 @@ Partial Public Class Form1
     End Function
 
 
+    ''' <summary>
+    ''' Deletes the blank pages, then the body's empty paragraphs: those with no text but spaces,
+    ''' no page break and no drawing. A paragraph that ends a section stays, so sections keep their
+    ''' settings; paragraphs in tables and text boxes stay too.
+    ''' </summary>
     Private Function DelBlankParaAndPage(ByVal sFile As String, Optional ByVal OutFile As String = "", Optional ByRef doc As Aspose.Words.Document = Nothing, Optional ByRef builder As DocumentBuilder = Nothing)
-
+        Dim Txt As String
+        RemoveBlankPages(doc, builder)
+        For Each Para As Paragraph In doc.GetChildNodes(NodeType.Paragraph, True)
+            Txt = Para.GetText()
+            If Txt.Trim = "" And InStr(Txt, vbFormFeed) = 0 And Para.ParentNode.NodeType = NodeType.Body Then
+                If Not Para.IsEndOfSection And Para.GetChildNodes(NodeType.Shape, True).Count = 0 Then Para.Remove()
+            End If
+        Next
     End Function
 
+    ''' <summary>
+    ''' Deletes every page that shows nothing: no text but spaces and breaks, no table and no
+    ''' drawing. A document of one page keeps it. Returns True when a page was deleted.
+    ''' </summary>
     Private Function RemoveBlankPages(ByRef Doc As Aspose.Words.Document, ByRef builder As DocumentBuilder) As Boolean
-
+        Dim Pi As Long, Txt As String, HasContent As Boolean
+        For Pi = Doc.PageCount To 1 Step -1
+            If Doc.PageCount = 1 Then Exit For
+            Txt = "" : HasContent = False
+            For Each N As Node In GetNodesByPage(Pi, Doc)
+                Txt &= N.GetText()
+                If N.NodeType = NodeType.Table Then HasContent = True
+            Next
+            Dim Lc As New Aspose.Words.Layout.LayoutCollector(Doc)
+            For Each Shp As Node In Doc.GetChildNodes(NodeType.Shape, True)
+                If Lc.GetStartPageIndex(Shp) = Pi Then HasContent = True : Exit For
+            Next
+            ' String.Trim also drops the paragraph marks, page breaks and line breaks.
+            If Txt.Trim = "" And Not HasContent Then
+                DeletePageRange("", CStr(Pi), "", Doc, builder)
+                RemoveBlankPages = True
+            End If
+        Next
     End Function
 
+    ''' <summary>
+    ''' The body's paragraphs and tables that lie wholly on the page (1-based, natural order), and
+    ''' of a paragraph that runs over several pages the runs that start on it (a page break sits on
+    ''' the page it ends). A table that runs over pages is left out.
+    ''' </summary>
     Private Function GetNodesByPage(ByVal Page As Integer, ByRef Document As Aspose.Words.Document) As ArrayList
-
+        Dim Nodes As New ArrayList
+        Dim Lc As New Aspose.Words.Layout.LayoutCollector(Document)
+        For Each NType As NodeType In {NodeType.Paragraph, NodeType.Table}
+            For Each N As Node In Document.GetChildNodes(NType, True)
+                If N.ParentNode.NodeType = NodeType.Body Then
+                    If Lc.GetStartPageIndex(N) = Page And Lc.GetEndPageIndex(N) = Page Then
+                        Nodes.Add(N)
+                    ElseIf NType = NodeType.Paragraph And Lc.GetStartPageIndex(N) <= Page And Lc.GetEndPageIndex(N) >= Page Then
+                        For Each R As Node In CType(N, Paragraph).GetChildNodes(NodeType.Run, True)
+                            If Lc.GetStartPageIndex(R) = Page Then Nodes.Add(R)
+                        Next
+                    End If
+                End If
+            Next
+        Next
+        Return Nodes
     End Function
     Private Function DelHideWhiteText(ByVal sFile As String, Optional ByVal OutFile As String = "", Optional ByRef doc As Aspose.Words.Document = Nothing, Optional ByRef builder As DocumentBuilder = Nothing)
 
@@ -261,8 +508,59 @@ Partial Public Class Form1
     End Function
 
 
+    ''' <summary>
+    ''' Deletes the pages in natural order listed in RemovePageRange ("1,3-5"), last first so the
+    ''' numbers of the pages still to go stay right. A page goes with the break that ends it; the
+    ''' last page has none, so the break before it goes, or its whole section when it is the only
+    ''' page of the last section. The document is loaded from sFile when none is given, and saved to
+    ''' dFile when one is named.
+    ''' </summary>
     Private Function DeletePageRange(ByVal sFile As String, ByVal RemovePageRange As String, Optional ByVal dFile As String = "", Optional ByRef doc As Aspose.Words.Document = Nothing, Optional ByRef builder As DocumentBuilder = Nothing)
+        Dim Pages As New List(Of Long), Ab() As String, Pi As Long, Ri As Integer
+        Dim IsLast As Boolean, OwnSection As Boolean
+        Dim Runs As NodeCollection
 
+        If doc Is Nothing Then
+            doc = New Aspose.Words.Document(sFile)
+            builder = New DocumentBuilder(doc)
+        End If
+        For Each Grp As String In RemovePageRange.Split(",")
+            Ab = Grp.Split("-")
+            For Pi = Val(Ab(0)) To Val(Ab(UBound(Ab)))
+                If Pi >= 1 And Pi <= doc.PageCount And Not Pages.Contains(Pi) Then Pages.Add(Pi)
+            Next
+        Next
+        Pages.Sort()
+        Pages.Reverse()
+
+        For Each Pi In Pages
+            IsLast = Pi = doc.PageCount
+            OwnSection = New Aspose.Words.Layout.LayoutCollector(doc).GetStartPageIndex(doc.LastSection) = Pi
+            For Each N As Node In GetNodesByPage(Pi, doc)
+                N.Remove()
+            Next
+            If IsLast And Pi > 1 Then
+                If OwnSection Then
+                    doc.LastSection.Remove()
+                Else
+                    Runs = doc.GetChildNodes(NodeType.Run, True)
+                    For Ri = Runs.Count - 1 To 0 Step -1
+                        If InStr(Runs(Ri).GetText(), vbFormFeed) > 0 Then
+                            If Runs(Ri).GetText() = vbFormFeed Then
+                                Runs(Ri).Remove()
+                            Else
+                                CType(Runs(Ri), Run).Text = Replace(Runs(Ri).GetText(), vbFormFeed, "")
+                            End If
+                            Exit For
+                        End If
+                    Next
+                End If
+            End If
+        Next
+        ' The builder may stand in a removed paragraph; a new one also gives an emptied body its
+        ' paragraph back.
+        builder = New DocumentBuilder(doc)
+        If dFile <> "" Then doc.Save(dFile)
     End Function
     Private Function AddWatermarkToDocument(ByRef doc As Aspose.Words.Document, ByVal WatermarkText As String, Optional ByVal WatermarkImg As String = "", Optional ByVal AddToHead As Boolean = False, Optional ByVal Cr As Integer = 246, Optional ByVal Cg As Integer = 246, Optional ByVal Cb As Integer = 246, Optional ByRef Builder As DocumentBuilder = Nothing) As Boolean
 

@@ -298,7 +298,8 @@ Namespace Aspose.Words
             Dim N As Integer = 0
             Dim Paras As IEnumerable(Of W.Paragraph) = If(TypeOf Owner.El Is W.Paragraph, {CType(Owner.El, W.Paragraph)}, Owner.El.Descendants(Of W.Paragraph)().ToList)
             For Each P In Paras
-                Dim Runs = P.Descendants(Of W.Run)().Where(Function(R) R.Ancestors(Of W.Paragraph)().First Is P).ToList
+                ' A run that holds a text box is left out: the box's paragraphs are searched as paragraphs of their own.
+                Dim Runs = P.Descendants(Of W.Run)().Where(Function(R) R.Ancestors(Of W.Paragraph)().First Is P AndAlso Not R.Descendants(Of W.Paragraph)().Any).ToList
                 Dim Parts = Runs.Select(Function(R) Node.TextOf(R)).ToList
                 Dim Whole As String = String.Concat(Parts)
                 Dim Ms = Pattern.Matches(Whole)
