@@ -175,9 +175,9 @@ Partial Public Class Form1
         If ChListWord.GetItemCheckState(12) = CheckState.Checked Then '删除图片
             On Error Resume Next
             doc.Unprotect()
-            ' Pictures are deleted here unless item 13 is also checked while CmbPicSize index 0 is
-            ' chosen.
-            If (ChListWord.GetItemCheckState(13) = CheckState.Unchecked) Or (ChListWord.GetItemCheckState(13) = CheckState.Checked And Not CmbPicSize.SelectedIndex = 0) Then
+            ' Pictures are deleted here unless item 13 is also checked and deletes them all itself
+            ' (ChDelAllPics with CmbPicSize index 0).
+            If (ChListWord.GetItemCheckState(13) = CheckState.Unchecked) Or (ChListWord.GetItemCheckState(13) = CheckState.Checked And Not (CmbPicSize.SelectedIndex = 0 And ChDelAllPics.Checked)) Then
                 DelPics(sFile, OutFile, doc, builder)
             End If
         End If

@@ -93,14 +93,15 @@ Partial Public Class Form1
          SripKeysHF.Dispose()
       End If
 
-      '正文以v分割,bCrLf为换行符
+      ' The four lists are separated by a line break and the marker text "vbCrLf", as Params15
+      ' writes them.
       If Dir(StrDir & "\RepLookFors.txt") <> "" Then
          On Error Resume Next
          Dim SripKeysFor As New StreamReader(StrDir & "\RepLookFors.txt", UTF8)
          On Error Resume Next
          Dim StrTmp = SripKeysFor.ReadToEnd
          On Error Resume Next
-         Dim Strs() = StrTmp.Split("v")
+         Dim Strs() = Split(StrTmp, vbCrLf & "vbCrLf")
          On Error Resume Next
          SripKeysFor.Close()
          On Error Resume Next

@@ -141,9 +141,8 @@ Public Class ContentDeleteReplaceTests
 
     <Fact>
     Public Sub Item13DeletesAllPicturesButNotTextBoxes()
-        Dim F = Prep(13)
+        Dim F = Prep(12, 13)
         F.CmbPicSize.SelectedIndex = 0
-        F.ChDelAllPics.Checked = True
         Dim D = NewDir()
         Dim Doc As New Document()
         Dim B As New DocumentBuilder(Doc)
@@ -151,6 +150,10 @@ Public Class ContentDeleteReplaceTests
         B.InsertImage(Png(D), 20, 20)
         B.InsertImage(Png(D), 400, 300)
         Doc.Save(Path.Combine(D, "a.docx"))
+        ' Item 13 without ChDelAllPics leaves the pictures to item 12.
+        Assert.Equal(0, Run(F, Path.Combine(D, "a.docx")).GetChildNodes(NodeType.Shape, True).Count)
+        TickOnly(F, 13)
+        F.ChDelAllPics.Checked = True
         Assert.Equal(0, Run(F, Path.Combine(D, "a.docx")).GetChildNodes(NodeType.Shape, True).Count)
         Dim Src = MakeXml(Path.Combine(NewDir(), "b.docx"), P("y") & Box("框"))
         Assert.Equal(1, Run(F, Src).GetChildNodes(NodeType.Shape, True).Count)
