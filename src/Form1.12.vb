@@ -91,12 +91,88 @@ Partial Public Class Form1
 
     End Function
 
+    ''' <summary>
+    ''' Random Chinese characters (the CJK block U+4E00-U+9FA5), 1 to NCopyRight ("版权文字的最大字数")
+    ''' characters long. The callers call Randomize first.
+    ''' </summary>
     Private Function GetRndText() As String
-
+        Dim L As Long, I As Long
+        L = Int(Rnd() * NCopyRight.Value) + 1
+        GetRndText = ""
+        For I = 1 To L
+            GetRndText = GetRndText & ChrW(&H4E00 + Int(Rnd() * (&H9FA5 - &H4E00 + 1)))
+        Next
     End Function
 
+    ''' <summary>
+    ''' Inserts the copyright text (ChCopyRightText) and then the copyright picture (ChCopyRightImg).
+    ''' The text is a non-blank line of RndCopyTexts picked at random, or with ChRndCopyRightText
+    ''' random characters (GetRndText), or with ChCopyMessChars too random characters of TTMess; it is
+    ''' cut to NCopyRight characters and written in LCopyColor at NCopyFontsize points. The picture is
+    ''' a file of ListBox3 picked at random. Each goes in a paragraph of its own, at the position
+    ''' CmbCopyRightTextPos / CmbCopyImgPos picks, and every insertion picks its text or file anew.
+    ''' </summary>
     Private Function AddCopyRights(ByVal sFile As String, ByVal OutFile As String, Optional ByRef doc As Aspose.Words.Document = Nothing, Optional ByRef builder As DocumentBuilder = Nothing)
-
+        Dim Paras() As Node, Texts As New List(Of String), Targets As New List(Of Long)
+        Dim Kind As Long, Pos As Long, N As Long, I As Long, K As Long, S As String
+        Randomize()
+        Paras = doc.GetChildNodes(NodeType.Paragraph, True).ToArray
+        For I = 0 To UBound(RndCopyTexts)
+            If RndCopyTexts(I).Trim <> "" Then Texts.Add(RndCopyTexts(I).Trim)
+        Next
+        ' Kind 0 is the text, kind 1 the picture.
+        For Kind = 0 To 1
+            If Kind = 0 Then
+                If Not ChCopyRightText.Checked Then Continue For
+                Pos = CmbCopyRightTextPos.SelectedIndex
+                builder.Font.Color = LCopyColor.BackColor : builder.Font.Size = NCopyFontsize.Value
+            Else
+                builder.Font.ClearFormatting()
+                If Not ChCopyRightImg.Checked Or ListBox3.Items.Count = 0 Then Continue For
+                Pos = CmbCopyImgPos.SelectedIndex
+            End If
+            ' Positions 仅文档首, 仅文档尾, 文档首尾, 文档中随机位置. A target is -1 for the start, -2 for
+            ' the end, else the paragraph after which the insertion goes: at random positions one
+            ' random paragraph in every NCopyInsertMid, so 12 paragraphs with 5 give three insertions.
+            Targets.Clear()
+            If Pos = 0 Or Pos = 2 Then Targets.Add(-1)
+            If Pos = 1 Or Pos = 2 Then Targets.Add(-2)
+            If Pos = 3 Then
+                N = NCopyInsertMid.Value
+                For K = 0 To Paras.Length - 1 Step N
+                    Targets.Add(K + Int(Rnd() * Math.Min(N, Paras.Length - K)))
+                Next
+            End If
+            For Each T As Long In Targets
+                If Kind = 0 Then
+                    If ChRndCopyRightText.Checked And ChCopyMessChars.Checked Then
+                        S = ""
+                        For I = 1 To Int(Rnd() * NCopyRight.Value) + 1
+                            S = S & Mid(TTMess.Text, Int(Rnd() * Len(TTMess.Text)) + 1, 1)
+                        Next
+                    ElseIf ChRndCopyRightText.Checked Then
+                        S = GetRndText()
+                    ElseIf Texts.Count > 0 Then
+                        S = Texts(Int(Rnd() * Texts.Count))
+                    Else
+                        S = ""
+                    End If
+                    S = Strings.Left(S, NCopyRight.Value)
+                    If S = "" Then Continue For
+                Else
+                    S = ListBox3.Items(Int(Rnd() * ListBox3.Items.Count))
+                End If
+                If T = -1 Then
+                    builder.MoveToDocumentStart()
+                Else
+                    If T = -2 Then builder.MoveToDocumentEnd() Else builder.MoveTo(Paras(T))
+                    builder.Writeln()
+                End If
+                If Kind = 0 Then builder.Write(S) Else builder.InsertImage(S)
+                If T = -1 Then builder.Writeln()
+            Next
+        Next
+        builder.Font.ClearFormatting()
     End Function
 
     Private Function DelPages(ByVal sFile As String, ByVal OutFile As String, Optional ByRef doc As Aspose.Words.Document = Nothing, Optional ByRef builder As DocumentBuilder = Nothing, Optional ByVal BakDelPage As Boolean = False) As String
@@ -138,12 +214,42 @@ Partial Public Class Form1
     Private Function GetNodesByPage(ByVal Page As Integer, ByRef Document As Aspose.Words.Document) As ArrayList
 
     End Function
+    ''' <summary>
+    ''' Removes every run whose font is hidden or white, which is what AddRndHideText and
+    ''' AddRndCharsToParasEnds add.
+    ''' </summary>
     Private Function DelHideWhiteText(ByVal sFile As String, Optional ByVal OutFile As String = "", Optional ByRef doc As Aspose.Words.Document = Nothing, Optional ByRef builder As DocumentBuilder = Nothing)
-
+        For Each R As Run In doc.GetChildNodes(NodeType.Run, True).ToArray
+            If R.Font.Hidden Or R.Font.Color.ToArgb = Color.White.ToArgb Then R.Remove()
+        Next
     End Function
 
+    ''' <summary>
+    ''' Writes NumUD1 ("添加数") pieces of hidden text, each a non-blank line of Hides picked at
+    ''' random, at random places: in a random paragraph, before one of its runs or at its end.
+    ''' </summary>
     Private Function AddRndHideText(ByVal sFile As String, Optional ByVal OutFile As String = "", Optional ByRef doc As Aspose.Words.Document = Nothing, Optional ByRef builder As DocumentBuilder = Nothing)
-
+        Dim Paras() As Node, Texts As New List(Of String), Runs As NodeCollection
+        Dim Para As Paragraph, I As Long, R As Long
+        ' Hides is filled when the item's panel is shown or the list is edited or loaded; until then
+        ' it is taken from TRndAdds the same way.
+        If Hides Is Nothing Then Hides = TRndAdds.Text.Split(vbCr) : HideN = UBound(Hides)
+        ' Splitting on CR leaves each line's LF in front of the next; Trim drops it.
+        For I = 0 To UBound(Hides)
+            If Hides(I).Trim <> "" Then Texts.Add(Hides(I).Trim)
+        Next
+        Paras = doc.GetChildNodes(NodeType.Paragraph, True).ToArray
+        If Texts.Count = 0 Or Paras.Length = 0 Then Exit Function
+        Randomize()
+        builder.Font.Hidden = True
+        For I = 1 To NumUD1.Value
+            Para = Paras(Int(Rnd() * Paras.Length))
+            Runs = Para.Runs
+            R = Int(Rnd() * (Runs.Count + 1))
+            If R < Runs.Count Then builder.MoveTo(Runs(R)) Else builder.MoveTo(Para)
+            builder.Write(Texts(Int(Rnd() * Texts.Count)))
+        Next
+        builder.Font.Hidden = False
     End Function
 
     Private Function FanToJ(ByVal sFile As String, Optional ByVal OutFile As String = "", Optional ByRef doc As Aspose.Words.Document = Nothing, Optional ByRef builder As DocumentBuilder = Nothing)
@@ -252,8 +358,18 @@ Partial Public Class Form1
     Private Function InsertDocToHeadEnd(ByVal sFile As String, Optional ByVal OutFile As String = "", Optional ByRef doc As Aspose.Words.Document = Nothing, Optional ByRef builder As DocumentBuilder = Nothing)
 
     End Function
+    ''' <summary>
+    ''' Writes random characters (GetRndText) in white at the end of every paragraph, nested ones
+    ''' included, so they do not show on a white page.
+    ''' </summary>
     Private Function AddRndCharsToParasEnds(ByVal sFile As String, Optional ByVal OutFile As String = "", Optional ByRef doc As Aspose.Words.Document = Nothing, Optional ByRef builder As DocumentBuilder = Nothing)
-
+        Randomize()
+        builder.Font.Color = Color.White
+        For Each Para As Paragraph In doc.GetChildNodes(NodeType.Paragraph, True).ToArray
+            builder.MoveTo(Para)
+            builder.Write(GetRndText())
+        Next
+        builder.Font.ClearFormatting()
     End Function
 
     Private Function WaterAddClear(ByVal sFile As String, Optional ByVal OutFile As String = "", Optional ByRef doc As Aspose.Words.Document = Nothing, Optional ByRef builder As DocumentBuilder = Nothing)

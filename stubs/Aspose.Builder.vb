@@ -386,11 +386,11 @@ Namespace Aspose.Words
             CurBefore = Nothing
         End Sub
 
-        ''' <summary>Puts the cursor at the start of the paragraph, or at its end with CharacterIndex -1.</summary>
+        ''' <summary>Puts the cursor at the end of a paragraph, or before an inline node.</summary>
         Public Sub MoveTo(ByVal Node As Node)
             If TypeOf Node.El Is W.Paragraph Then
                 CurPara = Node.El
-                CurBefore = CurPara.Elements.FirstOrDefault(Function(E) Not TypeOf E Is W.ParagraphProperties)
+                CurBefore = Nothing
             Else
                 CurPara = Node.El.Ancestors(Of W.Paragraph)().First
                 CurBefore = Node.El

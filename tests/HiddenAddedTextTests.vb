@@ -1,0 +1,103 @@
+Imports Aspose.Words
+
+''' <summary>Items 4, 5, 10 and 25: white and hidden text added and removed, copyright text and pictures inserted.</summary>
+Public Class HiddenAddedTextTests
+    Private Shared Function ParasOf(ByVal FileName As String) As List(Of Paragraph)
+        Return New Document(FileName).GetChildNodes(NodeType.Paragraph, True).Cast(Of Paragraph).ToList
+    End Function
+
+    <Fact>
+    Public Sub Items4And5AddWhiteAndHiddenTextThatItem10Removes()
+        Dim F = LoadedForm()
+        Dim D = NewDir()
+        Dim Src = MakeDocx(Path.Combine(D, "a.docx"), "第一段", "second", "third")
+        F.NCopyRight.Value = 3
+        TickOnly(F, 4)
+        CallPrivate(F, "DCWordHandle", Src, Path.Combine(D, "w.docx"))
+        Dim Paras = ParasOf(Path.Combine(D, "w.docx"))
+        Assert.Equal(3, Paras.Count)
+        For Each P In Paras
+            Dim Last As Run = P.Runs(P.Runs.Count - 1)
+            Assert.Equal(System.Drawing.Color.White.ToArgb, Last.Font.Color.ToArgb)
+            Assert.Matches("^[\u4E00-\u9FA5]{1,3}$", Last.Text)
+        Next
+
+        ' After a plain start Hides is unset and the list comes from TRndAdds (as RndList.txt
+        ' restores it); the blank line and the LF left by the split are dropped.
+        SetField(F, "Hides", Nothing)
+        F.TRndAdds.Text = "隐藏一" & vbCrLf & vbCrLf & "hidden two" & vbCrLf
+        F.NumUD1.Value = 4
+        TickOnly(F, 5)
+        CallPrivate(F, "DCWordHandle", Path.Combine(D, "w.docx"), Path.Combine(D, "wh.docx"))
+        Dim Hidden = New Document(Path.Combine(D, "wh.docx")).GetChildNodes(NodeType.Run, True).Cast(Of Run).Where(Function(R) R.Font.Hidden).Select(Function(R) R.Text).ToList
+        Assert.Equal(4, Hidden.Count)
+        Assert.All(Hidden, Sub(T) Assert.Contains(T, {"隐藏一", "hidden two"}))
+        Assert.Equal(3, ParasOf(Path.Combine(D, "wh.docx")).Count)
+
+        TickOnly(F, 10)
+        CallPrivate(F, "DCWordHandle", Path.Combine(D, "wh.docx"), Path.Combine(D, "out.docx"))
+        Assert.Equal("第一段" & vbCr & "second" & vbCr & "third" & vbCr, TextOf(Path.Combine(D, "out.docx")))
+    End Sub
+
+    <Fact>
+    Public Sub Item25WritesListTextAtStartAndEndCutColouredAndSized()
+        Dim F = LoadedForm()
+        Dim D = NewDir()
+        Dim Src = MakeDocx(Path.Combine(D, "a.docx"), "one", "two")
+        F.ChCopyRightImg.Checked = False
+        F.ChCopyRightText.Checked = True
+        F.ChRndCopyRightText.Checked = False
+        F.TCopyTextList.Text = "版权所有ABC" & vbCrLf & vbCrLf & "  "
+        CallPrivate(F, "TCopyTextList_Validating", F.TCopyTextList, New System.ComponentModel.CancelEventArgs)
+        F.NCopyRight.Value = 4
+        F.LCopyColor.BackColor = System.Drawing.Color.Blue
+        F.NCopyFontsize.Value = 7
+        F.CmbCopyRightTextPos.SelectedIndex = 2
+        TickOnly(F, 25)
+        CallPrivate(F, "DCWordHandle", Src, Path.Combine(D, "c.docx"))
+        Dim Paras = ParasOf(Path.Combine(D, "c.docx"))
+        Assert.Equal("版权所有" & vbCr & "one" & vbCr & "two" & vbCr & "版权所有" & vbCr, TextOf(Path.Combine(D, "c.docx")))
+        For Each I In {0, 3}
+            Dim R As Run = Paras(I).Runs(0)
+            Assert.Equal(System.Drawing.Color.Blue.ToArgb, R.Font.Color.ToArgb)
+            Assert.Equal(7.0, R.Font.Size)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub Item25PutsRandomSymbolsEveryNParagraphsAndAPictureAtTheEnd()
+        Dim F = LoadedForm()
+        Dim D = NewDir()
+        Dim Names = Enumerable.Range(1, 12).Select(Function(I) "p" & I).ToArray
+        Dim Src = MakeDocx(Path.Combine(D, "a.docx"), Names)
+        Dim Img = Path.Combine(D, "logo.png")
+        Using B As New System.Drawing.Bitmap(40, 20)
+            B.Save(Img, System.Drawing.Imaging.ImageFormat.Png)
+        End Using
+        F.ListBox3.Items.Clear()
+        F.ListBox3.Items.Add(Img)
+        F.ChCopyRightImg.Checked = True
+        F.CmbCopyImgPos.SelectedIndex = 1
+        F.ChCopyRightText.Checked = True
+        F.ChRndCopyRightText.Checked = True
+        F.ChCopyMessChars.Checked = True
+        F.NCopyRight.Value = 5
+        F.CmbCopyRightTextPos.SelectedIndex = 3
+        F.NCopyInsertMid.Value = 5
+        TickOnly(F, 25)
+        CallPrivate(F, "DCWordHandle", Src, Path.Combine(D, "c.docx"))
+        F.ChCopyRightImg.Checked = False
+        Dim Paras = ParasOf(Path.Combine(D, "c.docx"))
+        Dim Texts = Paras.Select(Function(P) P.Range.Text.TrimEnd(ControlChars.Cr)).ToList
+        ' 12 paragraphs, one insertion in each run of 5 (three), each after the paragraph it picked.
+        Assert.Equal(Names, Texts.Where(Function(T) Names.Contains(T)).ToArray)
+        Dim Added = Enumerable.Range(0, Texts.Count - 1).Where(Function(I) Not Names.Contains(Texts(I))).ToList
+        Assert.Equal(3, Added.Count)
+        Assert.All(Added, Sub(I) Assert.True(Texts(I).Length >= 1 And Texts(I).Length <= 5 And Texts(I).All(Function(C) F.TTMess.Text.Contains(C)), Texts(I)))
+        Assert.InRange(Added(0), 1, 5)
+        Assert.InRange(Added(1), Texts.IndexOf("p6") + 1, Texts.IndexOf("p11") - 1)
+        Assert.True(Added(2) > Texts.IndexOf("p11"))
+        Assert.Equal(1, Paras.Last.GetChildNodes(NodeType.Shape, True).Count)
+        Assert.Equal("", Texts.Last)
+    End Sub
+End Class
