@@ -100,4 +100,26 @@ Public Class HiddenAddedTextTests
         Assert.Equal(1, Paras.Last.GetChildNodes(NodeType.Shape, True).Count)
         Assert.Equal("", Texts.Last)
     End Sub
+
+    <Fact>
+    Public Sub DoButtonChecksItem15sDocumentsForItem15NotForItem5()
+        Dim F = LoadedForm()
+        Dim D = NewDir()
+        F.ListBox1.Items.Clear()
+        F.ListBox1.Items.Add(MakeDocx(Path.Combine(D, "a.docx"), "x"))
+        F.ChReadAndDo.Checked = False : F.ChStep.Checked = False : F.LUpdate.Enabled = False
+        F.ChInsertRear.Checked = True : F.LDocRear.Text = Path.Combine(D, "missing.docx")
+        ' Items 3 and 19 together make the button stop with a message after the item-15 check.
+        Dim Shown As New List(Of String)
+        For Each Item In {5, 15}
+            TickOnly(F, Item, 3, 19)
+            Shown.Clear()
+            Dim T = AnswerMsgBoxes(DialogResult.Yes, Shown)
+            CallPrivate(F, "BCmdDo_Click", F.BCmdDo, EventArgs.Empty)
+            T.Dispose()
+            Assert.Equal(Item = 15, Shown.Contains("插入到文档尾的新文档未指定！"))
+            Assert.Equal(Item = 5, Shown.Contains("更名操作只能选取一种！"))
+        Next
+        F.ListBox1.Items.Clear()
+    End Sub
 End Class
