@@ -294,12 +294,12 @@ Partial Public Class Form1
         On Error Resume Next
         SameParams = StrPath2.ReadToEnd.ToString
         On Error Resume Next
-        SubParams = SameParams.Split("v")
+        SubParams = Split(SameParams, "vbCrLf")
         On Error Resume Next
         TCopyTextList.Text = SubParams(0)
         On Error Resume Next
         Dim ACopys() As String
-        ACopys = SubParams(1).Split(vbCrLf)
+        ACopys = Split(SubParams(1), vbCrLf)
         Dim End_Ubound As Long
         Dim Zi1 As Long
         ' Split always returns at least one element, so UBound is at least 0 and the loop runs at
@@ -309,7 +309,7 @@ Partial Public Class Form1
             On Error Resume Next
             ' Items are appended without clearing ListBox3 first, so loading twice duplicates its
             ' entries.
-            ListBox3.Items.Add(ACopys(Zi1))
+            If ACopys(Zi1) <> "" Then ListBox3.Items.Add(ACopys(Zi1))
         Next
         On Error Resume Next
         StrPath2.Close() : On Error Resume Next : StrPath2.Dispose()

@@ -253,7 +253,7 @@ Partial Public Class Form1
         ' Each ListBox3 entry goes on its own line. With an empty list the loop runs zero times,
         ' so the two markers end up back to back.
         For i = 0 To ListBox3.Items.Count - 1
-            wr.WriteLine(ListBox3.Items(i))
+            wr.Write(ListBox3.Items(i) & vbCrLf)
         Next
         ' A second marker closes the list section.
         wr.Write("vbCrLf")

@@ -133,7 +133,7 @@ Partial Public Class Form1
          On Error Resume Next
          Dim RndTxt = SrCopy.ReadToEnd
          On Error Resume Next
-         Dim StrCs = RndTxt.Split("v")
+         Dim StrCs = Split(RndTxt, "vbCrLf")
          On Error Resume Next
          SrCopy.Close()
          On Error Resume Next
@@ -141,10 +141,10 @@ Partial Public Class Form1
          On Error Resume Next
          Me.TCopyTextList.Text = StrCs(0)
 
-         Dim Strss() = StrCs(1).Split(vbCrLf)
+         Dim Strss() = Split(StrCs(1), vbCrLf)
          IUb = UBound(Strss, 1)
          For k = 0 To IUb
-            If Dir(Strss(k)) <> "" Then ListBox3.Items.Add(Strss(k))
+            If Strss(k) <> "" AndAlso Dir(Strss(k)) <> "" Then ListBox3.Items.Add(Strss(k))
          Next
       End If
 

@@ -122,4 +122,27 @@ Public Class HiddenAddedTextTests
         Next
         F.ListBox1.Items.Clear()
     End Sub
+
+    <Fact>
+    Public Sub Item25PictureListSurvivesARestartThroughRndCopyList()
+        Dim F = LoadedForm()
+        Dim Img = Path.Combine(NewDir(), "v1.png")
+        File.WriteAllText(Img, "")
+        Dim Lst = Path.Combine(通用声明.StrDir, "RndCopyList.txt")
+        Dim Bak = If(File.Exists(Lst), File.ReadAllBytes(Lst), Nothing)
+        F.TCopyTextList.Text = "版权所有" & vbCrLf & "Copyright"
+        F.ListBox3.Items.Clear() : F.ListBox3.Items.Add(Img)
+        ' StrDir is shared with other test runs, so the file is written just before the new form
+        ' reads it, early in its load. Under test the load is a resume, which later reads the file
+        ' again and appends to the list: only the first entry is the start's.
+        Dim G As New Form1()
+        CallPrivate(F, "Params26", "")
+        F.ListBox3.Items.Clear()
+        Dim T = AnswerMsgBoxes(DialogResult.OK)
+        CallPrivate(G, "Form1_Load", G, EventArgs.Empty)
+        T.Dispose()
+        If Bak IsNot Nothing Then File.WriteAllBytes(Lst, Bak) Else File.Delete(Lst)
+        Assert.Equal(Img, G.ListBox3.Items(0))
+        G.Dispose()
+    End Sub
 End Class
