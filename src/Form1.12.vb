@@ -256,30 +256,212 @@ Partial Public Class Form1
 
     End Function
 
+    ''' <summary>
+    ''' Item 2: removes the watermarks the headers and footers hold (WordArt, and pictures named as
+    ''' watermarks), then with RSYText or RImgWater adds the new one, so adding also replaces.
+    ''' </summary>
     Private Function WaterAddClear(ByVal sFile As String, Optional ByVal OutFile As String = "", Optional ByRef doc As Aspose.Words.Document = Nothing, Optional ByRef builder As DocumentBuilder = Nothing)
-
+        Dim Sec As Section, HdrFtr As Aspose.Words.HeaderFooter, Shp As Shape
+        For Each Sec In doc.Sections
+            For Each HdrFtr In Sec.HeadersFooters
+                For Each Shp In HdrFtr.GetChildNodes(NodeType.Shape, True)
+                    If Shp.IsWordArt Or (Shp.HasImage And Shp.Name.ToLower.Contains("watermark")) Then Shp.Remove()
+                Next
+            Next
+        Next
+        If RSYText.Checked Then
+            AddWatermarkToDocument(doc, CmbSY.Text, "", True, LColorSY.BackColor.R, LColorSY.BackColor.G, LColorSY.BackColor.B, builder)
+        ElseIf RImgWater.Checked Then
+            AddWatermarkToDocument(doc, "", LSYPic.Text, True, , , , builder)
+        End If
     End Function
 
 
     Private Function DeletePageRange(ByVal sFile As String, ByVal RemovePageRange As String, Optional ByVal dFile As String = "", Optional ByRef doc As Aspose.Words.Document = Nothing, Optional ByRef builder As DocumentBuilder = Nothing)
 
     End Function
+    ''' <summary>
+    ''' Builds the watermark once: WatermarkText in CmbFontnameSY, coloured Cr/Cg/Cb and turned by
+    ''' CmbAngle, or the picture WatermarkImg at its own size, both centred on the page behind the
+    ''' text. AddToHead puts it into every header of every section, otherwise it goes into the body
+    ''' at the document start through Builder.
+    ''' </summary>
     Private Function AddWatermarkToDocument(ByRef doc As Aspose.Words.Document, ByVal WatermarkText As String, Optional ByVal WatermarkImg As String = "", Optional ByVal AddToHead As Boolean = False, Optional ByVal Cr As Integer = 246, Optional ByVal Cg As Integer = 246, Optional ByVal Cb As Integer = 246, Optional ByRef Builder As DocumentBuilder = Nothing) As Boolean
+        Dim WaterMark As Shape, WatermarkPara As New Paragraph(doc)
+        Dim MaxW As Double = doc.FirstSection.PageSetup.PageWidth - doc.FirstSection.PageSetup.LeftMargin - doc.FirstSection.PageSetup.RightMargin
+        If WatermarkImg <> "" Then
+            WaterMark = New Shape(doc, ShapeType.Image)
+            WaterMark.ImageData.SetImage(WatermarkImg)
+            WaterMark.Width = WaterMark.ImageData.ImageSize.WidthPoints
+            WaterMark.Height = WaterMark.ImageData.ImageSize.HeightPoints
+        Else
+            WaterMark = New Shape(doc, ShapeType.TextPlainText)
+            WaterMark.TextPath.Text = WatermarkText
+            WaterMark.TextPath.FontFamily = CmbFontnameSY.Text
+            ' The text is stretched to the box: a Chinese character takes a 100pt square, other
+            ' characters a bit over half of one.
+            WaterMark.Height = 100
+            WaterMark.Width = 100 * WatermarkText.Sum(Function(c) If(AscW(c) > 255, 1.0, 0.55))
+            WaterMark.FillColor = Color.FromArgb(Cr, Cg, Cb)
+            WaterMark.StrokeColor = Color.FromArgb(Cr, Cg, Cb)
+            WaterMark.Rotation = Val(CmbAngle.Text)
+        End If
+        ' Wider than the text area: shrunk to it, keeping the proportions.
+        If WaterMark.Width > MaxW Then
+            WaterMark.Height = WaterMark.Height * MaxW / WaterMark.Width
+            WaterMark.Width = MaxW
+        End If
+        WaterMark.Name = "WaterMark"
+        WaterMark.RelativeHorizontalPosition = RelativeHorizontalPosition.Page
+        WaterMark.RelativeVerticalPosition = RelativeVerticalPosition.Page
+        WaterMark.HorizontalAlignment = Aspose.Words.Drawing.HorizontalAlignment.Center
+        WaterMark.VerticalAlignment = Aspose.Words.Drawing.VerticalAlignment.Center
+        WaterMark.WrapType = WrapType.None
+        WaterMark.BehindText = True
 
+        If Not AddToHead Then
+            Builder.MoveToDocumentStart()
+            Builder.InsertNode(WaterMark)
+            Return True
+        End If
+        If WatermarkImg <> "" Then WatermarkPara.AppendChild(WaterMark)
+        For I As Integer = 0 To doc.Sections.Count - 1
+            For Each HFType As HeaderFooterType In {HeaderFooterType.HeaderPrimary, HeaderFooterType.HeaderFirst, HeaderFooterType.HeaderEven}
+                ' A later section without a header of its own shows the one before it, which
+                ' already carries the watermark; giving it a new header would hide that one's text.
+                If I = 0 Or Not doc.Sections(I).HeadersFooters(HFType) Is Nothing Then
+                    If WatermarkImg <> "" Then
+                        InsertImgWatermarkIntoHeader(WatermarkPara, doc.Sections(I), HFType)
+                    Else
+                        InsertWatermarkIntoHeader(WaterMark, doc.Sections(I), HFType)
+                    End If
+                End If
+            Next
+        Next
+        Return True
     End Function
 
+    ''' <summary>
+    ''' Appends a copy of the paragraph holding the picture watermark to the section's header of
+    ''' that type, adding the header where the section has none.
+    ''' </summary>
     Private Function InsertImgWatermarkIntoHeader(ByVal Watermark As Aspose.Words.Paragraph, ByVal Sect As Section, ByVal HeaderType As HeaderFooterType)
-
+        Dim Header As Aspose.Words.HeaderFooter = Sect.HeadersFooters(HeaderType)
+        If Header Is Nothing Then Header = Sect.HeadersFooters.Add(HeaderType)
+        Header.AppendChild(Watermark.Clone(True))
     End Function
+    ''' <summary>
+    ''' Appends a copy of the text watermark, in a paragraph of its own, to the section's header of
+    ''' that type, adding the header where the section has none.
+    ''' </summary>
     Private Function InsertWatermarkIntoHeader(ByVal Watermark As Aspose.Words.Drawing.Shape, ByVal Sect As Section, ByVal HeaderType As HeaderFooterType)
-
+        Dim WatermarkPara As New Paragraph(Sect.Document)
+        WatermarkPara.AppendChild(Watermark.Clone(True))
+        Dim Header As Aspose.Words.HeaderFooter = Sect.HeadersFooters(HeaderType)
+        If Header Is Nothing Then Header = Sect.HeadersFooters.Add(HeaderType)
+        Header.AppendChild(WatermarkPara)
     End Function
 
+    ''' <summary>
+    ''' Item 1, in every section. RHFDel removes the headers and footers (ChHeadOnly: only the
+    ''' headers, ChFooterOnly: only the footers). RHFAddMod replaces them with THeader and TFooter in
+    ''' the chosen alignment and font, the footer followed by a centred PAGE field with ChAddPageNum.
+    ''' ChNoFirst and ChNoSame switch on a different first page and different odd and even pages,
+    ''' whose headers and footers are left blank, as Word leaves them when those are ticked.
+    ''' </summary>
     Private Function HeaderFooter(ByVal sFile As String, Optional ByVal OutFile As String = "", Optional ByRef document As Aspose.Words.Document = Nothing, Optional ByRef builder As DocumentBuilder = Nothing)
-
+        Dim DoHead As Boolean = ChHeadOnly.Checked Or Not ChFooterOnly.Checked
+        Dim DoFoot As Boolean = ChFooterOnly.Checked Or Not ChHeadOnly.Checked
+        Dim Sec As Section
+        For I As Integer = 0 To document.Sections.Count - 1
+            Sec = document.Sections(I)
+            If DoHead Then
+                Sec.HeadersFooters.Remove(HeaderFooterType.HeaderPrimary) : Sec.HeadersFooters.Remove(HeaderFooterType.HeaderFirst) : Sec.HeadersFooters.Remove(HeaderFooterType.HeaderEven)
+            End If
+            If DoFoot Then
+                Sec.HeadersFooters.Remove(HeaderFooterType.FooterPrimary) : Sec.HeadersFooters.Remove(HeaderFooterType.FooterFirst) : Sec.HeadersFooters.Remove(HeaderFooterType.FooterEven)
+            End If
+            If RHFAddMod.Checked Then
+                Sec.PageSetup.DifferentFirstPageHeaderFooter = ChNoFirst.Checked
+                Sec.PageSetup.OddAndEvenPagesHeaderFooter = ChNoSame.Checked
+                For Each HFType As HeaderFooterType In {HeaderFooterType.HeaderPrimary, HeaderFooterType.FooterPrimary}
+                    Dim IsHead As Boolean = HFType = HeaderFooterType.HeaderPrimary
+                    If (IsHead And DoHead) Or (Not IsHead And DoFoot) Then
+                        builder.MoveToSection(I)
+                        builder.MoveToHeaderFooter(HFType)
+                        ' CmbPosH/CmbPosF: 0 left, 1 centre, 2 right.
+                        builder.ParagraphFormat.Alignment = Choose(If(IsHead, CmbPosH, CmbPosF).SelectedIndex + 1, ParagraphAlignment.Left, ParagraphAlignment.Center, ParagraphAlignment.Right)
+                        builder.Font.Name = CmbFontname.Text : builder.Font.Size = NFontsize.Value : builder.Font.Color = LColor.BackColor
+                        builder.Font.Bold = CmbFontShape.SelectedIndex = 1 Or CmbFontShape.SelectedIndex = 3
+                        builder.Font.Italic = CmbFontShape.SelectedIndex = 2 Or CmbFontShape.SelectedIndex = 3
+                        builder.Font.Underline = If(ChU.Checked, Underline.Single, Underline.None)
+                        builder.Font.StrikeThrough = ChDel.Checked
+                        builder.Write(If(IsHead, THeader.Text, TFooter.Text))
+                        If Not IsHead And ChAddPageNum.Checked Then
+                            builder.Writeln()
+                            builder.ParagraphFormat.Alignment = ParagraphAlignment.Center
+                            builder.InsertField("PAGE", "")
+                        End If
+                    End If
+                Next
+            End If
+        Next
+        ' Later writes through the same builder start at the document start with no formatting
+        ' left over from the header and footer.
+        builder.Font.ClearFormatting()
+        builder.MoveToDocumentStart()
     End Function
-    Private Function FileMoveCopyDel(ByVal sFile As String, ByRef HasDelete As Boolean, Optional ByVal OutPath As String = "", Optional ByRef Doc As Aspose.Words.Document = Nothing, Optional ByRef Builder As DocumentBuilder = Nothing, Optional ByRef FailNum As Long = 0) As Boolean
 
+    ''' <summary>
+    ''' Item 0. A file hits when it meets every ticked condition of the panel (the labels each name
+    ''' one property of the file); a hit is moved or copied into LMoveDir, or deleted (to the
+    ''' recycle bin with ChDelToBin), and HasDelete tells DCWordHandle to stop there. Names are
+    ''' tested without the extension; the content's length is counted without white space. When
+    ''' the content is read, Doc and Builder go back to the caller. Returns True when the file could
+    ''' not be read or handled, which FailNum counts; an unreadable file is not processed further.
+    ''' </summary>
+    Private Function FileMoveCopyDel(ByVal sFile As String, ByRef HasDelete As Boolean, Optional ByVal OutPath As String = "", Optional ByRef Doc As Aspose.Words.Document = Nothing, Optional ByRef Builder As DocumentBuilder = Nothing, Optional ByRef FailNum As Long = 0) As Boolean
+        Dim FName As String = Path.GetFileNameWithoutExtension(sFile)
+        Dim Content As String
+        HasDelete = False
+        If ChMoveFileInclude.Checked And Not Regex.IsMatch(FName, TFilenameMove.Text) Then Return False
+        If ChMoveFileExclude.Checked And Regex.IsMatch(FName, TFilenameMove.Text) Then Return False
+        If ChMoveFilenameLess.Checked And Not FName.Length < NFNamaLess.Value Then Return False
+        ' 汉字: the CJK unified ideographs.
+        If ChFilenameChLess.Checked And Not Regex.Matches(FName, "[\u4e00-\u9fa5]").Count < NFilenameChLess.Value Then Return False
+        If ChMoveFileContenInclude.Checked Or ChMoveFileContenIExclude.Checked Or ChMoveFileWordCountLess.Checked Then
+            On Error Resume Next
+            Doc = New Aspose.Words.Document(sFile)
+            If Err.Number <> 0 Then
+                Doc = Nothing
+                FailNum += 1
+                HasDelete = True
+                Return True
+            End If
+            On Error GoTo 0
+            Builder = New DocumentBuilder(Doc)
+            Content = Doc.Range.Text
+            If ChMoveFileContenInclude.Checked And Not Regex.IsMatch(Content, TFileContentMove.Text) Then Return False
+            If ChMoveFileContenIExclude.Checked And Regex.IsMatch(Content, TFileContentMove.Text) Then Return False
+            If ChMoveFileWordCountLess.Checked And Not Regex.Replace(Content, "\s", "").Length < NFContenLess.Value Then Return False
+        End If
+
+        HasDelete = True
+        On Error Resume Next
+        If RFileMove.Checked Then
+            My.Computer.FileSystem.MoveFile(sFile, Path.Combine(LMoveDir.Text, Path.GetFileName(sFile)), True)
+        ElseIf RFileCopy.Checked Then
+            My.Computer.FileSystem.CopyFile(sFile, Path.Combine(LMoveDir.Text, Path.GetFileName(sFile)), True)
+        ElseIf ChDelToBin.Checked Then
+            My.Computer.FileSystem.DeleteFile(sFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin, FileIO.UICancelOption.DoNothing)
+        Else
+            Kill(sFile)
+        End If
+        If Err.Number <> 0 Then
+            FailNum += 1
+            Return True
+        End If
+        Return False
     End Function
 
     ''' <summary>

@@ -1,0 +1,432 @@
+' Stand-in for Aspose.Words (a paid library, not to be used): what the header/footer and watermark
+' jobs call. The builder moves into a section's header or footer, sets the paragraph alignment and
+' inserts a PAGE field; a watermark is a floating VML shape (v:shape with a v:textpath for text, with
+' a v:imagedata for a picture) inside w:pict, as Word writes its own watermarks. A picture's file is
+' kept in the imagedata's src until the shape lands in a part; the image part is made there.
+Imports DocumentFormat.OpenXml
+Imports DocumentFormat.OpenXml.Packaging
+Imports W = DocumentFormat.OpenXml.Wordprocessing
+
+Namespace Aspose.Words
+    Public Enum ParagraphAlignment
+        Left = 0
+        Center = 1
+        Right = 2
+        Justify = 3
+    End Enum
+
+    ''' <summary>The paragraph format of the builder's current paragraph.</summary>
+    Public Class ParagraphFormat
+        Private ReadOnly Para As Func(Of W.Paragraph)
+
+        Friend Sub New(ByVal Para As Func(Of W.Paragraph))
+            Me.Para = Para
+        End Sub
+
+        Public Property Alignment As ParagraphAlignment
+            Get
+                Dim P = Para().ParagraphProperties
+                If P Is Nothing OrElse P.Justification Is Nothing OrElse P.Justification.Val Is Nothing Then Return ParagraphAlignment.Left
+                Dim V = P.Justification.Val.Value
+                If V = W.JustificationValues.Center Then Return ParagraphAlignment.Center
+                If V = W.JustificationValues.Right OrElse V = W.JustificationValues.End Then Return ParagraphAlignment.Right
+                If V = W.JustificationValues.Both Then Return ParagraphAlignment.Justify
+                Return ParagraphAlignment.Left
+            End Get
+            Set(ByVal value As ParagraphAlignment)
+                Dim P = Para()
+                If P.ParagraphProperties Is Nothing Then P.PrependChild(New W.ParagraphProperties)
+                Dim V = {W.JustificationValues.Left, W.JustificationValues.Center, W.JustificationValues.Right, W.JustificationValues.Both}(CInt(value))
+                P.ParagraphProperties.Justification = New W.Justification With {.Val = V}
+            End Set
+        End Property
+    End Class
+
+    Partial Public Class DocumentBuilder
+        Private HfSection As Section
+
+        Public ReadOnly Property ParagraphFormat As ParagraphFormat
+            Get
+                Return New ParagraphFormat(Function() CurPara)
+            End Get
+        End Property
+
+        ''' <summary>Puts the cursor at the start of the section's body.</summary>
+        Public Sub MoveToSection(ByVal SectionIndex As Integer)
+            Dim S = Document.Sections(SectionIndex)
+            HfSection = S
+            For Each B In S.BlockElements
+                Dim P = If(TypeOf B Is W.Paragraph, CType(B, W.Paragraph), B.Descendants(Of W.Paragraph)().FirstOrDefault)
+                If P IsNot Nothing Then MoveTo(New Paragraph(P, Document)) : Return
+            Next
+        End Sub
+
+        ''' <summary>Puts the cursor at the start of that header or footer of the current section; one is added where the section has none.</summary>
+        Public Sub MoveToHeaderFooter(ByVal HeaderFooterType As HeaderFooterType)
+            If CurPara.Ancestors(Of W.Body)().Any() OrElse HfSection Is Nothing Then HfSection = CurrentSection
+            Dim Hf = HfSection.HeadersFooters(HeaderFooterType)
+            If Hf Is Nothing Then Hf = HfSection.HeadersFooters.Add(HeaderFooterType)
+            Dim P = Hf.El.GetFirstChild(Of W.Paragraph)()
+            If P Is Nothing Then P = Hf.El.AppendChild(New W.Paragraph)
+            MoveTo(New Paragraph(P, Document))
+        End Sub
+
+        ''' <summary>Inserts a field (begin, code, separator, result, end) at the cursor; the result is FieldValue.</summary>
+        Public Sub InsertField(ByVal FieldCode As String, ByVal FieldValue As String)
+            InsertAtCursor(New W.Run(New W.FieldChar With {.FieldCharType = W.FieldCharValues.Begin}))
+            InsertAtCursor(New W.Run(New W.FieldCode(" " & FieldCode & " ") With {.Space = SpaceProcessingModeValues.Preserve}))
+            InsertAtCursor(New W.Run(New W.FieldChar With {.FieldCharType = W.FieldCharValues.Separate}))
+            Write(FieldValue)
+            InsertAtCursor(New W.Run(New W.FieldChar With {.FieldCharType = W.FieldCharValues.End}))
+        End Sub
+
+        ''' <summary>Inserts a shape (with its w:pict wrapper) or a run at the cursor.</summary>
+        Public Function InsertNode(ByVal Node As Node) As Node
+            Dim E = Drawing.Shape.Outer(Node.El)
+            InsertAtCursor(E)
+            Drawing.Shape.PlaceImages(E, Document)
+            Return Node
+        End Function
+    End Class
+
+    Partial Public Class Paragraph
+        ''' <summary>Appends a child; a new shape comes with its run and w:pict.</summary>
+        Public Shadows Function AppendChild(ByVal NewChild As Node) As Node
+            Dim E = Drawing.Shape.Outer(NewChild.El)
+            El.AppendChild(E)
+            Drawing.Shape.PlaceImages(E, Document)
+            Return NewChild
+        End Function
+
+        Public Function Clone(ByVal IsCloneChildren As Boolean) As Node
+            Return New Paragraph(El.CloneNode(IsCloneChildren), Document)
+        End Function
+    End Class
+
+    Partial Public Class HeaderFooter
+        ''' <summary>Appends a child; pictures in it get their image part in this header's or footer's part.</summary>
+        Public Shadows Function AppendChild(ByVal NewChild As Node) As Node
+            Dim E = Drawing.Shape.Outer(NewChild.El)
+            El.AppendChild(E)
+            Drawing.Shape.PlaceImages(E, Document)
+            Return NewChild
+        End Function
+    End Class
+End Namespace
+
+Namespace Aspose.Words.Drawing
+    Public Enum ShapeType
+        Image = 75
+        TextPlainText = 136
+    End Enum
+
+    Public Enum RelativeHorizontalPosition
+        Margin = 0
+        Page = 1
+        Column = 2
+    End Enum
+
+    Public Enum RelativeVerticalPosition
+        Margin = 0
+        Page = 1
+        Paragraph = 2
+    End Enum
+
+    Public Enum HorizontalAlignment
+        None = 0
+        Left = 1
+        Center = 2
+        Right = 3
+    End Enum
+
+    Public Enum VerticalAlignment
+        None = 0
+        Top = 1
+        Center = 2
+        Bottom = 3
+    End Enum
+
+    Public Enum WrapType
+        None = 0
+        Inline = 1
+    End Enum
+
+    Partial Public Class Shape
+        Friend Const VmlNs As String = "urn:schemas-microsoft-com:vml"
+        Friend Const OfficeNs As String = "urn:schemas-microsoft-com:office:office"
+        Friend Const RelNs As String = "http://schemas.openxmlformats.org/officeDocument/2006/relationships"
+
+        ''' <summary>A new floating VML shape in its own run and w:pict: plain text along a path (with Word's shape type 136), or a picture frame.</summary>
+        Public Sub New(ByVal Doc As Document, ByVal ShapeType As ShapeType)
+            Me.New(NewVml(ShapeType), Doc)
+        End Sub
+
+        Private Shared Function NewVml(ByVal ShapeType As ShapeType) As OpenXmlElement
+            Dim Ns = "xmlns:w=""http://schemas.openxmlformats.org/wordprocessingml/2006/main"" xmlns:v=""" & VmlNs & """ xmlns:o=""" & OfficeNs & """"
+            Dim Xml As String
+            If ShapeType = ShapeType.TextPlainText Then
+                Xml = "<w:r " & Ns & "><w:rPr><w:noProof/></w:rPr><w:pict>" &
+                    "<v:shapetype id=""_x0000_t136"" coordsize=""21600,21600"" o:spt=""136"" adj=""10800"" path=""m@7,l@8,m@5,21600l@6,21600e""><v:formulas>" &
+                    String.Concat({"sum #0 0 10800", "prod #0 2 1", "sum 21600 0 @1", "sum 0 0 @2", "sum 21600 0 @3", "if @0 @3 0", "if @0 21600 @1", "if @0 0 @2", "if @0 @4 21600", "mid @5 @6", "mid @8 @5", "mid @7 @8", "mid @6 @7", "sum @6 0 @5"}.Select(Function(F) "<v:f eqn=""" & F & """/>")) &
+                    "</v:formulas><v:path textpathok=""t"" o:connecttype=""custom"" o:connectlocs=""@9,0;@10,10800;@11,21600;@12,10800"" o:connectangles=""270,180,90,0""/><v:textpath on=""t"" fitshape=""t""/>" &
+                    "<v:handles><v:h position=""#0,bottomRight"" xrange=""6629,14971""/></v:handles><o:lock v:ext=""edit"" text=""t"" shapetype=""t""/></v:shapetype>" &
+                    "<v:shape type=""#_x0000_t136"" style=""position:absolute;margin-left:0;margin-top:0;width:100pt;height:100pt"" o:allowincell=""f"" stroked=""f""><v:textpath style=""font-family:&quot;&quot;;font-size:1pt"" on=""t"" fitshape=""t"" string=""""/></v:shape></w:pict></w:r>"
+            Else
+                Xml = "<w:r " & Ns & "><w:rPr><w:noProof/></w:rPr><w:pict><v:shape style=""position:absolute;margin-left:0;margin-top:0;width:100pt;height:100pt"" o:allowincell=""f"" stroked=""f""><v:imagedata/></v:shape></w:pict></w:r>"
+            End If
+            Return New W.Run(Xml).Descendants.First(Function(E) E.NamespaceUri = VmlNs AndAlso E.LocalName = "shape")
+        End Function
+
+        ''' <summary>The element to insert for a shape: its run when it is a new shape not yet placed.</summary>
+        Friend Shared Function Outer(ByVal E As OpenXmlElement) As OpenXmlElement
+            If Not IsShapeElement(E) Then Return E
+            Dim Top = E
+            While Top.Parent IsNot Nothing AndAlso (TypeOf Top.Parent Is W.Picture OrElse TypeOf Top.Parent Is W.Run)
+                Top = Top.Parent
+            End While
+            Return If(Top.Parent Is Nothing, Top, E)
+        End Function
+
+        ''' <summary>Gives each picture under E that still names its file an image part in the part holding E, and declares VML's prefixes there.</summary>
+        Friend Shared Sub PlaceImages(ByVal E As OpenXmlElement, ByVal Doc As Document)
+            Dim Root = TryCast(E.Ancestors.LastOrDefault, OpenXmlPartRootElement)
+            If Root Is Nothing OrElse Root.OpenXmlPart Is Nothing Then Return
+            Dim Prefix = {"v", "o", "r"}, Uri = {VmlNs, OfficeNs, RelNs}
+            For I = 0 To 2
+                If Root.LookupNamespace(Prefix(I)) Is Nothing Then Root.AddNamespaceDeclaration(Prefix(I), Uri(I))
+            Next
+            For Each D In E.Descendants.Where(Function(X) X.NamespaceUri = VmlNs AndAlso X.LocalName = "imagedata").ToList
+                Dim Src = D.GetAttributes.FirstOrDefault(Function(A) A.LocalName = "src" AndAlso A.NamespaceUri = "")
+                If Src.Value Is Nothing Then Continue For
+                Dim Ext = IO.Path.GetExtension(Src.Value).ToLower
+                Dim Type = If(Ext = ".png", ImagePartType.Png, If(Ext = ".gif", ImagePartType.Gif, If(Ext = ".bmp", ImagePartType.Bmp, If(Ext = ".tif" OrElse Ext = ".tiff", ImagePartType.Tiff, ImagePartType.Jpeg))))
+                Dim Host = Root.OpenXmlPart
+                Dim Part As ImagePart
+                If TypeOf Host Is HeaderPart Then
+                    Part = CType(Host, HeaderPart).AddImagePart(Type)
+                ElseIf TypeOf Host Is FooterPart Then
+                    Part = CType(Host, FooterPart).AddImagePart(Type)
+                Else
+                    Part = CType(Host, MainDocumentPart).AddImagePart(Type)
+                End If
+                Using Fs = IO.File.OpenRead(Src.Value)
+                    Part.FeedData(Fs)
+                End Using
+                D.SetAttribute(New OpenXmlAttribute("r", "id", RelNs, Host.GetIdOfPart(Part)))
+                D.RemoveAttribute("src", "")
+            Next
+        End Sub
+
+        Public Function Clone(ByVal IsCloneChildren As Boolean) As Node
+            Dim Top = Outer(El)
+            If Top Is El Then Return New Shape(El.CloneNode(True), Document)
+            Return New Shape(Top.CloneNode(True).Descendants.First(Function(E) IsShapeElement(E)), Document)
+        End Function
+
+        ''' <summary>The VML style's entries, in order.</summary>
+        Private Function StyleOf() As List(Of KeyValuePair(Of String, String))
+            Dim A = El.GetAttributes.FirstOrDefault(Function(X) X.LocalName = "style" AndAlso X.NamespaceUri = "")
+            Dim L As New List(Of KeyValuePair(Of String, String))
+            For Each Item In If(A.Value, "").Split(";"c)
+                Dim I = Item.IndexOf(":"c)
+                If I > 0 Then L.Add(New KeyValuePair(Of String, String)(Item.Substring(0, I).Trim, Item.Substring(I + 1).Trim))
+            Next
+            Return L
+        End Function
+
+        Private Function GetStyle(ByVal Key As String) As String
+            Return StyleOf.Where(Function(P) P.Key = Key).Select(Function(P) P.Value).FirstOrDefault
+        End Function
+
+        Private Sub SetStyle(ByVal Key As String, ByVal Value As String)
+            Dim L = StyleOf()
+            Dim I = L.FindIndex(Function(P) P.Key = Key)
+            If Value Is Nothing Then
+                If I >= 0 Then L.RemoveAt(I)
+            ElseIf I >= 0 Then
+                L(I) = New KeyValuePair(Of String, String)(Key, Value)
+            Else
+                L.Add(New KeyValuePair(Of String, String)(Key, Value))
+            End If
+            El.SetAttribute(New OpenXmlAttribute("style", "", String.Join(";", L.Select(Function(P) P.Key & ":" & P.Value))))
+        End Sub
+
+        Private Shared Function Pt(ByVal V As Double) As String
+            Return System.Math.Round(V, 2).ToString(Globalization.CultureInfo.InvariantCulture) & "pt"
+        End Function
+
+        Private Shared Function ToPt(ByVal S As String) As Double
+            If S Is Nothing Then Return 0
+            Dim V = Val(S)
+            If S.EndsWith("in") Then Return V * 72
+            If S.EndsWith("cm") Then Return V * 72 / 2.54
+            If S.EndsWith("mm") Then Return V * 72 / 25.4
+            If S.EndsWith("px") Then Return V * 0.75
+            Return V
+        End Function
+
+        Public Property Width As Double
+            Get
+                Return ToPt(GetStyle("width"))
+            End Get
+            Set(ByVal value As Double)
+                SetStyle("width", Pt(value))
+            End Set
+        End Property
+
+        Public Property Height As Double
+            Get
+                Return ToPt(GetStyle("height"))
+            End Get
+            Set(ByVal value As Double)
+                SetStyle("height", Pt(value))
+            End Set
+        End Property
+
+        ''' <summary>Degrees clockwise; VML keeps it as 0..359.</summary>
+        Public Property Rotation As Double
+            Get
+                Dim V = Val(GetStyle("rotation"))
+                Return If(V > 180, V - 360, V)
+            End Get
+            Set(ByVal value As Double)
+                SetStyle("rotation", CStr(((CInt(value) Mod 360) + 360) Mod 360))
+            End Set
+        End Property
+
+        ''' <summary>The shape's name: the VML id, or the DrawingML drawing's name.</summary>
+        Public Property Name As String
+            Get
+                If TypeOf El Is W.Drawing Then
+                    Dim D = El.Descendants(Of DocumentFormat.OpenXml.Drawing.Wordprocessing.DocProperties)().FirstOrDefault
+                    Return If(D Is Nothing OrElse D.Name Is Nothing, "", D.Name.Value)
+                End If
+                Dim A = El.GetAttributes.FirstOrDefault(Function(X) X.LocalName = "id" AndAlso X.NamespaceUri = "")
+                Return If(A.Value, "")
+            End Get
+            Set(ByVal value As String)
+                El.SetAttribute(New OpenXmlAttribute("id", "", value))
+            End Set
+        End Property
+
+        Private Shared Function Hex(ByVal C As System.Drawing.Color) As String
+            Return "#" & C.R.ToString("X2") & C.G.ToString("X2") & C.B.ToString("X2")
+        End Function
+
+        Public WriteOnly Property FillColor As System.Drawing.Color
+            Set(ByVal value As System.Drawing.Color)
+                El.SetAttribute(New OpenXmlAttribute("fillcolor", "", Hex(value)))
+            End Set
+        End Property
+
+        Public WriteOnly Property StrokeColor As System.Drawing.Color
+            Set(ByVal value As System.Drawing.Color)
+                El.SetAttribute(New OpenXmlAttribute("strokecolor", "", Hex(value)))
+            End Set
+        End Property
+
+        Public WriteOnly Property RelativeHorizontalPosition As RelativeHorizontalPosition
+            Set(ByVal value As RelativeHorizontalPosition)
+                SetStyle("mso-position-horizontal-relative", {"margin", "page", "text"}(CInt(value)))
+            End Set
+        End Property
+
+        Public WriteOnly Property RelativeVerticalPosition As RelativeVerticalPosition
+            Set(ByVal value As RelativeVerticalPosition)
+                SetStyle("mso-position-vertical-relative", {"margin", "page", "text"}(CInt(value)))
+            End Set
+        End Property
+
+        Public WriteOnly Property HorizontalAlignment As HorizontalAlignment
+            Set(ByVal value As HorizontalAlignment)
+                SetStyle("mso-position-horizontal", If(CInt(value) = 0, Nothing, {"", "left", "center", "right"}(CInt(value))))
+            End Set
+        End Property
+
+        Public WriteOnly Property VerticalAlignment As VerticalAlignment
+            Set(ByVal value As VerticalAlignment)
+                SetStyle("mso-position-vertical", If(CInt(value) = 0, Nothing, {"", "top", "center", "bottom"}(CInt(value))))
+            End Set
+        End Property
+
+        ''' <summary>None floats the shape (position:absolute); Inline puts it in the line.</summary>
+        Public WriteOnly Property WrapType As WrapType
+            Set(ByVal value As WrapType)
+                SetStyle("position", If(CInt(value) = 1, Nothing, "absolute"))
+            End Set
+        End Property
+
+        ''' <summary>Behind the text: a negative z-index, as Word gives its watermarks.</summary>
+        Public WriteOnly Property BehindText As Boolean
+            Set(ByVal value As Boolean)
+                SetStyle("z-index", If(value, "-251657216", "251659264"))
+            End Set
+        End Property
+
+        Public ReadOnly Property TextPath As TextPath
+            Get
+                Return New TextPath(El.Elements.First(Function(E) E.LocalName = "textpath"))
+            End Get
+        End Property
+
+        Public ReadOnly Property ImageData As ImageData
+            Get
+                Return New ImageData(El.Elements.First(Function(E) E.LocalName = "imagedata"))
+            End Get
+        End Property
+    End Class
+
+    ''' <summary>The text of a WordArt shape (v:textpath).</summary>
+    Public Class TextPath
+        Private ReadOnly El As OpenXmlElement
+
+        Friend Sub New(ByVal El As OpenXmlElement)
+            Me.El = El
+        End Sub
+
+        Public Property Text As String
+            Get
+                Dim A = El.GetAttributes.FirstOrDefault(Function(X) X.LocalName = "string")
+                Return If(A.Value, "")
+            End Get
+            Set(ByVal value As String)
+                El.SetAttribute(New OpenXmlAttribute("string", "", value))
+            End Set
+        End Property
+
+        Public WriteOnly Property FontFamily As String
+            Set(ByVal value As String)
+                El.SetAttribute(New OpenXmlAttribute("style", "", "font-family:""" & value & """;font-size:1pt"))
+            End Set
+        End Property
+    End Class
+
+    ''' <summary>The picture of a VML shape (v:imagedata).</summary>
+    Public Class ImageData
+        Private ReadOnly El As OpenXmlElement
+
+        Friend Sub New(ByVal El As OpenXmlElement)
+            Me.El = El
+        End Sub
+
+        ''' <summary>Takes the picture from the file; its image part is made when the shape is placed in a part.</summary>
+        Public Sub SetImage(ByVal FileName As String)
+            El.SetAttribute(New OpenXmlAttribute("src", "", IO.Path.GetFullPath(FileName)))
+            El.SetAttribute(New OpenXmlAttribute("o", "title", Shape.OfficeNs, IO.Path.GetFileNameWithoutExtension(FileName)))
+        End Sub
+
+        Public ReadOnly Property ImageSize As ImageSize
+            Get
+                Dim Src = El.GetAttributes.FirstOrDefault(Function(A) A.LocalName = "src" AndAlso A.NamespaceUri = "")
+                Using Img = System.Drawing.Image.FromFile(Src.Value)
+                    Return New ImageSize With {.WidthPoints = Img.Width * 72 / If(Img.HorizontalResolution > 1, Img.HorizontalResolution, 96), .HeightPoints = Img.Height * 72 / If(Img.VerticalResolution > 1, Img.VerticalResolution, 96)}
+                End Using
+            End Get
+        End Property
+    End Class
+
+    Public Class ImageSize
+        Public Property WidthPoints As Double
+        Public Property HeightPoints As Double
+    End Class
+End Namespace
