@@ -13,19 +13,22 @@ Namespace Aspose.Words
         Center = 1
         Right = 2
         Justify = 3
+        Distributed = 4
     End Enum
 
-    ''' <summary>The paragraph format of the builder's current paragraph.</summary>
+    ''' <summary>A paragraph's format.</summary>
     Public Class ParagraphFormat
-        Private ReadOnly Para As Func(Of W.Paragraph)
+        Private ReadOnly Para As W.Paragraph
+        Private ReadOnly Doc As Document
 
-        Friend Sub New(ByVal Para As Func(Of W.Paragraph))
+        Friend Sub New(ByVal Para As W.Paragraph, ByVal Doc As Document)
             Me.Para = Para
+            Me.Doc = Doc
         End Sub
 
         Public Property Alignment As ParagraphAlignment
             Get
-                Dim P = Para().ParagraphProperties
+                Dim P = Para.ParagraphProperties
                 If P Is Nothing OrElse P.Justification Is Nothing OrElse P.Justification.Val Is Nothing Then Return ParagraphAlignment.Left
                 Dim V = P.Justification.Val.Value
                 If V = W.JustificationValues.Center Then Return ParagraphAlignment.Center
@@ -34,7 +37,7 @@ Namespace Aspose.Words
                 Return ParagraphAlignment.Left
             End Get
             Set(ByVal value As ParagraphAlignment)
-                Dim P = Para()
+                Dim P = Para
                 If P.ParagraphProperties Is Nothing Then P.PrependChild(New W.ParagraphProperties)
                 Dim V = {W.JustificationValues.Left, W.JustificationValues.Center, W.JustificationValues.Right, W.JustificationValues.Both}(CInt(value))
                 P.ParagraphProperties.Justification = New W.Justification With {.Val = V}
@@ -47,7 +50,7 @@ Namespace Aspose.Words
 
         Public ReadOnly Property ParagraphFormat As ParagraphFormat
             Get
-                Return New ParagraphFormat(Function() CurPara)
+                Return New ParagraphFormat(CurPara, Document)
             End Get
         End Property
 
@@ -147,8 +150,12 @@ Namespace Aspose.Words.Drawing
     End Enum
 
     Public Enum WrapType
-        None = 0
-        Inline = 1
+        Inline = 0
+        TopBottom = 1
+        Square = 2
+        None = 3
+        Tight = 4
+        Through = 5
     End Enum
 
     Partial Public Class Shape
@@ -349,10 +356,10 @@ Namespace Aspose.Words.Drawing
             End Set
         End Property
 
-        ''' <summary>None floats the shape (position:absolute); Inline puts it in the line.</summary>
+        ''' <summary>Inline puts the shape in the line; any other wrapping floats it (position:absolute).</summary>
         Public WriteOnly Property WrapType As WrapType
             Set(ByVal value As WrapType)
-                SetStyle("position", If(CInt(value) = 1, Nothing, "absolute"))
+                SetStyle("position", If(CInt(value) = 0, Nothing, "absolute"))
             End Set
         End Property
 
@@ -371,7 +378,7 @@ Namespace Aspose.Words.Drawing
 
         Public ReadOnly Property ImageData As ImageData
             Get
-                Return New ImageData(El.Elements.First(Function(E) E.LocalName = "imagedata"))
+                Return New ImageData(Me)
             End Get
         End Property
     End Class
@@ -403,11 +410,15 @@ Namespace Aspose.Words.Drawing
 
     ''' <summary>The picture of a VML shape (v:imagedata).</summary>
     Public Class ImageData
-        Private ReadOnly El As OpenXmlElement
+        Private ReadOnly Shp As Shape
 
-        Friend Sub New(ByVal El As OpenXmlElement)
-            Me.El = El
+        Friend Sub New(ByVal Shp As Shape)
+            Me.Shp = Shp
         End Sub
+
+        Private Function El() As OpenXmlElement
+            Return Shp.El.Elements.First(Function(E) E.LocalName = "imagedata")
+        End Function
 
         ''' <summary>Takes the picture from the file; its image part is made when the shape is placed in a part.</summary>
         Public Sub SetImage(ByVal FileName As String)
@@ -419,14 +430,30 @@ Namespace Aspose.Words.Drawing
             Get
                 Dim Src = El.GetAttributes.FirstOrDefault(Function(A) A.LocalName = "src" AndAlso A.NamespaceUri = "")
                 Using Img = System.Drawing.Image.FromFile(Src.Value)
-                    Return New ImageSize With {.WidthPoints = Img.Width * 72 / If(Img.HorizontalResolution > 1, Img.HorizontalResolution, 96), .HeightPoints = Img.Height * 72 / If(Img.VerticalResolution > 1, Img.VerticalResolution, 96)}
+                    Return New ImageSize(Img.Width, Img.Height, If(Img.HorizontalResolution > 1, Img.HorizontalResolution, 96), If(Img.VerticalResolution > 1, Img.VerticalResolution, 96))
                 End Using
             End Get
         End Property
     End Class
 
+    ''' <summary>The stored picture's own size.</summary>
     Public Class ImageSize
-        Public Property WidthPoints As Double
-        Public Property HeightPoints As Double
+        Public ReadOnly WidthPixels As Integer, HeightPixels As Integer, HorizontalResolution As Double, VerticalResolution As Double
+
+        Friend Sub New(ByVal Wd As Integer, ByVal Ht As Integer, ByVal HRes As Double, ByVal VRes As Double)
+            WidthPixels = Wd : HeightPixels = Ht : HorizontalResolution = HRes : VerticalResolution = VRes
+        End Sub
+
+        Public ReadOnly Property WidthPoints As Double
+            Get
+                Return WidthPixels * 72 / HorizontalResolution
+            End Get
+        End Property
+
+        Public ReadOnly Property HeightPoints As Double
+            Get
+                Return HeightPixels * 72 / VerticalResolution
+            End Get
+        End Property
     End Class
 End Namespace
