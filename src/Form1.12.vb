@@ -414,7 +414,7 @@ Partial Public Class Form1
 
     ''' <summary>
     ''' Item 0. A file hits when it meets every ticked condition of the panel (the labels each name
-    ''' one property of the file); a hit is moved or copied into LMoveDir, or deleted (to the
+    ''' one property of the file), and none hits while no condition is ticked; a hit is moved or copied into LMoveDir, or deleted (to the
     ''' recycle bin with ChDelToBin), and HasDelete tells DCWordHandle to stop there. Names are
     ''' tested without the extension; the content's length is counted without white space. When
     ''' the content is read, Doc and Builder go back to the caller. Returns True when the file could
@@ -424,6 +424,8 @@ Partial Public Class Form1
         Dim FName As String = Path.GetFileNameWithoutExtension(sFile)
         Dim Content As String
         HasDelete = False
+        ' With no condition ticked no file hits.
+        If Not (ChMoveFileInclude.Checked Or ChMoveFileExclude.Checked Or ChMoveFileContenInclude.Checked Or ChMoveFileContenIExclude.Checked Or ChMoveFilenameLess.Checked Or ChFilenameChLess.Checked Or ChMoveFileWordCountLess.Checked) Then Return False
         If ChMoveFileInclude.Checked And Not Regex.IsMatch(FName, TFilenameMove.Text) Then Return False
         If ChMoveFileExclude.Checked And Regex.IsMatch(FName, TFilenameMove.Text) Then Return False
         If ChMoveFilenameLess.Checked And Not FName.Length < NFNamaLess.Value Then Return False

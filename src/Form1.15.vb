@@ -174,10 +174,9 @@ Label1:
     End Sub
 
     Private Function ValidateDelCopyMove() As Boolean
-        ' Runs only when ChMoveFileContenIExclude is the sole ticked box of this group. It then
-        ' also ticks ChMoveFileWordCountLess, beeps and returns True; in every other case it
-        ' returns the default False.
-        If ChMoveFileInclude.Checked = False And ChMoveFileExclude.Checked = False And ChMoveFileContenInclude.Checked = False And ChMoveFileContenIExclude.Checked = True And ChMoveFilenameLess.Checked = False And ChFilenameChLess.Checked = False And ChMoveFileWordCountLess.Checked = False Then
+        ' Runs only when no box of this group is ticked. It then ticks ChMoveFileWordCountLess,
+        ' beeps and returns True; in every other case it returns the default False.
+        If ChMoveFileInclude.Checked = False And ChMoveFileExclude.Checked = False And ChMoveFileContenInclude.Checked = False And ChMoveFileContenIExclude.Checked = False And ChMoveFilenameLess.Checked = False And ChFilenameChLess.Checked = False And ChMoveFileWordCountLess.Checked = False Then
             ChMoveFileWordCountLess.Checked = True
             Beep()
             Return True

@@ -84,6 +84,25 @@ Public Class FileMoveCopyDelTests
         Next
     End Sub
 
+    ''' <summary>No condition ticked: no file hits, and the Do button refuses the run and ticks the content-length one.</summary>
+    <Fact>
+    Public Sub NoConditionTickedNothingHits()
+        Dim D = NewDir(), Out = NewDir()
+        Dim F = Item0("delete", "")
+        Dim Src = MakeDocx(Path.Combine(D, "a.docx"), "x")
+        Assert.Equal({0L, 0L}, Handle(F, Src, Out))
+        Assert.True(File.Exists(Src))
+        F.ListBox1.Items.Clear() : F.ListBox1.Items.Add(Src)
+        Dim Shown As New List(Of String)
+        Dim T = AnswerMsgBoxes(DialogResult.OK, Shown)
+        CallPrivate(F, "BCmdDo_Click", F, EventArgs.Empty)
+        T.Dispose()
+        F.ListBox1.Items.Clear()
+        Assert.Contains("至少选择一种文件删除、复制或者移动操作！", Shown)
+        Assert.True(F.ChMoveFileWordCountLess.Checked)
+        Assert.True(File.Exists(Src))
+    End Sub
+
     ''' <summary>
     ''' ChDelToBin: Mono's FileSystem.DeleteFile ignores SendToRecycleBin and deletes the file for
     ''' good. A file whose content cannot be read is counted once in FailNum and left in place.
