@@ -124,21 +124,8 @@ End Namespace
 
 Namespace Aspose.Words.Drawing
     Partial Public Class Shape
-        ''' <summary>Width in points: a DrawingML extent, or a VML style width.</summary>
-        Public ReadOnly Property Width As Double
-            Get
-                Return SizeOf("width")
-            End Get
-        End Property
-
-        ''' <summary>Height in points.</summary>
-        Public ReadOnly Property Height As Double
-            Get
-                Return SizeOf("height")
-            End Get
-        End Property
-
-        Private Function SizeOf(ByVal Name As String) As Double
+        ''' <summary>Width or height in points: a DrawingML extent, or a VML style size.</summary>
+        Friend Function SizeOf(ByVal Name As String) As Double
             Dim Ext = El.Descendants(Of DW.Extent)().FirstOrDefault
             If Ext IsNot Nothing Then Return If(Name = "width", Ext.Cx.Value, Ext.Cy.Value) / 12700.0
             Dim Style = El.GetAttributes().FirstOrDefault(Function(A) A.LocalName = "style").Value

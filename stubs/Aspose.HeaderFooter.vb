@@ -274,7 +274,7 @@ Namespace Aspose.Words.Drawing
 
         Public Property Width As Double
             Get
-                Return ToPt(GetStyle("width"))
+                Return SizeOf("width")
             End Get
             Set(ByVal value As Double)
                 SetStyle("width", Pt(value))
@@ -283,7 +283,7 @@ Namespace Aspose.Words.Drawing
 
         Public Property Height As Double
             Get
-                Return ToPt(GetStyle("height"))
+                Return SizeOf("height")
             End Get
             Set(ByVal value As Double)
                 SetStyle("height", Pt(value))
