@@ -224,9 +224,9 @@ Partial Public Class Form1
             Exit Sub
         End If
 
-        ' Item 5 inserts other documents at the start or end. Each enabled insertion needs its
+        ' Item 15 inserts other documents at the start or end. Each enabled insertion needs its
         ' document file to exist.
-        If ChListWord.GetItemCheckState(5) = Windows.Forms.CheckState.Checked Then
+        If ChListWord.GetItemCheckState(15) = Windows.Forms.CheckState.Checked Then
 
 
             If ChInsertHead.Checked = True And Dir(LDocHead.Text) = "" Then

@@ -118,12 +118,64 @@ Partial Public Class Form1
     End Function
 
 
+    ''' <summary>
+    ''' Item 22: reads the ticked facts of the loaded document (pages, words, protection) into
+    ''' ListBox2, on the row of the file in ListBox1, and adds the pages to TotalPages, which starts
+    ''' a batch at -1 for "no total yet". A file not listed in ListBox1 only counts its pages.
+    ''' </summary>
     Private Function ReadDetectDoc(ByVal sFile As String, Optional ByVal OutFile As String = "", Optional ByRef doc As Aspose.Words.Document = Nothing, Optional ByRef builder As DocumentBuilder = Nothing)
+        On Error Resume Next
+        Dim Info As String = "", Pages As Long
+        If ChReadPages.Checked Then
+            Pages = doc.PageCount
+            Info &= "页数：" & Pages & "；"
+            If TotalPages < 0 Then TotalPages = 0
+            TotalPages += Pages
+        End If
+        If ChReadWCCount.Checked Then
+            doc.UpdateWordCount()
+            Info &= "字数：" & doc.BuiltInDocumentProperties.Words & "；"
+        End If
+        If ChDetectProtect.Checked Then
+            Info &= IIf(doc.ProtectionType = ProtectionType.NoProtection, "无保护", "有保护")
+        End If
+        Info = Info.TrimEnd("；")
 
+        Dim Li As Integer = ListBox1.Items.IndexOf(sFile)
+        If Li >= 0 Then
+            While ListBox2.Items.Count <= Li
+                ListBox2.Items.Add("")
+            End While
+            ListBox2.Items(Li) = Info
+            ListBox2.Visible = True
+        End If
     End Function
 
+    ''' <summary>
+    ''' Item 8: RPropertiesDel empties the built-in and custom properties; otherwise (RpropertiesSet)
+    ''' the boxes' text becomes Title, Subject, Keywords (TTag), Category (TClass), Author, Company,
+    ''' Manager, Comments and HyperlinkBase, and with ChFilenameToTitle the title is the source file's
+    ''' name without its extension.
+    ''' </summary>
     Private Function PropertiesClsSet(ByVal sFile As String, ByVal OutFile As String, Optional ByRef doc As Aspose.Words.Document = Nothing, Optional ByRef builder As DocumentBuilder = Nothing)
-
+        On Error Resume Next
+        If RPropertiesDel.Checked Then
+            doc.BuiltInDocumentProperties.Clear()
+            doc.CustomDocumentProperties.Clear()
+        Else
+            With doc.BuiltInDocumentProperties
+                .Title = TTitle.Text
+                If ChFilenameToTitle.Checked Then .Title = Path.GetFileNameWithoutExtension(sFile)
+                .Subject = TSubject.Text
+                .Keywords = TTag.Text
+                .Category = TClass.Text
+                .Author = TAuthor.Text
+                .Company = TCompany.Text
+                .Manager = TManager.Text
+                .Comments = TComment.Text
+                .HyperlinkBase = ThyperUrl.Text
+            End With
+        End If
     End Function
 
 
@@ -146,8 +198,32 @@ Partial Public Class Form1
 
     End Function
 
+    ''' <summary>
+    ''' Item 9: turns the text of every run, in the body and in headers and footers, from Traditional
+    ''' to Simplified Chinese with one StrConv call: the runs' texts are joined with line feeds, which
+    ''' no run holds, and split again, so each run keeps its own format. A failed conversion leaves
+    ''' the document as it was.
+    ''' </summary>
     Private Function FanToJ(ByVal sFile As String, Optional ByVal OutFile As String = "", Optional ByRef doc As Aspose.Words.Document = Nothing, Optional ByRef builder As DocumentBuilder = Nothing)
-
+        On Error Resume Next
+        Dim Runs As New List(Of Run), Texts() As String = Nothing
+        For Each Sec As Section In doc.Sections
+            For Each Rn As Run In Sec.GetChildNodes(NodeType.Run, True)
+                Runs.Add(Rn)
+            Next
+        Next
+        If Runs.Count = 0 Then Exit Function
+        Dim Fan(Runs.Count - 1) As String
+        For t As Integer = 0 To Runs.Count - 1
+            Fan(t) = Runs(t).Text
+        Next
+        Texts = Split(StrConv(Join(Fan, vbLf), VbStrConv.SimplifiedChinese), vbLf)
+        If Texts Is Nothing Then Exit Function
+        If UBound(Texts) <> UBound(Fan) Then Exit Function
+        For t As Integer = 0 To Runs.Count - 1
+            If Texts(t) <> Fan(t) Then Runs(t).Text = Texts(t)
+        Next
+        HasFanToJ = True
     End Function
 
     Private Function DCMailMerge(ByVal OutPath As String, ByVal TemplateFile As String, Optional ByVal ToHyper As Boolean = False, Optional ByVal sFile As String = "", Optional ByVal OutFile As String = "", Optional ByRef doc As Aspose.Words.Document = Nothing, Optional ByRef builder As DocumentBuilder = Nothing)
@@ -249,8 +325,49 @@ Partial Public Class Form1
         RenameFile = InputFile
     End Function
 
+    ''' <summary>
+    ''' Item 15: LDocHead goes in at the start, or with ChInsertMid at body paragraph NInsertMid (as
+    ''' its rule says: 3 after the 3rd paragraph, -5 before the 4th from the end; past either end it
+    ''' goes to that end), and LDocRear at the end. CmbInsertBreaks puts a paragraph mark, a page
+    ''' break or a section break between the documents: after a document put in before the text,
+    ''' before one put in at the end.
+    ''' </summary>
     Private Function InsertDocToHeadEnd(ByVal sFile As String, Optional ByVal OutFile As String = "", Optional ByRef doc As Aspose.Words.Document = Nothing, Optional ByRef builder As DocumentBuilder = Nothing)
+        On Error Resume Next
+        Dim Brk As BreakType = BreakType.ParagraphBreak
+        If CmbInsertBreaks.SelectedIndex = 1 Then Brk = BreakType.PageBreak
+        If CmbInsertBreaks.SelectedIndex = 2 Then Brk = BreakType.SectionBreakNewPage
 
+        '插入文档首或段落中
+        If ChInsertHead.Checked And File.Exists(LDocHead.Text) Then
+            Dim HeadDoc As New Aspose.Words.Document(LDocHead.Text)
+            Dim Paras As New List(Of Paragraph)
+            For Each Para As Paragraph In doc.GetChildNodes(NodeType.Paragraph, True)
+                If Para.ParentNode.NodeType = NodeType.Body Then Paras.Add(Para)
+            Next
+            Dim At As Integer = 0
+            If ChInsertMid.Checked Then
+                At = NInsertMid.Value
+                If At < 0 Then At = Paras.Count + At + 1
+                If At < 0 Then At = 0
+            End If
+            If At < Paras.Count Then
+                builder.MoveTo(Paras(At))
+                builder.InsertDocument(HeadDoc, ImportFormatMode.KeepSourceFormatting)
+                builder.InsertBreak(Brk)
+            Else
+                builder.MoveToDocumentEnd()
+                builder.InsertBreak(Brk)
+                builder.InsertDocument(HeadDoc, ImportFormatMode.KeepSourceFormatting)
+            End If
+        End If
+
+        '插入文档尾
+        If ChInsertRear.Checked And File.Exists(LDocRear.Text) Then
+            builder.MoveToDocumentEnd()
+            builder.InsertBreak(Brk)
+            builder.InsertDocument(New Aspose.Words.Document(LDocRear.Text), ImportFormatMode.KeepSourceFormatting)
+        End If
     End Function
     Private Function AddRndCharsToParasEnds(ByVal sFile As String, Optional ByVal OutFile As String = "", Optional ByRef doc As Aspose.Words.Document = Nothing, Optional ByRef builder As DocumentBuilder = Nothing)
 

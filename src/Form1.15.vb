@@ -218,8 +218,74 @@ Label1:
     End Sub
 
 
+    ''' <summary>
+    ''' Lays out the body as GrpStyle says, while ChStyleSet is ticked. Manual line breaks become
+    ''' paragraph marks first (Word's ^l to ^p, here Aspose's &amp;l to &amp;p), then paragraph by
+    ''' paragraph empty lines and spaces are deleted, the first non-empty paragraph shorter than 35
+    ''' characters becomes the title and the second the subtitle, and every other paragraph takes the
+    ''' ticked font, size, spacing, exact line spacing, justification and left indent. Headers and
+    ''' footers are left alone. The indent is the number the ChIndent label shows, one less than its
+    ''' Tag once ticked.
+    ''' </summary>
     Private Function FormatDocument(ByVal sFile As String, ByVal OutFile As String, Optional ByRef doc As Document = Nothing, Optional ByRef builder As DocumentBuilder = Nothing)
+        If Not ChStyleSet.Checked Then Exit Function
+        On Error Resume Next
+        '行回车符替换成段落回车符
+        If ChBreakRep.Checked Then
+            doc.Range.Replace("&l", "&p", False, False)
+            LineBreakToParaBreak = True
+        End If
 
+        Dim Nth As Integer = 0, PText As String
+        For Each Para As Paragraph In doc.GetChildNodes(NodeType.Paragraph, True).ToArray
+            If Para.GetAncestor(NodeType.HeaderFooter) IsNot Nothing Then Continue For
+            '删除空行：正文中的空段落，节末段落、含分页符或图形的段落除外
+            PText = Para.Range.Text
+            If ChDelblank.Checked And PText.Trim = "" And InStr(PText, vbFormFeed) = 0 Then
+                If Para.ParentNode.NodeType = NodeType.Body And Not Para.IsEndOfSection And Para.GetChildNodes(NodeType.Shape, True).Count = 0 Then
+                    Para.Remove()
+                    Continue For
+                End If
+            End If
+            '删除半角、全角空格
+            If ChDelSpace.Checked Then
+                Para.Range.Replace(" ", "", False, False)
+                Para.Range.Replace("　", "", False, False)
+            End If
+
+            PText = Para.Range.Text.Trim
+            If PText <> "" Then Nth += 1
+            If ChToTitle.Checked And Nth = 1 And PText <> "" And PText.Length < 35 Then
+                '标题
+                Para.ParagraphFormat.StyleIdentifier = StyleIdentifier.Title
+                For Each Rn As Run In Para.GetChildNodes(NodeType.Run, True)
+                    If CmbTitleFont.SelectedIndex > 0 Then Rn.Font.Name = CmbTitleFont.Text
+                    If CmbTitleFontsize.SelectedIndex > 0 Then Rn.Font.Size = Val(CmbTitleFontsize.Text)
+                    Rn.Font.Bold = ChTitleBold.Checked
+                Next
+            ElseIf ChToSubTitle.Checked And Nth = 2 And PText <> "" And PText.Length < 35 Then
+                '副标题
+                Para.ParagraphFormat.StyleIdentifier = StyleIdentifier.Subtitle
+                For Each Rn As Run In Para.GetChildNodes(NodeType.Run, True)
+                    If CmbSubTitleFont.SelectedIndex > 0 Then Rn.Font.Name = CmbSubTitleFont.Text
+                    If CmbSubTitleFontsize.SelectedIndex > 0 Then Rn.Font.Size = Val(CmbSubTitleFontsize.Text)
+                    Rn.Font.Bold = ChSubTitleBold.Checked
+                Next
+            Else
+                '正文
+                With Para.ParagraphFormat
+                    If ChParaBefore.Checked Then .SpaceBefore = Val(TParaBefore.Text)
+                    If ChParaAfter.Checked Then .SpaceAfter = Val(TParaAfter.Text)
+                    If ChRowSpace.Checked Then .LineSpacingRule = LineSpacingRule.Exactly : .LineSpacing = Val(TRowSpace.Text)
+                    If ChAlignBoth.Checked Then .Alignment = ParagraphAlignment.Justify
+                    If ChIndent.Checked Then .CharacterUnitLeftIndent = Val(ChIndent.Tag) - 1
+                End With
+                For Each Rn As Run In Para.GetChildNodes(NodeType.Run, True)
+                    If ChFont.Checked And CmbFont.SelectedIndex > 0 Then Rn.Font.Name = CmbFont.Text
+                    If ChFontSize.Checked Then Rn.Font.Size = Val(TFontSize.Text)
+                Next
+            End If
+        Next
     End Function
 
     ''' <summary>

@@ -241,7 +241,10 @@ Namespace Aspose.Words
                 R.RemoveAllChildren(Of W.Text)()
                 R.RemoveAllChildren(Of W.Break)()
                 R.RemoveAllChildren(Of W.TabChar)()
-                R.AppendChild(New W.Text(value) With {.Space = SpaceProcessingModeValues.Preserve})
+                ' Tabs and line/page breaks in the text stay tabs and breaks, as Range.Text shows them.
+                For Each Piece In System.Text.RegularExpressions.Regex.Split(value, "([\t\v\f])")
+                    If Piece = vbTab Then R.AppendChild(New W.TabChar) Else If Piece = vbVerticalTab Then R.AppendChild(New W.Break) Else If Piece = vbFormFeed Then R.AppendChild(New W.Break With {.Type = W.BreakValues.Page}) Else If Piece <> "" Then R.AppendChild(New W.Text(Piece) With {.Space = SpaceProcessingModeValues.Preserve})
+                Next
             End Set
         End Property
 
