@@ -352,7 +352,8 @@ Partial Public Class Form1
                 If At < 0 Then At = 0
             End If
             If At < Paras.Count Then
-                builder.MoveTo(Paras(At))
+                '光标移到该段开头
+                If Paras(At).Runs.Count > 0 Then builder.MoveTo(Paras(At).Runs(0)) Else builder.MoveTo(Paras(At))
                 builder.InsertDocument(HeadDoc, ImportFormatMode.KeepSourceFormatting)
                 builder.InsertBreak(Brk)
             Else

@@ -65,7 +65,7 @@ Namespace Aspose.Words
         Private Sub Put(Of T As OpenXmlElement)(ByVal E As T)
             Dim P = Props()
             P.RemoveAllChildren(Of T)()
-            If E IsNot Nothing Then P.AppendChild(E)
+            If E IsNot Nothing Then P.AddChild(E)
         End Sub
 
         Private Function GetOf(Of T As OpenXmlElement)() As T

@@ -291,7 +291,8 @@ Namespace Aspose.Words
 
         ''' <summary>Replaces plain text; returns the number of replacements.</summary>
         Public Function Replace(ByVal Pattern As String, ByVal Replacement As String, ByVal IsMatchCase As Boolean, ByVal IsMatchWholeWord As Boolean) As Integer
-            Dim Rx As String = System.Text.RegularExpressions.Regex.Escape(Pattern)
+            ' In the pattern &l stands for a manual line break and &m for a page break, as in the replacement.
+            Dim Rx As String = System.Text.RegularExpressions.Regex.Escape(Pattern.Replace("&l", vbVerticalTab).Replace("&m", vbFormFeed))
             If IsMatchWholeWord Then Rx = "\b" & Rx & "\b"
             Return Replace(New System.Text.RegularExpressions.Regex(Rx, If(IsMatchCase, System.Text.RegularExpressions.RegexOptions.None, System.Text.RegularExpressions.RegexOptions.IgnoreCase)), Replacement)
         End Function
