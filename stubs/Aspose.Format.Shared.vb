@@ -1,8 +1,7 @@
 ' Stand-in for Aspose.Words (a paid library, not to be used): the members items 7 and 15 call that
-' other branches stand in for as well (main: ParagraphAlignment, ParagraphFormat with Alignment,
-' Paragraph.IsEndOfSection, written here as main has them; branch i5-13: BreakType,
-' ImportFormatMode, InsertBreak, InsertDocument; branch i11-12: ImportFormatMode, GetAncestor,
-' InsertDocument). Keep one of each when merging. InsertDocument here: the source's blocks go in
+' other branches stand in for as well (branch i5-13: BreakType, ImportFormatMode, InsertBreak,
+' InsertDocument; branch i11-12: ImportFormatMode, GetAncestor, InsertDocument). Keep one of each
+' when merging. InsertDocument here: the source's blocks go in
 ' before the cursor's paragraph when the cursor is at its start, after it when the cursor is at its
 ' end or the paragraph is empty, else between the halves of the split paragraph; they bring their
 ' pictures and other parts, links and missing styles, but not their lists (numbering is dropped),
@@ -13,14 +12,6 @@ Imports W = DocumentFormat.OpenXml.Wordprocessing
 Imports DW = DocumentFormat.OpenXml.Drawing.Wordprocessing
 
 Namespace Aspose.Words
-    Public Enum ParagraphAlignment
-        Left = 0
-        Center = 1
-        Right = 2
-        Justify = 3
-        Distributed = 4
-    End Enum
-
     Public Enum BreakType
         ParagraphBreak = 0
         PageBreak = 1
@@ -47,17 +38,6 @@ Namespace Aspose.Words
             Next
             Return Nothing
         End Function
-    End Class
-
-    Partial Public Class Paragraph
-        ''' <summary>True for the paragraph that ends a section (it holds the section's properties, or is the body's last).</summary>
-        Public ReadOnly Property IsEndOfSection As Boolean
-            Get
-                Dim P As W.Paragraph = El
-                If P.ParagraphProperties IsNot Nothing AndAlso P.ParagraphProperties.GetFirstChild(Of W.SectionProperties)() IsNot Nothing Then Return True
-                Return TypeOf P.Parent Is W.Body AndAlso P.Parent.Elements(Of W.Paragraph)().LastOrDefault Is P
-            End Get
-        End Property
     End Class
 
     Partial Public Class DocumentBuilder
@@ -168,34 +148,4 @@ Namespace Aspose.Words
             End While
         End Sub
     End Class
-
-    ''' <summary>A paragraph's format.</summary>
-    Public Class ParagraphFormat
-        Private ReadOnly Para As W.Paragraph
-        Private ReadOnly Doc As Document
-
-        Friend Sub New(ByVal Para As W.Paragraph, ByVal Doc As Document)
-            Me.Para = Para
-            Me.Doc = Doc
-        End Sub
-
-        Public Property Alignment As ParagraphAlignment
-            Get
-                Dim P = Para.ParagraphProperties
-                If P Is Nothing OrElse P.Justification Is Nothing OrElse P.Justification.Val Is Nothing Then Return ParagraphAlignment.Left
-                Dim V = P.Justification.Val.Value
-                If V = W.JustificationValues.Center Then Return ParagraphAlignment.Center
-                If V = W.JustificationValues.Right OrElse V = W.JustificationValues.End Then Return ParagraphAlignment.Right
-                If V = W.JustificationValues.Both Then Return ParagraphAlignment.Justify
-                Return ParagraphAlignment.Left
-            End Get
-            Set(ByVal value As ParagraphAlignment)
-                Dim P = Para
-                If P.ParagraphProperties Is Nothing Then P.PrependChild(New W.ParagraphProperties)
-                Dim V = {W.JustificationValues.Left, W.JustificationValues.Center, W.JustificationValues.Right, W.JustificationValues.Both}(CInt(value))
-                P.ParagraphProperties.Justification = New W.Justification With {.Val = V}
-            End Set
-        End Property
-    End Class
-
 End Namespace
