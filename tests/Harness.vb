@@ -10,23 +10,26 @@ Friend Module Harness
 
     ''' <summary>One Form1 per test run, loaded as the program starts it (Form1_Load).</summary>
     Friend Function LoadedForm() As Form1
-        If Loaded Is Nothing Then
-            ' Under test the program's folder (StrDir) is the test host's: the registration store
-            ' is put beside it as it ships beside WelroRa.exe. The host's own arguments make the
-            ' start look like a resume after a restart (Command() <> ""): no resume list or saved
-            ' options are left behind, and the run that follows the load finds no files.
-            Dim Exe = Path.GetDirectoryName(Application.ExecutablePath)
-            If Not File.Exists(Path.Combine(Exe, "ProgramInfos.dll")) Then File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ProgramInfos.dll"), Path.Combine(Exe, "ProgramInfos.dll"))
-            File.Delete(Path.Combine(Exe, "RebootList.txt"))
-            File.Delete(Path.Combine(Exe, "Params.ini"))
-            SaveSetting("DCDocBatDo", "Defautl", "CmbDateSet", 1)
-            Loaded = New Form1()
-            Dim T = AnswerMsgBoxes(DialogResult.OK)
-            CallPrivate(Loaded, "Form1_Load", Loaded, EventArgs.Empty)
-            T.Dispose()
-            SaveSetting("DCDocBatDo", "Defautl", "CmbDateSet", 0)
-        End If
+        If Loaded Is Nothing Then Loaded = StartForm()
         Return Loaded
+    End Function
+
+    ''' <summary>
+    ''' A new Form1 through Form1_Load. Under test the program's folder (StrDir) is the test host's:
+    ''' the registration store is put beside it as it ships beside WelroRa.exe. The host's own
+    ''' arguments make the start look like a resume after a restart (Command() &lt;&gt; ""): no resume
+    ''' list or saved options are left behind, and the run that follows the load finds no files.
+    ''' </summary>
+    Friend Function StartForm() As Form1
+        Dim Exe = Path.GetDirectoryName(Application.ExecutablePath)
+        If Not File.Exists(Path.Combine(Exe, "ProgramInfos.dll")) Then File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ProgramInfos.dll"), Path.Combine(Exe, "ProgramInfos.dll"))
+        File.Delete(Path.Combine(Exe, "RebootList.txt"))
+        File.Delete(Path.Combine(Exe, "Params.ini"))
+        Dim F As New Form1()
+        Dim T = AnswerMsgBoxes(DialogResult.OK)
+        CallPrivate(F, "Form1_Load", F, EventArgs.Empty)
+        T.Dispose()
+        Return F
     End Function
 
     ''' <summary>

@@ -3,13 +3,15 @@ Imports Aspose.Words
 Public Class StartTests
     <Fact>
     Public Sub LoadFindsItsFolderAndRegistrationStore()
-        Dim F = LoadedForm()
+        SaveSetting("DCDocBatDo", "Defautl", "CmbDateSet", 1)
+        Dim F = StartForm()
+        SaveSetting("DCDocBatDo", "Defautl", "CmbDateSet", 0)
         Assert.Equal(Path.GetDirectoryName(Application.ExecutablePath), 通用声明.StrDir)
         Assert.True(File.Exists(Path.Combine(通用声明.StrDir, "ProgramInfos.dll")))
         Assert.False(通用声明.HasBeenCrk)
         Assert.False(通用声明.VLD)
         Assert.Equal(1, F.CmbDateSet.SelectedIndex)
-        F.CmbDateSet.SelectedIndex = 0
+        F.Dispose()
     End Sub
 
     <Fact>
