@@ -34,7 +34,7 @@ Namespace Aspose.Words
         ''' <summary>The nearest enclosing node of the type, or Nothing.</summary>
         Public Function GetAncestor(ByVal AncestorType As NodeType) As CompositeNode
             For Each A In El.Ancestors
-                If Matches(A, AncestorType) OrElse (AncestorType = NodeType.Body AndAlso TypeOf A Is W.Body) Then Return TryCast(Wrap(A, Document), CompositeNode)
+                If Matches(A, AncestorType) Then Return TryCast(Wrap(A, Document), CompositeNode)
             Next
             Return Nothing
         End Function
