@@ -241,7 +241,10 @@ Namespace Aspose.Words
                 R.RemoveAllChildren(Of W.Text)()
                 R.RemoveAllChildren(Of W.Break)()
                 R.RemoveAllChildren(Of W.TabChar)()
-                R.AppendChild(New W.Text(value) With {.Space = SpaceProcessingModeValues.Preserve})
+                ' Tabs and line/page breaks in the text stay tabs and breaks, as Range.Text shows them.
+                For Each Piece In System.Text.RegularExpressions.Regex.Split(value, "([\t\v\f])")
+                    If Piece = vbTab Then R.AppendChild(New W.TabChar) Else If Piece = vbVerticalTab Then R.AppendChild(New W.Break) Else If Piece = vbFormFeed Then R.AppendChild(New W.Break With {.Type = W.BreakValues.Page}) Else If Piece <> "" Then R.AppendChild(New W.Text(Piece) With {.Space = SpaceProcessingModeValues.Preserve})
+                Next
             End Set
         End Property
 
@@ -288,7 +291,8 @@ Namespace Aspose.Words
 
         ''' <summary>Replaces plain text; returns the number of replacements.</summary>
         Public Function Replace(ByVal Pattern As String, ByVal Replacement As String, ByVal IsMatchCase As Boolean, ByVal IsMatchWholeWord As Boolean) As Integer
-            Dim Rx As String = System.Text.RegularExpressions.Regex.Escape(Pattern)
+            ' In the pattern &l stands for a manual line break and &m for a page break, as in the replacement.
+            Dim Rx As String = System.Text.RegularExpressions.Regex.Escape(Pattern.Replace("&l", vbVerticalTab).Replace("&m", vbFormFeed))
             If IsMatchWholeWord Then Rx = "\b" & Rx & "\b"
             Return Replace(New System.Text.RegularExpressions.Regex(Rx, If(IsMatchCase, System.Text.RegularExpressions.RegexOptions.None, System.Text.RegularExpressions.RegexOptions.IgnoreCase)), Replacement.Replace("$", "$$"))
         End Function
