@@ -214,7 +214,7 @@ Partial Public Class Form1
         ' Read-and-do needs an existing input path. With no saved input directories the input
         ' chooser opens; otherwise the first saved entry is selected. Either way the user must
         ' press again.
-        If ChReadAndDo.Checked = True And Dir(CmbInDir.Text) = "" Then
+        If ChReadAndDo.Checked = True And Dir(CmbInDir.Text, FileAttribute.Directory) = "" Then
             MsgBox("请先指定输入目录！", MsgBoxStyle.Critical, "消息")
             If (CmbInDir.Items.Count = 0) Then
                 BInDir_Click(sender, e)
@@ -224,9 +224,9 @@ Partial Public Class Form1
             Exit Sub
         End If
 
-        ' Item 5 inserts other documents at the start or end. Each enabled insertion needs its
+        ' Item 15 inserts other documents at the start or end. Each enabled insertion needs its
         ' document file to exist.
-        If ChListWord.GetItemCheckState(5) = Windows.Forms.CheckState.Checked Then
+        If ChListWord.GetItemCheckState(15) = Windows.Forms.CheckState.Checked Then
 
 
             If ChInsertHead.Checked = True And Dir(LDocHead.Text) = "" Then
@@ -252,9 +252,9 @@ Partial Public Class Form1
         End If
 
 
-        If ChListWord.GetItemCheckState(16) = Windows.Forms.CheckState.Checked And ChStyleSet.Checked = True Then
+        If ChListWord.GetItemCheckState(7) = Windows.Forms.CheckState.Checked And ChStyleSet.Checked = True Then
 
-            ' A True result means no formatting option is chosen while item 16 and ChStyleSet are
+            ' A True result means no formatting option is chosen while item 7 and ChStyleSet are
             ' on.
             If ValidateForamt() = True Then
                 MsgBox("至少选择一种文档格式设置操作！", MsgBoxStyle.Critical, "消息")
@@ -469,6 +469,7 @@ Partial Public Class Form1
         SaveSetting("DCDocBatDo", "Defautl", "CmbDateSet", CmbDateSet.SelectedIndex)
 
         SaveSetting("DCDocBatDo", "Defautl", "CmbPassword", CmbPassword.SelectedIndex)
+        SaveSetting("DCDocBatDo", "Defautl", "ProtectPWD", ProtectPWD)
 
         SaveSetting("DCDocBatDo", "Default", "TPassword", TPassword.Text)
 
@@ -589,7 +590,10 @@ Partial Public Class Form1
         SaveSetting("DCDocBatDo", "Default", "DCDocBatDo", "")
 
         ' Starts DCDocMinitor from the BackHandle folder, passing the application name and path
-        ' separated by a tab. Every process with that name is killed after the run.
+        ' separated by a tab. Every process with that name is killed after the run. From here on
+        ' runtime errors are ignored for the rest of the method, so a missing shell (or Explorer
+        ' at the end) does not stop the run.
+        On Error Resume Next
         ShellExecute(0, "open", "DCDocMinitor.exe", AppName & vbTab & AppPath, AppPath & "\BackHandle", 0)
 
         ' For one combined archive, ZipList.txt in StrDir is recreated with AutoFlush through
@@ -602,6 +606,10 @@ Partial Public Class Form1
 
         BStop.Enabled = True
         BStop.BackColor = Color.Red
+
+        ' Step and read-and-do modes search the folders with FO's filter, as a read does: Word
+        ' documents, the only type CmbType lets through.
+        FO.Filter = " Word文档|*.doc;*.docx;*.docm"
 
         ' Step mode calls SearchFile with False for each saved input directory, stopping early on
         ' Abrt, or for the CmbInDir text when none are saved. It then processes every entry of
@@ -628,6 +636,8 @@ Partial Public Class Form1
 
             HasDelCopyMoveSuc = 0
             FailNumSuc = 0
+            ' Fi numbers the files found from 1, so NStart skips the ones below it.
+            Fi = 0
             If CmbInDir.Items.Count <> 0 Then
                 For maxi As Long = 0 To CmbInDir.Items.Count - 1
                     If Abrt = True Then
@@ -678,11 +688,11 @@ Partial Public Class Form1
                     FDir = fs
                 ElseIf ChKeepDir.Checked = True Then
                     Dim FileFilter = System.IO.Path.GetFileName(fs)
-                    ' Mid from position 3 drops the drive letter and colon, and InStrRev cuts off
-                    ' the file name. For fs "D:\a\b\x.docx" this gives "\a\b\x.docx" and then
-                    ' "\a\b", so FDir becomes OutPath & "\a\b\x.docx".
-                    Dim ToDir = Mid(fs, 3)
-                    Dim j = InStrRev(ToDir, "\")
+                    ' Mid from the first separator drops a drive letter and colon, and InStrRev cuts
+                    ' off the file name. For fs "D:\a\b\x.docx" this gives "\a\b\x.docx" and then
+                    ' "\a\b", so FDir becomes OutPath & "\a\b\x.docx"; "/a/b/x.docx" gives "/a/b".
+                    Dim ToDir = Mid(fs, InStr(fs, IO.Path.DirectorySeparatorChar))
+                    Dim j = InStrRev(ToDir, IO.Path.DirectorySeparatorChar)
                     ToDir = Strings.Left(ToDir, j - 1)
                     ToDir = OutPath & ToDir
 
@@ -724,16 +734,16 @@ Partial Public Class Form1
                 LElapse.Text = "耗时:：" & Duration1 & "：平均速度=" & Rate1 & "/min"
 
                 ' Builds a single-file archive beside the output file, named after it without its
-                ' extension. FDir "E:\out\x.docx" gives folder "E:\out" and archive "x.zip".
+                ' extension. FDir "E:\out\x.docx" gives folder "E:\out" and archive "E:\out\x.zip".
                 ' ChDelZip and ChToBin are passed through.
                 If ChZipAfter.Checked = True And ChSingleZip.Checked = True Then
-                    Dim j = InStrRev(FDir, "\")
+                    Dim j = InStrRev(Replace(FDir, "/", "\"), "\")
                     Dim ZpOut = Strings.Left(FDir, j - 1)
                     Dim fn1 = Mid(FDir, j + 1)
 
                     j = InStrRev(fn1, ".")
                     If j > 0 Then fn1 = Strings.Left(fn1, j - 1)
-                    fn1 = fn1 & ".zip"
+                    fn1 = ZpOut & "\" & fn1 & ".zip"
 
                     ZipperSingle(ZpOut, fn1, FDir, ChDelZip.Checked, ChToBin.Checked)
 
@@ -873,8 +883,8 @@ Partial Public Class Form1
                     FDir = fs
                 ElseIf ChKeepDir.Checked = True Then
                     Dim FileFilter = System.IO.Path.GetFileName(fs)
-                    Dim ToDir = Mid(fs, 3)
-                    Dim j = InStrRev(ToDir, "\")
+                    Dim ToDir = Mid(fs, InStr(fs, IO.Path.DirectorySeparatorChar))
+                    Dim j = InStrRev(ToDir, IO.Path.DirectorySeparatorChar)
                     ToDir = Strings.Left(ToDir, j - 1)
                     ToDir = OutPath & ToDir
 
@@ -899,13 +909,13 @@ Partial Public Class Form1
 
                 If ChZipAfter.Checked = True And ChSingleZip.Checked = True Then
 
-                    Dim j = InStrRev(FDir, "\")
+                    Dim j = InStrRev(Replace(FDir, "/", "\"), "\")
                     Dim ZpOut = Strings.Left(FDir, j - 1)
                     Dim fn1 = Mid(FDir, j + 1)
 
                     j = InStrRev(fn1, ".")
                     If j > 0 Then fn1 = Strings.Left(fn1, j - 1)
-                    fn1 = fn1 & ".zip"
+                    fn1 = ZpOut & "\" & fn1 & ".zip"
 
                     ZipperSingle(ZpOut, fn1, FDir, ChDelZip.Checked, ChToBin.Checked)
 
@@ -1048,6 +1058,7 @@ Partial Public Class Form1
         ChSub.Enabled = True
         CmbInDir.Enabled = True
         SaveSetting("DCDocBatDo", "Default", "DCDocBatDo", "")
+        SaveSetting("DCDocBatDo", "Default", "ShutDown", "")
 
         GroupBox1.Enabled = True
         GroupBox2.Enabled = True

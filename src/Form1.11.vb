@@ -644,12 +644,12 @@ Partial Public Class Form1
         TDir.SelectionLength = Len(TDir.Text)
     End Sub
     ''' <summary>
-    ''' LDir, the folder DCMailMerge uses, only takes the trimmed text when it names an existing
-    ''' directory. Otherwise the previous LDir stays.
+    ''' LDir, the folder DCMailMerge uses, and OutPath, the output folder of a run, only take the
+    ''' trimmed text when it names an existing directory. Otherwise the previous ones stay.
     ''' </summary>
     Private Sub TDir_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TDir.LostFocus
         TDir.Text = TDir.Text.Trim
-        If Not Dir(TDir.Text, FileAttribute.Directory) = "" Then LDir.Text = TDir.Text
+        If Not Dir(TDir.Text, FileAttribute.Directory) = "" Then LDir.Text = TDir.Text : OutPath = LDir.Text & "\"
     End Sub
     ''' <summary>
     ''' Selects the whole text on double-click, as TDir does.

@@ -174,10 +174,9 @@ Label1:
     End Sub
 
     Private Function ValidateDelCopyMove() As Boolean
-        ' Runs only when ChMoveFileContenIExclude is the sole ticked box of this group. It then
-        ' also ticks ChMoveFileWordCountLess, beeps and returns True; in every other case it
-        ' returns the default False.
-        If ChMoveFileInclude.Checked = False And ChMoveFileExclude.Checked = False And ChMoveFileContenInclude.Checked = False And ChMoveFileContenIExclude.Checked = True And ChMoveFilenameLess.Checked = False And ChFilenameChLess.Checked = False And ChMoveFileWordCountLess.Checked = False Then
+        ' Runs only when no box of this group is ticked. It then ticks ChMoveFileWordCountLess,
+        ' beeps and returns True; in every other case it returns the default False.
+        If ChMoveFileInclude.Checked = False And ChMoveFileExclude.Checked = False And ChMoveFileContenInclude.Checked = False And ChMoveFileContenIExclude.Checked = False And ChMoveFilenameLess.Checked = False And ChFilenameChLess.Checked = False And ChMoveFileWordCountLess.Checked = False Then
             ChMoveFileWordCountLess.Checked = True
             Beep()
             Return True
@@ -185,10 +184,9 @@ Label1:
     End Function
 
     Private Function ValidateForamt() As Boolean
-        ' Same pattern for formatting. When ChParaAfter is the only ticked option, ChRowSpace is
-        ' ticked as well, the form beeps, and the function returns True; otherwise it returns
-        ' False.
-        If ChFont.Checked = False And ChFontSize.Checked = False And ChParaBefore.Checked = False And ChParaAfter.Checked = True And ChRowSpace.Checked = False And ChBreakRep.Checked = False Then
+        ' Same pattern for formatting. When no formatting option of GrpStyle is ticked, ChRowSpace
+        ' is ticked, the form beeps, and the function returns True; otherwise it returns False.
+        If ChFont.Checked = False And ChFontSize.Checked = False And ChParaBefore.Checked = False And ChParaAfter.Checked = False And ChRowSpace.Checked = False And ChBreakRep.Checked = False And ChAlignBoth.Checked = False And ChIndent.Checked = False And ChDelblank.Checked = False And ChDelSpace.Checked = False And ChToTitle.Checked = False And ChBoldPara.Checked = False Then
             ChRowSpace.Checked = True
             Beep()
             Return True

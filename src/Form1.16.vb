@@ -531,8 +531,8 @@ Partial Public Class Form1
     Private Sub BReadFiles_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BReadFiles.Click
         Dim StartT As DateTime, i As Int64, LupVal As Boolean
         ' Fi is the same counter used by BAddCopyImg_Click and is reset so the scan counts from
-        ' zero.
-        Fi = 0
+        ' zero; Abrt, left set by an earlier stop or limit, is cleared so the scan runs.
+        Fi = 0 : Abrt = False
         ' The FO filter is set from the document type chosen in CmbType, and every index after 3
         ' falls back to text files.
         If CmbType.SelectedIndex = 0 Then
@@ -575,7 +575,8 @@ Partial Public Class Form1
             SearchFile(CmbInDir.Text, False, StartT)
         End If
         LUpdate.Enabled = LupVal
-        ' The same controls are re-enabled in the same order, and Abrt is not reset here.
+        ' The file count is shown, and the same controls are re-enabled in the same order.
+        LN.Text = "文件数：" & ListBox1.Items.Count
         GroupBox1.Enabled = True
         BReadFiles.Enabled = True
         BCmdDo.Enabled = True

@@ -69,12 +69,12 @@ Partial Public Class Form1
                         ' With ChKeepDir, the source folder tree is rebuilt under OutPath.
                         If ChKeepDir.Checked Then
                             F1 = Path.GetFileName(Lc)
-                            ' Mid(Lc, 3) drops the drive letter and colon, so paths must start
-                            ' that way. Example: "D:\in\sub\a.doc" gives "\in\sub\a.doc", which is
-                            ' cut at the last backslash to "\in\sub", giving OutPath & "\in\sub"
-                            ' and then NewFN OutPath & "\in\sub\a.doc".
-                            Folds = Mid(Lc, 3)
-                            extdot = InStrRev(Folds, "\")
+                            ' Mid from the first separator drops a drive letter and colon.
+                            ' Example: "D:\in\sub\a.doc" gives "\in\sub\a.doc", which is
+                            ' cut at the last separator to "\in\sub", giving OutPath & "\in\sub"
+                            ' and then NewFN OutPath & "\in\sub\a.doc"; "/in/sub/a.doc" gives "/in/sub".
+                            Folds = Mid(Lc, InStr(Lc, IO.Path.DirectorySeparatorChar))
+                            extdot = InStrRev(Folds, IO.Path.DirectorySeparatorChar)
                             Folds = Strings.Left(Folds, extdot - 1)
                             Folds = OutPath & Folds
                             ' A failed CreateDirectory is suppressed here, and NewFN is still
@@ -89,13 +89,6 @@ Partial Public Class Form1
                             NewFN = OutPath & "\" & F1
                         End If
                     End If
-                    If CmbType.SelectedIndex = 0 Then
-                        BackHasDone = False : NewFileName = ""
-                        DCWordHandle(Lc, NewFN, HasDelCopyMoveSuc, Fi, ListBox1.Items.Count, FailNumSuc, CmdLine)
-                    ElseIf CmbType.SelectedIndex = 1 Then
-
-                    End If
-
                     If CmbType.SelectedIndex = 0 Then
                         ' ContinueDo stores source and target, tab-separated, before the handler
                         ' runs, so the pair in progress can be read back after a crash.
@@ -172,8 +165,8 @@ Partial Public Class Form1
                                     Else
                                         If ChKeepDir.Checked Then
                                             F1 = Path.GetFileName(Lc)
-                                            Folds = Mid(Lc, 3)
-                                            extdot = InStrRev(Folds, "\")
+                                            Folds = Mid(Lc, InStr(Lc, IO.Path.DirectorySeparatorChar))
+                                            extdot = InStrRev(Folds, IO.Path.DirectorySeparatorChar)
                                             Folds = Strings.Left(Folds, extdot - 1)
                                             Folds = OutPath & Folds
                                             On Error Resume Next
@@ -206,7 +199,7 @@ Partial Public Class Form1
                                     ' Example: NewFN "E:\out\a.docx" gives folder "E:\out" and
                                     ' archive "E:\out\a.zip".
                                     If ChZipAfter.Checked And ChSingleZip.Checked Then
-                                        extdot = InStrRev(NewFN, "\")
+                                        extdot = InStrRev(Replace(NewFN, "/", "\"), "\")
                                         OutFile = Strings.Left(NewFN, extdot - 1)
                                         F2 = Mid(NewFN, extdot + 1)
                                         extdot = InStrRev(F2, ".")

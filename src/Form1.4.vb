@@ -11,8 +11,8 @@ Partial Public Class Form1
     ''' 通用声明.Params through a fixed chain of 通用声明 calls and NewAddParams, writes the result to
     ''' Params.ini under StrDir, and returns Nothing. With True, it reads Params.ini, splits it into
     ''' positional fields and assigns each field to a form control. It also fills several text boxes
-    ''' and ListBox3 from companion files: RepLookFors.txt, DelHFKeys.txt, RndCopyList.txt, and two
-    ''' files whose paths are stored in the ini. Every field is found only by its index, so the save
+    ''' and ListBox3 from companion files: RepLookFors.txt, DelBodyKeys.txt, DelHFKeys.txt,
+    ''' RndCopyList.txt, and the RndList.txt whose path is stored in the ini. Every field is found only by its index, so the save
     ''' chain and the load indices must stay aligned.
     ''' </summary>
     Private Function SaveOrSetParams(Optional ByVal SetParams As Boolean = False)
@@ -84,70 +84,69 @@ Partial Public Class Form1
         Dim GetParams() As String
         ' Fields are addressed by zero-based position, so GetParams(0) is the first line of
         ' Params.ini.
-        GetParams = SameParams.Split(vbCrLf)
+        GetParams = Split(SameParams, vbCrLf)
         ' Assigning a string to Checked relies on implicit conversion of text such as "True" or
         ' "False" to Boolean.
         ChBat.Checked = GetParams(0) : ChSub.Checked = GetParams(1) : ChOverWR.Checked = GetParams(2)
         ChDelOri.Checked = GetParams(3)
-        ChToBin.Checked = GetParams(4)
         ChKeepDir.Checked = GetParams(5) : ChReadAndDo.Checked = GetParams(6) : ChResume.Checked = GetParams(7)
-        ChShutDown.Checked = GetParams(8) : ChShutDown.Checked = GetParams(9) : ChOmitFiles.Checked = GetParams(10)
-        ChStep.Checked = GetParams(11)
+        ChShutDown.Checked = GetParams(8) : ChOmitFiles.Checked = GetParams(9)
+        ChStep.Checked = GetParams(10)
         ' SetItemCheckState takes the numeric CheckState: 0 unchecked, 1 checked, 2 indeterminate.
         ' Val turns the stored text into that number.
-        ChListWord.SetItemCheckState(0, Val(GetParams(12)))
-        ChMoveFileInclude.Checked = GetParams(13) : ChMoveFileExclude.Checked = GetParams(14)
-        TFilenameMove.Text = GetParams(15) : ChMoveFileContenInclude.Checked = GetParams(16)
-        ChMoveFileContenIExclude.Checked = GetParams(17) : TFileContentMove.Text = GetParams(18)
-        ChMoveFilenameLess.Checked = GetParams(19) : NFNamaLess.Value = GetParams(20)
-        ChFilenameChLess.Checked = GetParams(21) : NFilenameChLess.Value = GetParams(22)
-        ChMoveFileWordCountLess.Checked = GetParams(23) : NFContenLess.Value = GetParams(24)
+        ChListWord.SetItemCheckState(0, Val(GetParams(11)))
+        ChMoveFileInclude.Checked = GetParams(12) : ChMoveFileExclude.Checked = GetParams(13)
+        TFilenameMove.Text = GetParams(14) : ChMoveFileContenInclude.Checked = GetParams(15)
+        ChMoveFileContenIExclude.Checked = GetParams(16) : TFileContentMove.Text = GetParams(17)
+        ChMoveFilenameLess.Checked = GetParams(18) : NFNamaLess.Value = GetParams(19)
+        ChFilenameChLess.Checked = GetParams(20) : NFilenameChLess.Value = GetParams(21)
+        ChMoveFileWordCountLess.Checked = GetParams(22) : NFContenLess.Value = GetParams(23)
         ' This is a three-way choice. "0" selects move, "1" selects copy, and any other value
         ' selects delete.
-        If GetParams(25) = "0" Then
+        If GetParams(24) = "0" Then
             RFileMove.Checked = True
-        ElseIf GetParams(25) = "1" Then
+        ElseIf GetParams(24) = "1" Then
             RFileCopy.Checked = True
         Else
             RFileDelete.Checked = True
         End If
-        ChDelToBin.Checked = GetParams(26)
-        LMoveDir.Text = GetParams(27)
+        ChDelToBin.Checked = GetParams(25)
+        LMoveDir.Text = GetParams(26)
         ' SetItemChecked gets Val's number converted to Boolean, so any nonzero value such as "1"
         ' or "2" checks item 1 and "0" unchecks it.
-        ChListWord.SetItemChecked(1, Val(GetParams(28)))
-        If GetParams(29) = "0" Then RHFDel.Checked = True Else RHFAddMod.Checked = True
-        ChHeadOnly.Checked = GetParams(30) : ChFooterOnly.Checked = GetParams(31)
-        THeader.Text = GetParams(32) : CmbPosH.SelectedIndex = GetParams(33)
-        TFooter.Text = GetParams(34) : CmbPosF.SelectedIndex = GetParams(35)
-        CmbFontname.Text = GetParams(36) : NFontsize.Value = GetParams(37)
-        CmbFontShape.SelectedIndex = GetParams(38) : ChNoSame.Checked = GetParams(39)
-        ChNoFirst.Checked = GetParams(40) : ChU.Checked = GetParams(41) : ChDel.Checked = GetParams(42)
+        ChListWord.SetItemChecked(1, Val(GetParams(27)))
+        If GetParams(28) = "1" Then RHFDel.Checked = True Else RHFAddMod.Checked = True
+        ChHeadOnly.Checked = GetParams(29) : ChFooterOnly.Checked = GetParams(30)
+        THeader.Text = GetParams(31) : CmbPosH.SelectedIndex = GetParams(32)
+        TFooter.Text = GetParams(33) : CmbPosF.SelectedIndex = GetParams(34)
+        CmbFontname.Text = GetParams(35) : NFontsize.Value = GetParams(36)
+        CmbFontShape.SelectedIndex = GetParams(37) : ChNoSame.Checked = GetParams(38)
+        ChNoFirst.Checked = GetParams(39) : ChU.Checked = GetParams(40) : ChDel.Checked = GetParams(41)
         '***color
         Dim ColorGet() As String
         ' Colours are stored as "R/G/B" text. For example, "255/0/0" gives opaque red, since alpha
         ' is always fixed at 255.
-        ColorGet = Split(GetParams(43), "/")
+        ColorGet = Split(GetParams(42), "/")
         LColor.BackColor = Color.FromArgb(255, CInt(ColorGet(0)), CInt(ColorGet(1)), CInt(ColorGet(2)))
-        ChAddPageNum.Checked = GetParams(44)
-        ChListWord.SetItemChecked(2, Val(GetParams(45)))
+        ChAddPageNum.Checked = GetParams(43)
+        ChListWord.SetItemChecked(2, Val(GetParams(44)))
         ' "1" selects a text watermark, "0" selects watermark removal, and anything else selects
         ' an image watermark.
-        If GetParams(46) = "1" Then
+        If GetParams(45) = "1" Then
             RSYText.Checked = True
-        ElseIf GetParams(46) = "0" Then
+        ElseIf GetParams(45) = "0" Then
             RDelWater.Checked = True
         Else
             RImgWater.Checked = True
         End If
-        CmbSY.Text = GetParams(47)
-        CmbFontnameSY.Text = GetParams(48) : CmbAngle.SelectedIndex = GetParams(49)
+        CmbSY.Text = GetParams(46)
+        CmbFontnameSY.Text = GetParams(47) : CmbAngle.SelectedIndex = GetParams(48)
 
 
-        ColorGet = Split(GetParams(50), "/")
+        ColorGet = Split(GetParams(49), "/")
         LColorSY.BackColor = Color.FromArgb(255, CInt(ColorGet(0)), CInt(ColorGet(1)), CInt(ColorGet(2)))
-        LSYPic.Text = GetParams(51) : ChListWord.SetItemChecked(3, Val(GetParams(52)))
-        ChListWord.SetItemChecked(4, Val(GetParams(53)))
+        LSYPic.Text = GetParams(50) : ChListWord.SetItemChecked(3, Val(GetParams(51)))
+        ChListWord.SetItemChecked(4, Val(GetParams(52)))
         ChListWord.SetItemChecked(5, Val(GetParams(54)))
 
         '**********随机插入***********
@@ -166,27 +165,28 @@ Partial Public Class Form1
         ChIndent.Tag = GetParams(75) : ChDelblank.Checked = GetParams(76) : ChDelSpace.Checked = GetParams(77)
         ChToTitle.Checked = GetParams(78) : ChTitleBold.Checked = GetParams(79)
         ChToSubTitle.Checked = GetParams(80) : ChSubTitleBold.Checked = GetParams(81)
-        ChListWord.SetItemChecked(8, Val(GetParams(82))) : RPropertiesDel.Checked = GetParams(82)
-        ChVoid.Checked = GetParams(83)
-        ChProBack.Checked = GetParams(84)
-        ChFilenameToTitle.Checked = GetParams(85)
-        ChListWord.SetItemChecked(9, Val(GetParams(86)))
-        ChListWord.SetItemChecked(10, Val(GetParams(87)))
-        ChListWord.SetItemChecked(11, Val(GetParams(88)))
-        ChListWord.SetItemChecked(12, Val(GetParams(89)))
-        ChListWord.SetItemChecked(13, Val(GetParams(90)))
-        ChDelFontsizeLess.Checked = GetParams(91) : NFontsizeLess.Value = GetParams(92)
-        ChDelLightGray.Checked = GetParams(93) : ChDelFirst.Checked = GetParams(94)
-        ChDelAllPics.Checked = GetParams(95) : CmbPicSize.Text = GetParams(96)
-        CDelPages.Checked = GetParams(97) : TDelPages.Text = GetParams(98)
-        ChDelNoAsc.Checked = GetParams(99) : ChHighSpeed.Checked = GetParams(100)
-        ChDelAfter.Checked = GetParams(101) : TDelAfter.Text = GetParams(102)
-        ChDelUrls.Checked = GetParams(103) : ChDelEMail.Checked = GetParams(104)
-        ChDelPhone.Checked = GetParams(105) : ChClearStyle.Checked = GetParams(106)
-        ChDelKeys.Checked = GetParams(107) : ChTextBox.Checked = GetParams(108)
+        ChListWord.SetItemChecked(8, Val(GetParams(82))) : RPropertiesDel.Checked = GetParams(83)
+        ChVoid.Checked = GetParams(84)
+        ChProBack.Checked = GetParams(85)
+        ChFilenameToTitle.Checked = GetParams(86)
+        ChListWord.SetItemChecked(9, Val(GetParams(87)))
+        ChListWord.SetItemChecked(10, Val(GetParams(88)))
+        ChListWord.SetItemChecked(11, Val(GetParams(89)))
+        ChListWord.SetItemChecked(12, Val(GetParams(90)))
+        ChListWord.SetItemChecked(13, Val(GetParams(91)))
+        ChDelFontsizeLess.Checked = GetParams(92) : NFontsizeLess.Value = GetParams(93)
+        ChDelLightGray.Checked = GetParams(94) : ChDelFirst.Checked = GetParams(95)
+        ChDelAllPics.Checked = GetParams(96) : CmbPicSize.Text = GetParams(97)
+        CDelPages.Checked = GetParams(98) : TDelPages.Text = GetParams(99)
+        ChDelNoAsc.Checked = GetParams(100) : ChHighSpeed.Checked = GetParams(101)
+        ChDelAfter.Checked = GetParams(102) : TDelAfter.Text = GetParams(103)
+        ChDelUrls.Checked = GetParams(104) : ChDelEMail.Checked = GetParams(105)
+        ChDelPhone.Checked = GetParams(106) : ChClearStyle.Checked = GetParams(107)
+        ChDelKeys.Checked = GetParams(108) : ChTextBox.Checked = GetParams(109)
         On Error Resume Next
-        ' Field 109 is likewise a path; that file's text becomes the keyword list in TDelKeys.
-        TxtFile1 = New System.IO.StreamReader(GetParams(109), Encoding.UTF8)
+        ' The body keyword list comes from the fixed file DelBodyKeys.txt under StrDir, which
+        ' Params14 writes beside the ini.
+        TxtFile1 = New System.IO.StreamReader(StrDir & "\DelBodyKeys.txt", Encoding.UTF8)
         On Error Resume Next
         TDelKeys.Text = TxtFile1.ReadToEnd.ToString
         On Error Resume Next
@@ -231,30 +231,30 @@ Partial Public Class Form1
         CmbInsertBreaks.SelectedIndex = GetParams(122)
         ' From here on, Boolean fields are converted explicitly with CBool.
         ChInsertMid.Checked = CBool(GetParams(123)) : NInsertMid.Value = GetParams(124)
-        ChListWord.SetItemChecked(16, Val(GetParams(124)))
-        ChPageSetup.Checked = CBool(GetParams(125)) : ChOmitEdge.Checked = CBool(GetParams(126))
-        ChStyleSet.Checked = CBool(GetParams(127))
-        ChListWord.SetItemChecked(17, Val(GetParams(128)))
-        CmbSaveas.SelectedIndex = GetParams(129) : ChImgDoc.Checked = CBool(GetParams(130))
-        ChGrayTiff.Checked = CBool(GetParams(131))
-        ChListWord.SetItemChecked(18, Val(GetParams(132)))
-        ChListWord.SetItemChecked(19, Val(GetParams(133)))
-        ChListWord.SetItemChecked(20, Val(GetParams(134)))
-        ChListWord.SetItemChecked(21, Val(GetParams(135)))
-        RprintOnly.Checked = CBool(GetParams(136)) : NMergeMax.Value = GetParams(137)
-        ChSinglePrnt.Checked = CBool(GetParams(138)) : TMergeName.Text = GetParams(139)
-        ChMergeAndPrnt.Checked = CBool(GetParams(140)) : NCopy.Value = GetParams(141)
-        CmbInsertBreak.SelectedIndex = CInt(GetParams(142)) : ChAllPage.Checked = CBool(GetParams(143))
-        ChEven.Checked = CBool(GetParams(144)) : ChOdd.Checked = CBool(GetParams(145))
-        If GetParams(146) = "1" Then RPrntAll.Checked = True Else RPrntCustom.Checked = True
-        TPrntCustom.Text = GetParams(147) : ChPrntBrk.Checked = CBool(GetParams(148))
-        CmbPrnt.SelectedIndex = CInt(GetParams(149))
-        ChListWord.SetItemChecked(22, Val(GetParams(150)))
-        ChReadPages.Checked = CBool(GetParams(151)) : ChReadWCCount.Checked = CBool(GetParams(152))
-        ChDetectProtect.Checked = CBool(GetParams(153))
-        ChListWord.SetItemChecked(23, Val(GetParams(154)))
-        ChNameRepDel.Checked = CBool(GetParams(155)) : ChNameAdd.Checked = CBool(GetParams(156))
-        CmbAfterRename.SelectedIndex = CInt(GetParams(157)) : CmbNameAddFont.SelectedIndex = CInt(GetParams(158))
+        ChListWord.SetItemChecked(16, Val(GetParams(125)))
+        ChPageSetup.Checked = CBool(GetParams(126)) : ChOmitEdge.Checked = CBool(GetParams(127))
+        ChStyleSet.Checked = CBool(GetParams(128))
+        ChListWord.SetItemChecked(17, Val(GetParams(129)))
+        CmbSaveas.SelectedIndex = GetParams(130) : ChImgDoc.Checked = CBool(GetParams(131))
+        ChGrayTiff.Checked = CBool(GetParams(132))
+        ChListWord.SetItemChecked(18, Val(GetParams(133)))
+        ChListWord.SetItemChecked(19, Val(GetParams(134)))
+        ChListWord.SetItemChecked(20, Val(GetParams(135)))
+        ChListWord.SetItemChecked(21, Val(GetParams(136)))
+        RprintOnly.Checked = CBool(GetParams(137)) : NMergeMax.Value = GetParams(138)
+        ChSinglePrnt.Checked = CBool(GetParams(139)) : TMergeName.Text = GetParams(140)
+        ChMergeAndPrnt.Checked = CBool(GetParams(141)) : NCopy.Value = GetParams(142)
+        CmbInsertBreak.SelectedIndex = CInt(GetParams(143)) : ChAllPage.Checked = CBool(GetParams(144))
+        ChEven.Checked = CBool(GetParams(145)) : ChOdd.Checked = CBool(GetParams(146))
+        If GetParams(147) = "1" Then RPrntAll.Checked = True Else RPrntCustom.Checked = True
+        TPrntCustom.Text = GetParams(148) : ChPrntBrk.Checked = CBool(GetParams(149))
+        CmbPrnt.SelectedIndex = CInt(GetParams(150))
+        ChListWord.SetItemChecked(22, Val(GetParams(151)))
+        ChReadPages.Checked = CBool(GetParams(152)) : ChReadWCCount.Checked = CBool(GetParams(153))
+        ChDetectProtect.Checked = CBool(GetParams(154))
+        ChListWord.SetItemChecked(23, Val(GetParams(155)))
+        ChNameRepDel.Checked = CBool(GetParams(156)) : ChNameAdd.Checked = CBool(GetParams(157))
+        CmbAfterRename.SelectedIndex = CInt(GetParams(158)) : CmbNameAddFont.SelectedIndex = CInt(GetParams(159))
         NNameAddFontsize.Value = GetParams(160)
         ChNameAddBold.Checked = CBool(GetParams(161)) : ChNameAddItalic.Checked = CBool(GetParams(162))
         ChNameAddU.Checked = CBool(GetParams(163)) : ChNameAddDel.Checked = CBool(GetParams(164))
@@ -319,19 +319,21 @@ Partial Public Class Form1
         ChZipAfter.Checked = CBool(GetParams(195))
         ChSingleZip.Checked = CBool(GetParams(196))
         ChDelZip.Checked = CBool(GetParams(197))
-        ChListWord.SetItemChecked(26, Val(GetParams(198)))
-        ChFields.Checked = CBool(GetParams(199))
-        ChRepAsImg.Checked = CBool(GetParams(200))
-        ChNameReplace.Checked = CBool(GetParams(201))
-        ChFilenameAdd.Checked = CBool(GetParams(202))
+        ' ChToBin is read after ChDelZip, whose change handler clears it.
+        ChToBin.Checked = GetParams(4)
+        ChListWord.SetItemChecked(26, Val(GetParams(198))) : LDot.Text = GetParams(199)
+        ChFields.Checked = CBool(GetParams(200))
+        ChRepAsImg.Checked = CBool(GetParams(201))
+        ChNameReplace.Checked = CBool(GetParams(202))
+        ChFilenameAdd.Checked = CBool(GetParams(203))
         ' Like list item 0, item 27 is restored with its full CheckState, so it can come back
         ' indeterminate as well as checked or unchecked.
-        ChListWord.SetItemCheckState(27, Val(GetParams(203)))
-        ChSrcSize.Checked = CBool(GetParams(204))
-        ChSmallSize.Checked = CBool(GetParams(205))
-        ChToGray.Checked = CBool(GetParams(206))
-        ChToWhiteBlack.Checked = CBool(GetParams(207))
-        ChKeepExif.Checked = CBool(GetParams(208))
+        ChListWord.SetItemCheckState(27, Val(GetParams(204)))
+        ChSrcSize.Checked = CBool(GetParams(205))
+        ChSmallSize.Checked = CBool(GetParams(206))
+        ChToGray.Checked = CBool(GetParams(207))
+        ChToWhiteBlack.Checked = CBool(GetParams(208))
+        ChKeepExif.Checked = CBool(GetParams(209))
 
     End Function
 End Class

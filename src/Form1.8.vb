@@ -41,9 +41,9 @@ Partial Public Class Form1
       CmbPassword.SelectedIndex = GetSetting("DCDocBatDo", "Defautl", "CmbPassword", 0)
       TPassword.Text = GetSetting("DCDocBatDo", "Default", "TPassword", "")
       On Error Resume Next
-      StartI = GetSetting("DCFilesHandle", "Default", "ShutDown", 0)
-      ShutDownReboot = GetSetting("DCFilesHandle", "Default", "ShutDown", "") <> ""
-      SaveSetting("DCFilesHandle", "Default", "ShutDown", "")
+      StartI = GetSetting("DCDocBatDo", "Default", "ShutDown", 0)
+      ShutDownReboot = GetSetting("DCDocBatDo", "Default", "ShutDown", "") <> ""
+      SaveSetting("DCDocBatDo", "Default", "ShutDown", "")
       RndAdds = 1
       CmbAfterRename.SelectedIndex = 0
       CmbPicSize.SelectedIndex = 0
@@ -161,6 +161,7 @@ Partial Public Class Form1
          Me.TMergeList.Text = StrCs(0)
          On Error Resume Next
          Me.TMergeRecords.Text = StrCs(1)
+         SrMerge.Close()
          TMergeList_Validating(sender, New System.ComponentModel.CancelEventArgs())
          If Not Me.ChToHyper.Checked Then TMergeRecords_Validating(sender, New System.ComponentModel.CancelEventArgs())
       End If
