@@ -183,7 +183,7 @@ Public Class BatchTests
         Stopper.Dispose()
         Assert.True(File.Exists(Path.Combine(Out, "a.docx")))
         Assert.False(File.Exists(Path.Combine(Out, "c.docx")))
-        Assert.True(F.BCmdDo.Enabled And F.GroupBox2.Enabled)
+        Assert.True(F.GroupBox2.Enabled And Not F.BStop.Enabled)
     End Sub
 
     <Fact>

@@ -1,6 +1,9 @@
 Imports System.Reflection
 Imports Aspose.Words
 
+' Every test works on the one loaded Form1 and on the program's folder: test classes run one after another.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>Test helpers: the program's form as it starts, its private members reached by reflection, and documents made and read back through the Aspose.Words stand-in.</summary>
 Friend Module Harness
     Private Loaded As Form1
