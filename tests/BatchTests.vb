@@ -49,6 +49,7 @@ Public Class BatchTests
     ''' <summary>The loaded form with every common option off, no list, no input folder, output to Out.</summary>
     Private Shared Function Ready(ByVal Out As String, ByVal ParamArray Items() As Integer) As Form1
         Dim F = LoadedForm()
+        If DateSetAtLoad < 0 Then DateSetAtLoad = F.CmbDateSet.SelectedIndex
         Reset(F)
         TickOnly(F, Items)
         F.TDir.Text = Out
@@ -70,8 +71,13 @@ Public Class BatchTests
         T.Dispose()
     End Sub
 
+    ''' <summary>CmbDateSet as the start left it, put back after each test for the start's own test.</summary>
+    Private Shared DateSetAtLoad As Integer = -1
+
     Public Sub Dispose() Implements IDisposable.Dispose
-        Reset(LoadedForm())
+        Dim F = LoadedForm()
+        Reset(F)
+        If DateSetAtLoad >= 0 Then F.CmbDateSet.SelectedIndex = DateSetAtLoad
     End Sub
 
     ''' <summary>Presses Do as a user would and returns the messages shown.</summary>
@@ -298,30 +304,37 @@ Public Class BatchTests
 
     <Fact>
     Public Sub ResumeAfterRestartBringsBackOptionsListAndPosition()
-        Dim InD = NewDir()
-        Dim F = Ready(NewDir(), 18)
-        Dim Src = Docs(InD, "a.docx", "b.docx")
-        For Each S In Src
-            Dim D As New Aspose.Words.Document(S)
-            D.Protect(Aspose.Words.ProtectionType.ReadOnly)
-            D.Save(S)
-        Next
-        ' Options as a user leaves them; Params.ini is written by the program's own writer.
-        F.ChOverWR.Checked = True : F.ChOmitFiles.Checked = True : F.ChShutDown.Checked = True : F.ChResume.Checked = False
-        F.ChZipAfter.Checked = True : F.ChSingleZip.Checked = True : F.ChDelZip.Checked = True : F.ChToBin.Checked = True
-        F.RHFDel.Checked = True : F.TFilenameMove.Text = "名字" : F.THeader.Text = "页眉" : F.TDelKeys.Text = "k1"
-        F.RpropertiesSet.Checked = True : F.NInsertMid.Value = 3 : F.CmbSaveas.SelectedIndex = 2
-        F.LDot.Text = "/tmp/模板.dot" : F.ChToGray.Checked = True
-        CallPrivate(F, "SaveOrSetParams", False)
-        File.WriteAllLines(Path.Combine(通用声明.StrDir, "RebootList.txt"), Src)
-        SaveSetting("DCDocBatDo", "Default", "ShutDown", "1")
-        ' The program starts again (the test host's arguments make it a restart).
-        Dim G As New Form1()
-        Dim Shown As New List(Of String)
-        Dim T = Answering(Shown)
-        G.Show()
-        T.Dispose()
-        For Each C In {G.ChOverWR, G.ChOmitFiles, G.ChShutDown, G.ChResume, G.ChStep, G.ChZipAfter, G.ChSingleZip, G.ChDelZip, G.ChToBin, G.RHFDel, G.RPropertiesDel, G.ChToGray}
+        Dim InD As String = Nothing, Src As String() = Nothing, G As Form1 = Nothing, Shown As List(Of String) = Nothing
+        Dim Ini = Path.Combine(通用声明.StrDir, "Params.ini")
+        ' Other test runs on this machine share the program's folder: a start during which
+        ' Params.ini was replaced is tried again.
+        For Attempt = 1 To 3
+            If G IsNot Nothing Then G.Dispose()
+            InD = NewDir()
+            Dim F = Ready(NewDir(), 18)
+            Src = Docs(InD, "a.docx", "b.docx")
+            For Each S In Src
+                Dim D As New Aspose.Words.Document(S)
+                D.Protect(Aspose.Words.ProtectionType.ReadOnly)
+                D.Save(S)
+            Next
+            ' Options as a user leaves them; Params.ini is written by the program's own writer.
+            F.ChOverWR.Checked = True : F.ChOmitFiles.Checked = True : F.ChShutDown.Checked = True : F.ChResume.Checked = False
+            F.ChZipAfter.Checked = True : F.ChSingleZip.Checked = True : F.ChDelZip.Checked = True : F.ChToBin.Checked = True
+            F.RHFDel.Checked = True : F.TFilenameMove.Text = "名字" : F.THeader.Text = "页眉" : F.TDelKeys.Text = "k1"
+            F.RpropertiesSet.Checked = True : F.NInsertMid.Value = 3 : F.CmbSaveas.SelectedIndex = 2
+            F.LDot.Text = "/tmp/模板.dot" : F.ChToGray.Checked = True
+            CallPrivate(F, "SaveOrSetParams", False)
+            Dim Written = File.ReadAllText(Ini)
+            File.WriteAllLines(Path.Combine(通用声明.StrDir, "RebootList.txt"), Src)
+            SaveSetting("DCDocBatDo", "Default", "ShutDown", "1")
+            ' The program starts again (the test host's arguments make it a restart).
+            G = New Form1()
+            Shown = New List(Of String)
+            Dim T = Answering(Shown)
+            G.Show()
+            T.Dispose()
+            If File.Exists(Ini) AndAlso File.ReadAllText(Ini) = Written Then Exit For
         Next
         Try
             Assert.True(G.ChOverWR.Checked And G.ChOmitFiles.Checked And G.ChShutDown.Checked And Not G.ChResume.Checked And Not G.ChStep.Checked)
