@@ -325,7 +325,7 @@ Public Class BatchTests
             F.RpropertiesSet.Checked = True : F.NInsertMid.Value = 3 : F.CmbSaveas.SelectedIndex = 2
             F.LDot.Text = "/tmp/模板.dot" : F.ChToGray.Checked = True
             CallPrivate(F, "SaveOrSetParams", False)
-            Dim Written = File.ReadAllText(Ini)
+            Dim Written = CStr(GetField(F, "Params"))
             File.WriteAllLines(Path.Combine(通用声明.StrDir, "RebootList.txt"), Src)
             SaveSetting("DCDocBatDo", "Default", "ShutDown", "1")
             ' The program starts again (the test host's arguments make it a restart).
@@ -334,7 +334,12 @@ Public Class BatchTests
             Dim T = Answering(Shown)
             G.Show()
             T.Dispose()
-            If File.Exists(Ini) AndAlso File.ReadAllText(Ini) = Written Then Exit For
+            Dim OnDisk = ""
+            Try
+                OnDisk = File.ReadAllText(Ini)
+            Catch ex As IOException
+            End Try
+            If OnDisk = Written Then Exit For
         Next
         Try
             Assert.True(G.ChOverWR.Checked And G.ChOmitFiles.Checked And G.ChShutDown.Checked And Not G.ChResume.Checked And Not G.ChStep.Checked)
