@@ -1,7 +1,7 @@
 Imports System.Reflection
 Imports Aspose.Words
 
-' One loaded Form1 serves every test class, so the classes must not run at the same time.
+' Every test works on the one loaded Form1 and on the program's folder: test classes run one after another.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>Test helpers: the program's form as it starts, its private members reached by reflection, and documents made and read back through the Aspose.Words stand-in.</summary>
@@ -15,7 +15,7 @@ Friend Module Harness
     End Function
 
     ''' <summary>
-    ''' A new Form1 through Form1_Load. Under test the program's folder (StrDir) is the test host's:
+    ''' A new Form1, shown as the program shows its main form (Form1_Load runs). Under test the program's folder (StrDir) is the test host's:
     ''' the registration store is put beside it as it ships beside WelroRa.exe. The host's own
     ''' arguments make the start look like a resume after a restart (Command() &lt;&gt; ""): no resume
     ''' list or saved options are left behind, and the run that follows the load finds no files.
@@ -27,7 +27,7 @@ Friend Module Harness
         File.Delete(Path.Combine(Exe, "Params.ini"))
         Dim F As New Form1()
         Dim T = AnswerMsgBoxes(DialogResult.OK)
-        CallPrivate(F, "Form1_Load", F, EventArgs.Empty)
+        F.Show()
         T.Dispose()
         Return F
     End Function
