@@ -168,6 +168,7 @@ Partial Public Class Form1
             PrinterCheck = True
             On Error Resume Next
 
+            If RprintOnly.Checked = True Or ChMergeAndPrnt.Checked = True Then ' only printing needs the monitor, not a merge alone
             ' The monitor is stored as a .dll in StrDir and copied to an .exe before launch.
             ' ShellExecute starts it in StrDir with the printer name from CmbPrnt as its argument
             ' and show flag 0.
@@ -194,6 +195,7 @@ Partial Public Class Form1
                 End If
 
             End While
+            End If
 
         End If
 
@@ -931,6 +933,9 @@ Partial Public Class Form1
             Next
 
         End If
+
+        ' Item 21 merge: the last merged document of the batch is saved (and printed) here.
+        If MergeMode = True Then MergeSave(True)
 
         ' After any mode, DCDocBackDo is killed only when BackHasRun was set during the run, and
         ' the printer monitor only when this run started it.

@@ -6,11 +6,108 @@ Imports Microsoft.Office.Interop
 Partial Public Class Form1
     Inherits Form
 
+    ''' <summary>
+    ''' Item 21 for one file. With RMerge the file is appended to MergeDoc through MergeBuilder after
+    ''' the separator chosen in CmbInsertBreak (paragraph mark, page break, section break), and the
+    ''' merged document is saved once it holds NMergeMax files; what is left is saved when the batch
+    ''' ends (MergeSave). A file that cannot be opened is left out. Otherwise the file is printed.
+    ''' </summary>
     Private Function PrntOrMerge(ByVal sFile As String)
+        On Error Resume Next
+        If RMerge.Checked Then
+            Dim SrcDoc As New Aspose.Words.Document(sFile)
+            If Err.Number <> 0 Then Return Nothing
+            MergeMode = True
+            If MergeDoc Is Nothing Then
+                MergeDoc = SrcDoc
+                MergeBuilder = New Aspose.Words.DocumentBuilder(MergeDoc)
+            Else
+                MergeBuilder.MoveToDocumentEnd()
+                Select Case CmbInsertBreak.SelectedIndex
+                    Case 1
+                        MergeBuilder.InsertBreak(Aspose.Words.BreakType.PageBreak)
+                    Case 2
+                        MergeBuilder.InsertBreak(Aspose.Words.BreakType.SectionBreakNewPage)
+                    Case Else
+                        MergeBuilder.InsertBreak(Aspose.Words.BreakType.ParagraphBreak)
+                End Select
+                MergeBuilder.InsertDocument(SrcDoc, Aspose.Words.ImportFormatMode.KeepSourceFormatting)
+            End If
+            MergeNum += 1
+            If MergeNum >= NMergeMax.Value Then MergeSave(False)
+        Else
+            PrntFile(sFile)
+        End If
         Return Nothing
     End Function
 
+    ''' <summary>
+    ''' Saves MergeDoc as TMergeName.docx in LDir and lets the next file start a new merged document.
+    ''' Once a batch has been split by NMergeMax its files are numbered (name1, name2, ...); a batch
+    ''' that ends before the first split keeps the plain name. With ChMergeAndPrnt the saved
+    ''' document is printed. BatchEnd closes the batch's numbering.
+    ''' </summary>
+    Private Sub MergeSave(ByVal BatchEnd As Boolean)
+        On Error Resume Next
+        If MergeDoc IsNot Nothing Then
+            If Not BatchEnd Or MergeSaved > 0 Then MergeSaved += 1
+            Dim MergeFile As String = LDir.Text & "\" & TMergeName.Text.Trim & IIf(MergeSaved > 0, MergeSaved, "") & ".docx"
+            MergeDoc.Save(MergeFile)
+            MergeDoc = Nothing : MergeBuilder = Nothing : MergeNum = 0
+            If ChMergeAndPrnt.Checked Then PrntFile(MergeFile)
+        End If
+        If BatchEnd Then MergeSaved = 0 : MergeMode = False
+    End Sub
+
+    ''' <summary>
+    ''' Opens the file in Word (PrntWord, created once per batch) and prints it to CmbPrnt: straight
+    ''' with Word's defaults (ChSinglePrnt), the custom ranges of TPrntCustom (PrintBreaks), or all
+    ''' pages; NCopy copies, all, odd or even pages. The document printed last stays open
+    ''' (PrntDoc) until the next file or the end of the batch, which closes it.
+    ''' </summary>
+    Private Sub PrntFile(ByVal sFile As String)
+        On Error Resume Next
+        If PrntWord Is Nothing Then
+            PrntWord = New Word.Application
+            PrntWord.Visible = False
+            PrntWord.DisplayAlerts = 0
+        End If
+        If PrntDoc IsNot Nothing Then PrntDoc.Saved = True : PrntDoc.Close()
+        PrntWord.ActivePrinter = CmbPrnt.Text
+        PrntDoc = PrntWord.Documents.Open(sFile)
+        If ChSinglePrnt.Checked Then
+            PrntWord.PrintOut()
+        ElseIf RPrntCustom.Checked Then
+            PrintBreaks(PrntWord, TPrntCustom.Text, NCopy.Value)
+        Else
+            '0=wdPrintAllDocument；PageType 0=全部 1=奇数页 2=偶数页
+            PrntWord.PrintOut(Range:=0, Copies:=CInt(NCopy.Value), PageType:=IIf(ChAllPage.Checked, 0, IIf(ChOdd.Checked, 1, 2)), Collate:=ChPage.Checked, ManualDuplexPrint:=ChMamal.Checked)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Prints the page ranges myRange ("1,3-5,8-0") of ObjWordP's active document, Copies times.
+    ''' 0 stands for the last page: for a 32-page document "1,3-5,8-0" prints "1,3-5,8-32" (and
+    ''' "0-5" becomes "32-5", as the panel warns). With ChPrntBrk the numbers are sections
+    ''' ("s1,s3-s5,s8-s9" for 9 sections).
+    ''' </summary>
     Private Sub PrintBreaks(ByRef ObjWordP As Object, ByVal myRange As String, Optional ByVal Copies As Long = 1)
+        Dim Ranges() As String = myRange.Split(","), Pg() As String, LastNo As Long, I As Integer, J As Integer
+        If ChPrntBrk.Checked Then
+            LastNo = ObjWordP.ActiveDocument.Sections.Count
+        Else
+            LastNo = ObjWordP.ActiveDocument.ComputeStatistics(2) '2=wdStatisticPages
+        End If
+        For I = 0 To Ranges.Length - 1
+            Pg = Ranges(I).Split("-")
+            For J = 0 To Pg.Length - 1
+                If Val(Pg(J)) = 0 Then Pg(J) = LastNo
+                If ChPrntBrk.Checked Then Pg(J) = "s" & Pg(J)
+            Next
+            Ranges(I) = Join(Pg, "-")
+        Next
+        '4=wdPrintRangeOfPages
+        ObjWordP.PrintOut(Range:=4, Copies:=Copies, Pages:=Join(Ranges, ","), PageType:=IIf(ChAllPage.Checked, 0, IIf(ChOdd.Checked, 1, 2)), Collate:=ChPage.Checked, ManualDuplexPrint:=ChMamal.Checked)
     End Sub
     ''' <summary>
     ''' Runs one source file through every task checked in ChListWord, in a fixed order, on a single

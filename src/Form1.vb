@@ -211,6 +211,8 @@ Partial Public Class Form1
     ''' </summary>
     Private MergeDoc As Global.Aspose.Words.Document
     Private MergeBuilder As Global.Aspose.Words.DocumentBuilder
+    Private MergeNum As Long '当前合并文档中的文档数
+    Private MergeSaved As Long '本批已保存的合并文档数
     Private ForceDelHF As Boolean
     Private DrawPic As Boolean
     Private MailMerge As Boolean

@@ -10,7 +10,12 @@ Namespace Microsoft.Office.Interop.Word
         Public DisplayAlerts As Object = 0
         Public ReadOnly Documents As New Documents(Me)
         Public ReadOnly Selection As New Selection(Me)
-        Friend ActiveDocument As Document
+        Public ActiveDocument As Document
+        Public ActivePrinter As Object = ""
+
+        ''' <summary>Prints the active document: no printer here, so nothing is done.</summary>
+        Public Sub PrintOut(Optional ByVal Background As Object = Nothing, Optional ByVal Append As Object = Nothing, Optional ByVal Range As Object = Nothing, Optional ByVal OutputFileName As Object = Nothing, Optional ByVal From As Object = Nothing, Optional ByVal [To] As Object = Nothing, Optional ByVal Item As Object = Nothing, Optional ByVal Copies As Object = Nothing, Optional ByVal Pages As Object = Nothing, Optional ByVal PageType As Object = Nothing, Optional ByVal PrintToFile As Object = Nothing, Optional ByVal Collate As Object = Nothing, Optional ByVal FileName As Object = Nothing, Optional ByVal ActivePrinterMacGX As Object = Nothing, Optional ByVal ManualDuplexPrint As Object = Nothing)
+        End Sub
 
         Public Sub Quit(Optional ByVal SaveChanges As Object = Nothing)
             Documents.Items.Clear()
@@ -58,6 +63,18 @@ Namespace Microsoft.Office.Interop.Word
             Doc.Save(CStr(FileName))
             Saved = True
         End Sub
+
+        ''' <summary>Statistic 2 (wdStatisticPages): the page count as the Aspose.Words stand-in lays the pages out.</summary>
+        Public Function ComputeStatistics(ByVal Statistic As Object) As Integer
+            If CInt(Statistic) = 2 Then Return Doc.PageCount
+            Throw New NotSupportedException("Statistic " & Statistic)
+        End Function
+
+        Public ReadOnly Property Sections As Global.Aspose.Words.SectionCollection
+            Get
+                Return Doc.Sections
+            End Get
+        End Property
 
         Public Sub Close(Optional ByVal SaveChanges As Object = Nothing)
             App.Documents.Items.Remove(Me)
