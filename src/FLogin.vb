@@ -32,7 +32,7 @@ Public Class FLogin
         TPassword.Text = GetSetting("LansaTra", "Default", "Password", "")
         Dim TSum As Long = GetSetting("LansaTra", "Default", "TPSum", TotalPrice)
         If (TUser.Text.Trim = "" Or TPassword.Text.Trim = "") And HasRegStr <> "" Then
-            Dim CollectInfo() As String = HasRegStr.Split(vbCrLf)
+            Dim CollectInfo() As String = Split(HasRegStr, vbCrLf)
             TUser.Text = CollectInfo(0)
             TPassword.Text = CollectInfo(1)
             SaveSetting("LansaTra", "Default", "User", TUser.Text)
@@ -255,7 +255,7 @@ Reg:    If VLD Then '登录验证成功
             ElseIf HasRegStr = "" Then
                 MsgBox("密码找回失败，您尚未注册账户！", 16, "消息") : Exit Sub
             End If
-            Dim CollectInfo() As String = HasRegStr.Split(vbCrLf)
+            Dim CollectInfo() As String = Split(HasRegStr, vbCrLf)
             If CollectInfo(0) <> TUser.Text Then
                 MsgBox("密码找回失败，您指定的该用户不存在！", 16, "消息") : Exit Sub
             Else

@@ -28,7 +28,7 @@ Public Class FReg
                 RMonth.Checked = True
             Case 1
                 TotalPrice = 98
-                RHalf.Enabled = True
+                RHalf.Checked = True
             Case 2
                 TotalPrice = 124
                 RYear.Checked = True

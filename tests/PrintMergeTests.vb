@@ -1,6 +1,7 @@
 Imports Aspose.Words
 
 ''' <summary>Item 21 (print / merge only): PrntOrMerge, MergeSave, PrintBreaks and BCmdDo's printer checks.</summary>
+<Collection("Form1")>
 Public Class PrintMergeTests
     ''' <summary>Stands in for Word's application and document in a test: records what is opened and printed.</summary>
     Public Class WordRecorder
@@ -98,6 +99,7 @@ Public Class PrintMergeTests
         Dim First = TextOf(Path.Combine(D, "合并1.docx")).Split(vbFormFeed)
         Assert.Equal({"doc1", "doc2", "doc3", "doc4", "doc5" & vbCr & "second", "doc7", "doc8", "doc9", "doc10", "doc11"}, First.Select(Function(X) X.Trim(vbCr)).ToArray)
         Assert.Equal("doc12" & vbCr, TextOf(Path.Combine(D, "合并2.docx")))
+        Assert.Contains(Shown, Function(M) M.Contains("是——先体验"))
         Assert.DoesNotContain(Shown, Function(M) M.StartsWith("打印机状态"))
         Assert.False(File.Exists(Path.Combine(D, "合并.docx")))
     End Sub
