@@ -62,8 +62,12 @@ Public Class PrintMergeTests
         Dim Expected = {"a1" & vbCr & "a2" & vbCr & vbCr & "b1" & vbCr & vbCr & "c1" & vbCr,
                         "a1" & vbCr & "a2" & vbFormFeed & vbCr & "b1" & vbFormFeed & vbCr & "c1" & vbCr,
                         "a1" & vbCr & "a2" & vbCr & vbCr & "b1" & vbCr & vbCr & "c1" & vbCr}
+        Dim W As New WordRecorder
         For Sep = 0 To 2
             Dim F = MergeForm(D, "m" & Sep, Sep)
+            ' The last one is printed after the merge (ChMergeAndPrnt) to the test's Word.
+            F.ChMergeAndPrnt.Checked = (Sep = 2)
+            SetField(F, "PrntWord", If(Sep = 2, W, Nothing))
             For Each S In Srcs
                 CallPrivate(F, "DCWordHandle", S, Path.Combine(D, "out", Path.GetFileName(S)))
             Next
@@ -74,6 +78,10 @@ Public Class PrintMergeTests
             Assert.Equal(If(Sep = 2, 3, 1), Merged.Sections.Count)
             Assert.Null(GetField(F, "MergeDoc"))
         Next
+        Assert.EndsWith("m2.docx", W.Opened.Single)
+        Assert.Single(W.Printed)
+        SetField(LoadedForm(), "PrntWord", Nothing) : SetField(LoadedForm(), "PrntDoc", Nothing)
+        LoadedForm().ChMergeAndPrnt.Checked = False
         Assert.False(Directory.Exists(Path.Combine(D, "out")))
     End Sub
 
