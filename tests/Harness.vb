@@ -1,6 +1,9 @@
 Imports System.Reflection
 Imports Aspose.Words
 
+' All tests share one loaded Form1, its message boxes and the settings store: they run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>Test helpers: the program's form as it starts, its private members reached by reflection, and documents made and read back through the Aspose.Words stand-in.</summary>
 Friend Module Harness
     Private Loaded As Form1

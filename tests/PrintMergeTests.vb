@@ -1,7 +1,6 @@
 Imports Aspose.Words
 
 ''' <summary>Item 21 (print / merge only): PrntOrMerge, MergeSave, PrintBreaks and BCmdDo's printer checks.</summary>
-<Collection("Form1")>
 Public Class PrintMergeTests
     ''' <summary>Stands in for Word's application and document in a test: records what is opened and printed.</summary>
     Public Class WordRecorder

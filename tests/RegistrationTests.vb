@@ -6,7 +6,6 @@ Imports Aspose.Words
 ''' the forms write; the original store, settings and the module's registration state come back
 ''' afterwards. No activation date or paid state is written: VLD stays False throughout.
 ''' </summary>
-<Collection("Form1")>
 Public Class RegistrationTests
     Implements IDisposable
 
