@@ -1,7 +1,5 @@
-' Stand-in for Aspose.Words (a paid library, not to be used): the members items 7 and 15 call that
-' other branches stand in for as well (branch i5-13: BreakType, ImportFormatMode, InsertBreak,
-' InsertDocument; branch i11-12: ImportFormatMode, GetAncestor, InsertDocument). Keep one of each
-' when merging. InsertDocument here: the source's blocks go in
+' Stand-in for Aspose.Words (a paid library, not to be used): breaks and whole-document insertion,
+' as items 15, 21 and 26 call them. InsertDocument: the source's blocks go in
 ' before the cursor's paragraph when the cursor is at its start, after it when the cursor is at its
 ' end or the paragraph is empty, else between the halves of the split paragraph; they bring their
 ' pictures and other parts, links and missing styles, but not their lists (numbering is dropped),
