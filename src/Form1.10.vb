@@ -298,7 +298,7 @@ Partial Public Class Form1
         BDelIndir.Enabled = False
 
         ' HasPropertiesDel is 0 when item 8 is unchecked, 1 with RPropertiesDel, and otherwise 2,
-        ' or 3 when ChFilenameToTitle is also checked. HasFontReplace becomes 1 only with item 26,
+        ' or 3 when ChFilenameToTitle is also checked. HasFontReplace becomes 1 only with item 6,
         ' RClsLink and ChKeepLinks.
         Dim HasFontReplace As Integer = 0
         Dim HasPropertiesDel As Integer
@@ -314,7 +314,7 @@ Partial Public Class Form1
             End If
         End If
 
-        If ChListWord.GetItemCheckState(26) = Windows.Forms.CheckState.Checked Then
+        If ChListWord.GetItemCheckState(6) = Windows.Forms.CheckState.Checked Then
             If RClsLink.Checked And ChKeepLinks.Checked Then
                 HasFontReplace = 1
             End If

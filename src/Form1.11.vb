@@ -43,16 +43,13 @@ Partial Public Class Form1
         ' output when CmbDateSet index 1 is chosen.
         mOriFileDate = File.GetLastWriteTime(sFile)
 
-        '处理文档的背景
+        '提取文档中的图片
         If _
             ChListWord.GetItemCheckState(27) = CheckState.Checked Then
-            ' Item 27 works on the whole batch, not on this file. BackHasDone makes BackDocHandle
-            ' run once, and here doc and builder are still Nothing. Setting Abrt tells the caller
-            ' not to go on to the next file.
+            ' Item 27 only saves this file's pictures into OutFile's folder (split at its last "\" or
+            ' "/"), one file a picture; the status line shows the count, and nothing else is done.
             DrawPic = True
-            If Not BackHasDone Then BackDocHandle(sFile, OutFile, CmdLine, doc, builder)
-            BackHasDone = True
-            Abrt = True
+            Me.LSt.Text = "正在提取图片中..." & Pi + 1 & "/" & Total & "；本文档图片数：" & ExtractImages(sFile, Strings.Left(OutFile, InStrRev(Replace(OutFile, "\", "/"), "/") - 1), CmbPicSaveas.Text, If(ChSmallSize.Checked, NSmallWid.Value, 0), If(ChSmallSize.Checked, NSmallHeight.Value, 0))
             Return GoOn
         End If
 
@@ -181,6 +178,8 @@ Partial Public Class Form1
                 DelPics(sFile, OutFile, doc, builder)
             End If
         End If
+        If ChListWord.GetItemCheckState(24) = CheckState.Checked Then doc.Unprotect() : PicsOps(sFile, OutFile, doc, builder) '图片专用处理 序号24
+        If ChListWord.GetItemCheckState(6) = CheckState.Checked Then doc.Unprotect() : HypersEdit(sFile, OutFile, doc, builder, True) '超链接处理 序号6
 
         If ChListWord.GetItemCheckState(13) = CheckState.Checked Then '转换多余内容
             On Error Resume Next
@@ -367,7 +366,7 @@ Partial Public Class Form1
         End If
 
         If ChListWord.GetItemCheckState(26) = CheckState.Checked And ChToHyper.Checked Then
-            DCMailMerge(LDir.Text, LDot.Text, False, sFile, OutFile, doc, builder)
+            DCMailMerge(LDir.Text, LDot.Text, True, sFile, OutFile, doc, builder)
         End If
 
         ' The loop exists only to repeat the save after VB runtime error 61, disk full. Any other

@@ -85,10 +85,76 @@ Partial Public Class Form1
     End Sub
 
     Private Function HypersEdit(ByVal sFile As String, Optional ByVal OutFile As String = "", Optional ByRef doc As Aspose.Words.Document = Nothing, Optional ByRef builder As DocumentBuilder = Nothing, Optional ByVal NotSave As Boolean = False)
-
+        On Error Resume Next
+        If doc Is Nothing Then doc = New Aspose.Words.Document(sFile) : builder = New DocumentBuilder(doc)
+        If RClsLink.Checked Then
+            '删除超链接，或保留文字/对象只取消链接
+            DelOrUnlinkHypers(sFile, OutFile, doc, builder, ChKeepLinks.Checked)
+        Else
+            '使用新的超链接地址替换
+            For Each Hyper As Object In HyperTargets(doc)
+                If TypeOf Hyper Is Shape Then Hyper.HRef = TNewLink.Text Else Hyper.Address = TNewLink.Text
+            Next
+        End If
+        ' Called from the low-speed path and from DCWordHandle with NotSave, as their callers save
+        ' the document themselves.
+        If Not NotSave And OutFile <> "" Then doc.Save(OutFile)
     End Function
     Private Function DelOrUnlinkHypers(ByVal sFile As String, Optional ByVal OutFile As String = "", Optional ByRef doc As Aspose.Words.Document = Nothing, Optional ByRef builder As DocumentBuilder = Nothing, Optional ByVal KeepText As Boolean = False)
+        On Error Resume Next
+        If doc Is Nothing Then doc = New Aspose.Words.Document(sFile) : builder = New DocumentBuilder(doc)
+        For Each Hyper As Object In HyperTargets(doc)
+            If TypeOf Hyper Is Shape Then
+                ' A picture or shape keeps itself when only the link goes (KeepText) or when only the
+                ' text is to be cleared (ChRemoveLink); otherwise it is deleted with its link.
+                If KeepText Or ChRemoveLink.Checked Then Hyper.HRef = "" Else Hyper.Remove()
+            ElseIf KeepText Then
+                Hyper.Unlink()
+            Else
+                Hyper.Remove()
+            End If
+        Next
+    End Function
 
+    ''' <summary>
+    ''' The hyperlinks item 6 works on: hyperlink fields (those inside text boxes and shapes only
+    ''' with ChHyperDeep) and pictures or shapes with their own link (only with ChTextBoxShape, or
+    ''' pictures picked by ChPicLink). With ChCustomHyper, ChContentLink keeps those whose address
+    ''' contains TContLink, else ChTextLink keeps the text links and ChPicLink the picture links of
+    ''' the CmbLinkStyle wrapping.
+    ''' </summary>
+    Private Function HyperTargets(ByVal doc As Aspose.Words.Document) As ArrayList
+        Dim L As New ArrayList, ByList As Boolean = ChCustomHyper.Checked And Not ChContentLink.Checked
+        For Each Fld As Aspose.Words.Fields.Field In doc.Range.Fields
+            If Fld.Type <> Aspose.Words.Fields.FieldType.FieldHyperlink Then Continue For
+            If Not ChHyperDeep.Checked And Fld.Start.GetAncestor(NodeType.Shape) IsNot Nothing Then Continue For
+            If ByList Then
+                If ChTextLink.Checked Then L.Add(Fld)
+            ElseIf Not ChCustomHyper.Checked Or InStr(CType(Fld, Aspose.Words.Fields.FieldHyperlink).Address, TContLink.Text) > 0 Then
+                L.Add(Fld)
+            End If
+        Next
+        For Each Shp As Shape In doc.GetChildNodes(NodeType.Shape, True)
+            If Shp.HRef = "" Then Continue For
+            If ByList Then
+                If Not (ChPicLink.Checked And Shp.HasImage) Then Continue For
+                '图片版式：所有、嵌入型、非嵌入型、四周型、紧密型、穿越型、浮于文字上方、浮于文字下方、上下型
+                Select Case CmbLinkStyle.SelectedIndex
+                    Case 1 : If Not Shp.IsInline Then Continue For
+                    Case 2 : If Shp.IsInline Then Continue For
+                    Case 3 : If Shp.WrapType <> WrapType.Square Then Continue For
+                    Case 4 : If Shp.WrapType <> WrapType.Tight Then Continue For
+                    Case 5 : If Shp.WrapType <> WrapType.Through Then Continue For
+                    Case 6 : If Shp.WrapType <> WrapType.None Or Shp.BehindText Then Continue For
+                    Case 7 : If Shp.WrapType <> WrapType.None Or Not Shp.BehindText Then Continue For
+                    Case 8 : If Shp.WrapType <> WrapType.TopBottom Then Continue For
+                End Select
+                L.Add(Shp)
+            ElseIf ChTextBoxShape.Checked And (Not ChCustomHyper.Checked Or InStr(Shp.HRef, TContLink.Text) > 0) Then
+                L.Add(Shp)
+            End If
+        Next
+        Return L
     End Function
 
     Private Function GetRndText() As String
@@ -114,7 +180,76 @@ Partial Public Class Form1
 
     End Function
     Private Function PicsOps(ByVal sFile As String, ByVal OutFile As String, Optional ByRef doc As Aspose.Words.Document = Nothing, Optional ByRef builder As DocumentBuilder = Nothing)
-
+        On Error Resume Next
+        Dim Shp As Shape, Hit As Boolean, Wmm As Double, Hmm As Double
+        ' Sizes are compared in whole millimetres, so a 20.4 mm picture counts as 20 mm.
+        Dim Cmp = Function(V As Double, Op As String, N As Double) (Op = "<=" And V <= N) Or (Op = "=" And V = N) Or (Op = ">=" And V >= N) Or (Op = ">" And V > N) Or (Op = "<" And V < N) Or (Op = "<>" And V <> N)
+        For Each Shp In doc.GetChildNodes(NodeType.Shape, True)
+            If Not Shp.HasImage Then Continue For
+            Hit = True
+            If RShapeCustom.Checked Then '自定义目标图片
+                If ChOriSize.Checked Then
+                    Wmm = Shp.ImageData.ImageSize.WidthPoints * 25.4 / 72 : Hmm = Shp.ImageData.ImageSize.HeightPoints * 25.4 / 72
+                Else
+                    Wmm = Shp.Width * 25.4 / 72 : Hmm = Shp.Height * 25.4 / 72
+                End If
+                If ChPicWid.Checked Then Hit = Hit And Cmp(Math.Round(Wmm), CmbPicW.Text, NPicWid.Value)
+                If ChPicHeight.Checked Then Hit = Hit And Cmp(Math.Round(Hmm), CmbPicHeight.Text, NPicHeight.Value)
+                If ChAlternativeText.Checked Then Hit = Hit And InStr(Shp.AlternativeText, TAlternativeText.Text) > 0
+                If ChHyperOri.Checked Then Hit = Hit And InStr(Shp.HRef, THyperOri.Text) > 0
+                If ChScreenTips.Checked Then Hit = Hit And InStr(Shp.ScreenTip, TScreenTips.Text) > 0
+                '版式：所有、仅嵌入式、仅浮动式、仅浮于文字上方、仅浮于文字下方
+                Select Case CmbSytle.SelectedIndex
+                    Case 1 : Hit = Hit And Shp.IsInline
+                    Case 2 : Hit = Hit And Not Shp.IsInline
+                    Case 3 : Hit = Hit And Shp.WrapType = WrapType.None And Not Shp.BehindText
+                    Case 4 : Hit = Hit And Shp.WrapType = WrapType.None And Shp.BehindText
+                End Select
+            End If
+            If Not Hit Then Continue For
+            If RDelPics.Checked Then
+                Shp.Remove()
+            ElseIf RPicReplace.Checked Then
+                Shp.ImageData.SetImage(TNewPic.Text)
+            Else '重设图片
+                If ChZoom.Checked Then
+                    Shp.Width = Shp.Width * NPicZoom.Value / 100 : Shp.Height = Shp.Height * NPicZoom.Value / 100
+                Else
+                    If ChResetW.Checked Then Shp.Width = ConvertUtil.MillimeterToPoint(NResetW.Value)
+                    If ChResetH.Checked Then Shp.Height = ConvertUtil.MillimeterToPoint(NResetH.Value)
+                End If
+                If ChRotate.Checked Then Shp.Rotation = NRotate.Value
+                If ChInLine.Checked Then Shp.WrapType = WrapType.Inline
+                If ChFloat.Checked Then
+                    '文字环绕：浮于文字上方、浮于文字下方、四周型、上下型
+                    Select Case CmbPicLayer.SelectedIndex
+                        Case 0 : Shp.WrapType = WrapType.None : Shp.BehindText = False
+                        Case 1 : Shp.WrapType = WrapType.None : Shp.BehindText = True
+                        Case 2 : Shp.WrapType = WrapType.Square
+                        Case 3 : Shp.WrapType = WrapType.TopBottom
+                    End Select
+                End If
+                ' Centring places a floating picture; an inline one moves with its text.
+                If ChHorizone.Checked Then Shp.HorizontalAlignment = Aspose.Words.Drawing.HorizontalAlignment.Center
+                If ChVertical.Checked Then Shp.VerticalAlignment = Aspose.Words.Drawing.VerticalAlignment.Center
+                If ChResetALt.Checked Then Shp.AlternativeText = TResetAlt.Text
+                If ChResetHyper.Checked Then Shp.HRef = TResetHyper.Text
+                If ChScreenTip.Checked Then Shp.ScreenTip = TScreenTip.Text
+                ' -100..100 maps to 0..1, with 0 leaving the picture unchanged.
+                If ChConBrt.Checked Then Shp.ImageData.Brightness = (NBright.Value + 100) / 200 : Shp.ImageData.Contrast = (NContrast.Value + 100) / 200
+                If ChCrop.Checked Then
+                    ' Crops are fractions of the picture: percentages directly, millimetres against
+                    ' the picture's current size.
+                    If ChPercent.Checked Then
+                        Shp.ImageData.CropTop = NCropTop.Value / 100 : Shp.ImageData.CropBottom = NCropBottom.Value / 100
+                        Shp.ImageData.CropLeft = NCropLeft.Value / 100 : Shp.ImageData.CropRight = NCropRight.Value / 100
+                    Else
+                        Shp.ImageData.CropTop = ConvertUtil.MillimeterToPoint(NCropTop.Value) / Shp.Height : Shp.ImageData.CropBottom = ConvertUtil.MillimeterToPoint(NCropBottom.Value) / Shp.Height
+                        Shp.ImageData.CropLeft = ConvertUtil.MillimeterToPoint(NCropLeft.Value) / Shp.Width : Shp.ImageData.CropRight = ConvertUtil.MillimeterToPoint(NCropRight.Value) / Shp.Width
+                    End If
+                End If
+            End If
+        Next
     End Function
 
 
@@ -151,11 +286,70 @@ Partial Public Class Form1
     End Function
 
     Private Function DCMailMerge(ByVal OutPath As String, ByVal TemplateFile As String, Optional ByVal ToHyper As Boolean = False, Optional ByVal sFile As String = "", Optional ByVal OutFile As String = "", Optional ByRef doc As Aspose.Words.Document = Nothing, Optional ByRef builder As DocumentBuilder = Nothing)
-
+        On Error Resume Next
+        Dim Mi As Integer
+        ' MergeListName and MergeDatas are the two boxes split into lines by BCmdDo; each piece
+        ' after the first starts with the line feed of the line break, which Trim drops.
+        If ToHyper Then
+            '文本转超链接：第i个文字转为第i个网址的超链接
+            For Mi = 0 To UBound(MergeListName)
+                If MergeListName(Mi).Trim <> "" And Mi <= UBound(MergeDatas) Then ConvertTextToHyperlink(sFile, MergeListName(Mi).Trim, MergeDatas(Mi).Trim, OutFile, doc, builder)
+            Next
+            Return Nothing
+        End If
+        '邮件合并：每条记录由模板生成一个新文档，以第一个合并标记的内容命名；模板.dot/.dotx/.dotm存为.doc/.docx/.docm
+        Dim Ext As String = Replace(LCase(Mid(TemplateFile, InStrRev(TemplateFile, "."))), ".dot", ".doc")
+        Dim Rec() As String, Names(UBound(MergeListName)) As String, MDoc As Aspose.Words.Document, Ri As Integer, Done As Integer
+        For Mi = 0 To UBound(MergeListName)
+            Names(Mi) = MergeListName(Mi).Trim.Trim("{"c, "}"c)
+        Next
+        For Ri = 0 To UBound(MergeDatas)
+            If MergeDatas(Ri).Trim = "" Then Continue For
+            Rec = Split(MergeDatas(Ri).Trim, "\\")
+            MDoc = New Aspose.Words.Document(TemplateFile)
+            If ChFields.Checked Then
+                '域标记：填写模板中与标记同名的合并域
+                MDoc.MailMerge.Execute(Names, Rec)
+            Else
+                For Mi = 0 To UBound(MergeListName)
+                    If MergeListName(Mi).Trim <> "" And Mi <= UBound(Rec) Then MDoc.Range.Replace(MergeListName(Mi).Trim, Rec(Mi), True, False)
+                Next
+            End If
+            MDoc.Save(OutPath & "\" & Regex.Replace(Rec(0), "[\""\<\>\\\|\/\*\?\:]", "").Trim & Ext)
+            Done += 1
+            LSt.Text = "正在邮件合并中..." & Done & "/" & UBound(MergeDatas) + 1
+            Application.DoEvents()
+        Next
     End Function
 
     Private Function ConvertTextToHyperlink(ByVal sFile As String, ByVal FindText As String, ByVal HyperLinkUrl As String, Optional ByVal OutFile As String = "", Optional ByRef Doc As Aspose.Words.Document = Nothing, Optional ByRef builder As DocumentBuilder = Nothing)
-
+        On Error Resume Next
+        If Doc Is Nothing Then Doc = New Aspose.Words.Document(sFile) : builder = New DocumentBuilder(Doc)
+        If FindText = "" Then Return Nothing
+        ' Replacing the text with itself gathers each occurrence into the run where it starts, so
+        ' the search below finds it within one run.
+        Doc.Range.Replace(FindText, FindText, True, False)
+        Dim P As Integer, Pre As Run
+        For Each Rn As Run In Doc.GetChildNodes(NodeType.Run, True)
+            P = InStr(Rn.Text, FindText)
+            Do While P > 0
+                ' The text before the match stays in a copy of the run; the match is dropped and the
+                ' new link, picture or document goes in front of the rest.
+                If P > 1 Then Pre = Rn.Clone(True) : Pre.Text = Strings.Left(Rn.Text, P - 1) : CType(Rn.ParentNode, CompositeNode).InsertBefore(Pre, Rn)
+                Rn.Text = Mid(Rn.Text, P + Len(FindText))
+                builder.MoveTo(Rn)
+                If ChRepAsImg.Checked Then '替换为图片(图片链接到网址)
+                    builder.InsertImage(LRepImg.Text).HRef = HyperLinkUrl
+                ElseIf ChReplaceDoc.Checked Then '替换为文档
+                    builder.InsertDocument(New Aspose.Words.Document(LRepImg.Text), ImportFormatMode.KeepSourceFormatting)
+                Else
+                    builder.Font.Color = Color.Blue : builder.Font.Underline = Underline.Single
+                    builder.InsertHyperlink(FindText, HyperLinkUrl, False)
+                    builder.Font.Color = Color.Black : builder.Font.Underline = Underline.None
+                End If
+                P = InStr(Rn.Text, FindText)
+            Loop
+        Next
     End Function
 
     ''' <summary>
@@ -320,7 +514,37 @@ Partial Public Class Form1
 
 
     Private Function ExtractImages(ByVal sFile As String, ByVal Path As String, Optional ByVal Ext As String = "jpeg", Optional ByVal W As Long = 0, Optional ByVal H As Long = 0) As Long
-
+        On Error Resume Next
+        Dim Doc As New Aspose.Words.Document(sFile), Bmp As Bitmap, N As Long, X As Integer, Y As Integer, C As Color, G As Integer
+        Dim Fmt As Imaging.ImageFormat = Imaging.ImageFormat.Jpeg, Dpi As Single = Val(CmbDPI.Text)
+        If Ext = "tiff" Then Fmt = Imaging.ImageFormat.Tiff
+        If Ext = "png" Then Fmt = Imaging.ImageFormat.Png
+        If Ext = "gif" Then Fmt = Imaging.ImageFormat.Gif
+        If Ext = "bmp" Then Fmt = Imaging.ImageFormat.Bmp
+        Dim Base As String = IO.Path.GetFileNameWithoutExtension(sFile)
+        For Each Shp As Shape In Doc.GetChildNodes(NodeType.Shape, True)
+            If Not Shp.HasImage Then Continue For
+            Bmp = New Bitmap(New MemoryStream(Shp.ImageData.ImageBytes))
+            '过滤小图片：宽、高都不超过W×H像素的不提取
+            If Bmp.Width <= W And Bmp.Height <= H Then Continue For
+            Bmp = New Bitmap(Bmp)
+            If ChToGray.Checked Or ChToWhiteBlack.Checked Then
+                For X = 0 To Bmp.Width - 1
+                    For Y = 0 To Bmp.Height - 1
+                        C = Bmp.GetPixel(X, Y)
+                        G = (C.R * 299 + C.G * 587 + C.B * 114) \ 1000
+                        If ChToWhiteBlack.Checked Then G = If(G < 128, 0, 255)
+                        Bmp.SetPixel(X, Y, Color.FromArgb(C.A, G, G, G))
+                    Next
+                Next
+            End If
+            ' "自动" gives 0 and keeps the picture's own resolution.
+            If Dpi > 0 Then Bmp.SetResolution(Dpi, Dpi)
+            N += 1
+            Bmp.Save(Path & "\" & Base & "_" & N & "." & Ext, Fmt)
+            Bmp.Dispose()
+        Next
+        ExtractImages = N
     End Function
 
     ''' <summary>

@@ -34,12 +34,12 @@ Partial Public Class Form1
         ' Pending window messages are processed here so the list and the dependent controls
         ' repaint before the next rule changes more items.
         Application.DoEvents()
-        ' Ticking item 26 while ChToHyper is off ticks every other item in the list, but item 26
-        ' itself is left as the user set it.
+        ' Ticking item 26 while ChToHyper is off unticks every other item in the list, as the merge
+        ' ignores all other operations; item 26 itself is left as the user set it.
         If ChListWord.SelectedIndex = 26 And CH And Not ChToHyper.Checked Then
             For I As Integer = 0 To ChListWord.Items.Count - 1
                 If I <> 26 Then
-                    ChListWord.SetItemCheckState(I, CheckState.Checked)
+                    ChListWord.SetItemCheckState(I, CheckState.Unchecked)
                 End If
             Next
         End If
