@@ -541,7 +541,11 @@ Partial Public Class Form1
             ' "自动" gives 0 and keeps the picture's own resolution.
             If Dpi > 0 Then Bmp.SetResolution(Dpi, Dpi)
             N += 1
-            Bmp.Save(Path & "\" & Base & "_" & N & "." & Ext, Fmt)
+            ' Saved through a FileStream, which maps the "\" of the path on this host as other file
+            ' access does (Bitmap.Save with a path hands it to the native library unmapped).
+            Using Fs As New FileStream(Path & "\" & Base & "_" & N & "." & Ext, FileMode.Create)
+                Bmp.Save(Fs, Fmt)
+            End Using
             Bmp.Dispose()
         Next
         ExtractImages = N

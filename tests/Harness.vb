@@ -1,6 +1,9 @@
 Imports System.Reflection
 Imports Aspose.Words
 
+' One loaded Form1 is shared by every test class, so the classes must not run in parallel.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>Test helpers: the program's form as it starts, its private members reached by reflection, and documents made and read back through the Aspose.Words stand-in.</summary>
 Friend Module Harness
     Private Loaded As Form1
