@@ -156,6 +156,26 @@ Public Class LinksPicturesTests
     End Sub
 
     <Fact>
+    Public Sub Item26WithChFieldsFillsTheTemplatesMergeFields()
+        Dim F = LoadedForm(), D = NewDir(), Out = Path.Combine(D, "out")
+        Directory.CreateDirectory(Out)
+        Dim Tpl = MakeDocx(Path.Combine(D, "tpl.docx"), "致")
+        Using P = DocumentFormat.OpenXml.Packaging.WordprocessingDocument.Open(Tpl, True)
+            P.MainDocumentPart.Document.Body.Descendants(Of DocumentFormat.OpenXml.Wordprocessing.Paragraph).First.AppendChild(
+                New DocumentFormat.OpenXml.Wordprocessing.SimpleField(New DocumentFormat.OpenXml.Wordprocessing.Run(New DocumentFormat.OpenXml.Wordprocessing.Text("«姓名»"))) With {.Instruction = " MERGEFIELD 姓名 "})
+        End Using
+        MergeOpts(F, False, "{姓名}", "王五\\")
+        F.LDot.Text = Tpl : F.LDir.Text = Out : F.LRepImg.Text = Path.Combine(D, "data.xls")
+        File.WriteAllText(F.LRepImg.Text, "")
+        F.ChFields.Checked = True
+        SetField(F, "Abrt", False)
+        CallPrivate(F, "DCWordHandle", Tpl, Path.Combine(D, "x.docx"))
+        Assert.Equal("致王五" & vbCr, TextOf(Path.Combine(Out, "王五.docx")))
+        F.ChFields.Checked = False
+        SetField(F, "Abrt", False)
+    End Sub
+
+    <Fact>
     Public Sub Item26TurnsEveryOccurrenceIntoItsHyperlink()
         Dim F = LoadedForm(), D = NewDir(), Out = Path.Combine(D, "out.docx")
         MergeOpts(F, True, "Foo" & vbCrLf & "Bar", "http://foo.example/" & vbCrLf & "http://bar.example/")
@@ -188,9 +208,9 @@ Public Class LinksPicturesTests
     <Fact>
     Public Sub TickingItem26ForMergeUnticksTheOthers()
         Dim F = LoadedForm()
-        F.ChToHyper.Checked = False
+        MergeOpts(F, False, "", "")
         TickOnly(F, 3, 14, 26)
-        F.ChListWord.SelectedIndex = -1 : F.ChListWord.SelectedIndex = 26
+        F.ChListWord.SelectedIndex = 10 : F.ChListWord.SelectedIndex = 26
         Assert.Equal(CheckState.Unchecked, F.ChListWord.GetItemCheckState(3))
         Assert.Equal(CheckState.Unchecked, F.ChListWord.GetItemCheckState(14))
         Assert.Equal(CheckState.Unchecked, F.ChListWord.GetItemCheckState(27))
