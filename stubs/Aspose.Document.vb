@@ -144,7 +144,7 @@ Namespace Aspose.Words
         End Property
 
         ''' <summary>A deep copy: the whole package.</summary>
-        Public Function Clone() As Document
+        Public Overloads Function Clone() As Document
             Package.Save()
             Return New Document(Stream)
         End Function

@@ -101,9 +101,6 @@ Namespace Aspose.Words
             Return NewChild
         End Function
 
-        Public Function Clone(ByVal IsCloneChildren As Boolean) As Node
-            Return New Paragraph(El.CloneNode(IsCloneChildren), Document)
-        End Function
     End Class
 
     Partial Public Class HeaderFooter
@@ -133,29 +130,6 @@ Namespace Aspose.Words.Drawing
         Margin = 0
         Page = 1
         Paragraph = 2
-    End Enum
-
-    Public Enum HorizontalAlignment
-        None = 0
-        Left = 1
-        Center = 2
-        Right = 3
-    End Enum
-
-    Public Enum VerticalAlignment
-        None = 0
-        Top = 1
-        Center = 2
-        Bottom = 3
-    End Enum
-
-    Public Enum WrapType
-        Inline = 0
-        TopBottom = 1
-        Square = 2
-        None = 3
-        Tight = 4
-        Through = 5
     End Enum
 
     Partial Public Class Shape
@@ -224,7 +198,7 @@ Namespace Aspose.Words.Drawing
             Next
         End Sub
 
-        Public Function Clone(ByVal IsCloneChildren As Boolean) As Node
+        Public Overrides Function Clone(ByVal IsCloneChildren As Boolean) As Node
             Dim Top = Outer(El)
             If Top Is El Then Return New Shape(El.CloneNode(True), Document)
             Return New Shape(Top.CloneNode(True).Descendants.First(Function(E) IsShapeElement(E)), Document)
@@ -272,26 +246,20 @@ Namespace Aspose.Words.Drawing
             Return V
         End Function
 
-        Public Property Width As Double
+        ''' <summary>True for a VML shape (in w:pict), False for DrawingML.</summary>
+        Friend ReadOnly Property IsVml As Boolean
             Get
-                Return SizeOf("width")
+                Return El.NamespaceUri = VmlNs
             End Get
-            Set(ByVal value As Double)
-                SetStyle("width", Pt(value))
-            End Set
         End Property
 
-        Public Property Height As Double
-            Get
-                Return SizeOf("height")
-            End Get
-            Set(ByVal value As Double)
-                SetStyle("height", Pt(value))
-            End Set
-        End Property
+        ''' <summary>A VML shape's size in points, set through its style.</summary>
+        Private Sub SetVmlSize(ByVal Key As String, ByVal Value As Double)
+            SetStyle(Key, Pt(Value))
+        End Sub
 
-        ''' <summary>Degrees clockwise; VML keeps it as 0..359.</summary>
-        Public Property Rotation As Double
+        ''' <summary>A VML shape's rotation: degrees clockwise; VML keeps it as 0..359.</summary>
+        Private Property VmlRotation As Double
             Get
                 Dim V = Val(GetStyle("rotation"))
                 Return If(V > 180, V - 360, V)
@@ -344,41 +312,19 @@ Namespace Aspose.Words.Drawing
             End Set
         End Property
 
-        Public WriteOnly Property HorizontalAlignment As HorizontalAlignment
-            Set(ByVal value As HorizontalAlignment)
-                SetStyle("mso-position-horizontal", If(CInt(value) = 0, Nothing, {"", "left", "center", "right"}(CInt(value))))
-            End Set
-        End Property
-
-        Public WriteOnly Property VerticalAlignment As VerticalAlignment
-            Set(ByVal value As VerticalAlignment)
-                SetStyle("mso-position-vertical", If(CInt(value) = 0, Nothing, {"", "top", "center", "bottom"}(CInt(value))))
-            End Set
-        End Property
-
-        ''' <summary>Inline puts the shape in the line; any other wrapping floats it (position:absolute).</summary>
-        Public WriteOnly Property WrapType As WrapType
-            Set(ByVal value As WrapType)
-                SetStyle("position", If(CInt(value) = 0, Nothing, "absolute"))
-            End Set
-        End Property
-
-        ''' <summary>Behind the text: a negative z-index, as Word gives its watermarks.</summary>
-        Public WriteOnly Property BehindText As Boolean
-            Set(ByVal value As Boolean)
-                SetStyle("z-index", If(value, "-251657216", "251659264"))
-            End Set
-        End Property
+        ''' <summary>A VML shape's alignment, wrapping (inline, or floating: position:absolute) and place behind the text (a negative z-index, as Word gives its watermarks).</summary>
+        Private Sub SetVmlPlace(ByVal Key As String, ByVal Value As Integer)
+            Select Case Key
+                Case "mso-position-horizontal" : SetStyle(Key, If(Value = 0, Nothing, {"", "left", "center", "right"}(Value)))
+                Case "mso-position-vertical" : SetStyle(Key, If(Value = 0, Nothing, {"", "top", "center", "bottom"}(Value)))
+                Case "position" : SetStyle(Key, If(Value = 0, Nothing, "absolute"))
+                Case "z-index" : SetStyle(Key, If(Value <> 0, "-251657216", "251659264"))
+            End Select
+        End Sub
 
         Public ReadOnly Property TextPath As TextPath
             Get
                 Return New TextPath(El.Elements.First(Function(E) E.LocalName = "textpath"))
-            End Get
-        End Property
-
-        Public ReadOnly Property ImageData As ImageData
-            Get
-                Return New ImageData(Me)
             End Get
         End Property
     End Class
@@ -408,52 +354,4 @@ Namespace Aspose.Words.Drawing
         End Property
     End Class
 
-    ''' <summary>The picture of a VML shape (v:imagedata).</summary>
-    Public Class ImageData
-        Private ReadOnly Shp As Shape
-
-        Friend Sub New(ByVal Shp As Shape)
-            Me.Shp = Shp
-        End Sub
-
-        Private Function El() As OpenXmlElement
-            Return Shp.El.Elements.First(Function(E) E.LocalName = "imagedata")
-        End Function
-
-        ''' <summary>Takes the picture from the file; its image part is made when the shape is placed in a part.</summary>
-        Public Sub SetImage(ByVal FileName As String)
-            El.SetAttribute(New OpenXmlAttribute("src", "", IO.Path.GetFullPath(FileName)))
-            El.SetAttribute(New OpenXmlAttribute("o", "title", Shape.OfficeNs, IO.Path.GetFileNameWithoutExtension(FileName)))
-        End Sub
-
-        Public ReadOnly Property ImageSize As ImageSize
-            Get
-                Dim Src = El.GetAttributes.FirstOrDefault(Function(A) A.LocalName = "src" AndAlso A.NamespaceUri = "")
-                Using Img = System.Drawing.Image.FromFile(Src.Value)
-                    Return New ImageSize(Img.Width, Img.Height, If(Img.HorizontalResolution > 1, Img.HorizontalResolution, 96), If(Img.VerticalResolution > 1, Img.VerticalResolution, 96))
-                End Using
-            End Get
-        End Property
-    End Class
-
-    ''' <summary>The stored picture's own size.</summary>
-    Public Class ImageSize
-        Public ReadOnly WidthPixels As Integer, HeightPixels As Integer, HorizontalResolution As Double, VerticalResolution As Double
-
-        Friend Sub New(ByVal Wd As Integer, ByVal Ht As Integer, ByVal HRes As Double, ByVal VRes As Double)
-            WidthPixels = Wd : HeightPixels = Ht : HorizontalResolution = HRes : VerticalResolution = VRes
-        End Sub
-
-        Public ReadOnly Property WidthPoints As Double
-            Get
-                Return WidthPixels * 72 / HorizontalResolution
-            End Get
-        End Property
-
-        Public ReadOnly Property HeightPoints As Double
-            Get
-                Return HeightPixels * 72 / VerticalResolution
-            End Get
-        End Property
-    End Class
 End Namespace
