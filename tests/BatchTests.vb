@@ -86,6 +86,8 @@ Public Class BatchTests
         Dim T = Answering(Shown)
         CallPrivate(F, "BCmdDo_Click", F, EventArgs.Empty)
         T.Dispose()
+        ' The last message box re-enables the form it disabled once its close is handled.
+        Application.DoEvents()
         Return Shown
     End Function
 
