@@ -306,19 +306,14 @@ Partial Public Class Form1
     ''' </summary>
     Private Function MulReplaceOps(ByVal sFile As String, ByVal OutFile As String, Optional ByRef doc As Aspose.Words.Document = Nothing, Optional ByRef builder As DocumentBuilder = Nothing)
         Dim Finds() As String, Reps() As String, Ri As Long
-        Dim InBox As Boolean, Up As Node
+        Dim InBox As Boolean
         On Error Resume Next
 
         If ChReplace.Checked Then
             Finds = Split(TLookRepBody.Text, vbCrLf)
             Reps = Split(TForRepBody.Text, vbCrLf)
             For Each Para As Paragraph In doc.GetChildNodes(NodeType.Paragraph, True)
-                InBox = False
-                Up = Para.ParentNode
-                Do Until Up Is Nothing
-                    If Up.NodeType = NodeType.Shape Then InBox = True : Exit Do
-                    Up = Up.ParentNode
-                Loop
+                InBox = Para.GetAncestor(NodeType.Shape) IsNot Nothing
                 If ChRepBox.Checked Or Not InBox Then
                     For Ri = 0 To Math.Min(UBound(Finds), UBound(Reps))
                         If Finds(Ri) <> "" Then Para.Range.Replace(New Regex(Finds(Ri)), Reps(Ri))
@@ -353,7 +348,7 @@ Partial Public Class Form1
     ''' </summary>
     Private Function MulDelOps(ByVal sFile As String, ByVal OutFile As String, Optional ByRef doc As Aspose.Words.Document = Nothing, Optional ByRef builder As DocumentBuilder = Nothing)
         Dim Keys() As String, Ki As Long, Pi As Long, Txt As String, Found As Boolean
-        Dim InBox As Boolean, Up As Node, Clr As System.Drawing.Color, Small As Boolean, Light As Boolean
+        Dim InBox As Boolean, Clr As System.Drawing.Color, Small As Boolean, Light As Boolean
         On Error Resume Next
 
         If ChDelAfter.Checked Then
@@ -405,12 +400,7 @@ Partial Public Class Form1
         If ChDelKeys.Checked Then
             Keys = Split(TDelKeys.Text, vbCrLf)
             For Each Para As Paragraph In doc.GetChildNodes(NodeType.Paragraph, True)
-                InBox = False
-                Up = Para.ParentNode
-                Do Until Up Is Nothing
-                    If Up.NodeType = NodeType.Shape Then InBox = True : Exit Do
-                    Up = Up.ParentNode
-                Loop
+                InBox = Para.GetAncestor(NodeType.Shape) IsNot Nothing
                 If ChTextBox.Checked Or Not InBox Then
                     For Ki = 0 To UBound(Keys)
                         If Keys(Ki) <> "" Then Para.Range.Replace(New Regex(Keys(Ki)), "")

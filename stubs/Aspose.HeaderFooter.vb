@@ -179,21 +179,7 @@ Namespace Aspose.Words.Drawing
             For Each D In E.Descendants.Where(Function(X) X.NamespaceUri = VmlNs AndAlso X.LocalName = "imagedata").ToList
                 Dim Src = D.GetAttributes.FirstOrDefault(Function(A) A.LocalName = "src" AndAlso A.NamespaceUri = "")
                 If Src.Value Is Nothing Then Continue For
-                Dim Ext = IO.Path.GetExtension(Src.Value).ToLower
-                Dim Type = If(Ext = ".png", ImagePartType.Png, If(Ext = ".gif", ImagePartType.Gif, If(Ext = ".bmp", ImagePartType.Bmp, If(Ext = ".tif" OrElse Ext = ".tiff", ImagePartType.Tiff, ImagePartType.Jpeg))))
-                Dim Host = Root.OpenXmlPart
-                Dim Part As ImagePart
-                If TypeOf Host Is HeaderPart Then
-                    Part = CType(Host, HeaderPart).AddImagePart(Type)
-                ElseIf TypeOf Host Is FooterPart Then
-                    Part = CType(Host, FooterPart).AddImagePart(Type)
-                Else
-                    Part = CType(Host, MainDocumentPart).AddImagePart(Type)
-                End If
-                Using Fs = IO.File.OpenRead(Src.Value)
-                    Part.FeedData(Fs)
-                End Using
-                D.SetAttribute(New OpenXmlAttribute("r", "id", RelNs, Host.GetIdOfPart(Part)))
+                D.SetAttribute(New OpenXmlAttribute("r", "id", RelNs, AddImage(Root.OpenXmlPart, Src.Value)))
                 D.RemoveAttribute("src", "")
             Next
         End Sub

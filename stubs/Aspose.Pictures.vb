@@ -317,15 +317,7 @@ Namespace Aspose.Words.Drawing
             End If
             Dim B = Blip()
             If B Is Nothing Then Return
-            Dim Host = Shp.HostPart
-            Dim Ext = IO.Path.GetExtension(FileName).ToLower
-            Dim Type = If(Ext = ".png", ImagePartType.Png, If(Ext = ".gif", ImagePartType.Gif, If(Ext = ".bmp", ImagePartType.Bmp, If(Ext = ".tif" OrElse Ext = ".tiff", ImagePartType.Tiff, ImagePartType.Jpeg))))
-            Dim P As ImagePart
-            If TypeOf Host Is MainDocumentPart Then P = CType(Host, MainDocumentPart).AddImagePart(Type) Else If TypeOf Host Is HeaderPart Then P = CType(Host, HeaderPart).AddImagePart(Type) Else P = CType(Host, FooterPart).AddImagePart(Type)
-            Using Fs = IO.File.OpenRead(FileName)
-                P.FeedData(Fs)
-            End Using
-            B.Embed = Host.GetIdOfPart(P)
+            B.Embed = Shape.AddImage(Shp.HostPart, FileName)
         End Sub
 
         Private Function Lum() As A.LuminanceEffect

@@ -279,11 +279,8 @@ Namespace Aspose.Words.Drawing
             End Get
         End Property
 
-        ''' <summary>A new inline DrawingML picture of the file, Width x Height in points, its image stored in the part that holds Para.</summary>
-        Friend Shared Function NewPicture(ByVal Doc As Document, ByVal Para As OpenXmlElement, ByVal FileName As String, ByVal Width As Double, ByVal Height As Double) As W.Drawing
-            Dim Root = Para.Ancestors.Last
-            Dim Host As OpenXmlPart = Doc.MainPart
-            If TypeOf Root Is W.Header OrElse TypeOf Root Is W.Footer Then Host = CType(Root, OpenXmlPartRootElement).OpenXmlPart
+        ''' <summary>Stores the picture file as an image part of Host (the main part, a header or a footer); returns its relationship id.</summary>
+        Friend Shared Function AddImage(ByVal Host As OpenXmlPart, ByVal FileName As String) As String
             Dim Ext = IO.Path.GetExtension(FileName).ToLower
             Dim Type = If(Ext = ".png", ImagePartType.Png, If(Ext = ".gif", ImagePartType.Gif, If(Ext = ".bmp", ImagePartType.Bmp, If(Ext = ".tif" OrElse Ext = ".tiff", ImagePartType.Tiff, ImagePartType.Jpeg))))
             Dim Part As ImagePart
@@ -291,7 +288,15 @@ Namespace Aspose.Words.Drawing
             Using Fs = IO.File.OpenRead(FileName)
                 Part.FeedData(Fs)
             End Using
-            Dim RelId = Host.GetIdOfPart(Part)
+            Return Host.GetIdOfPart(Part)
+        End Function
+
+        ''' <summary>A new inline DrawingML picture of the file, Width x Height in points, its image stored in the part that holds Para.</summary>
+        Friend Shared Function NewPicture(ByVal Doc As Document, ByVal Para As OpenXmlElement, ByVal FileName As String, ByVal Width As Double, ByVal Height As Double) As W.Drawing
+            Dim Root = Para.Ancestors.Last
+            Dim Host As OpenXmlPart = Doc.MainPart
+            If TypeOf Root Is W.Header OrElse TypeOf Root Is W.Footer Then Host = CType(Root, OpenXmlPartRootElement).OpenXmlPart
+            Dim RelId = AddImage(Host, FileName)
             Dim Cx As Long = CLng(Width * 12700), Cy As Long = CLng(Height * 12700)
             Dim Id As UInteger = CUInt(Doc.MainPart.Document.Descendants(Of DW.DocProperties)().Count + 1 + Doc.MainPart.HeaderParts.Count * 100)
             Dim Name = IO.Path.GetFileName(FileName)
