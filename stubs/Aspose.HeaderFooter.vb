@@ -91,27 +91,6 @@ Namespace Aspose.Words
             Return Node
         End Function
     End Class
-
-    Partial Public Class Paragraph
-        ''' <summary>Appends a child; a new shape comes with its run and w:pict.</summary>
-        Public Shadows Function AppendChild(ByVal NewChild As Node) As Node
-            Dim E = Drawing.Shape.Outer(NewChild.El)
-            El.AppendChild(E)
-            Drawing.Shape.PlaceImages(E, Document)
-            Return NewChild
-        End Function
-
-    End Class
-
-    Partial Public Class HeaderFooter
-        ''' <summary>Appends a child; pictures in it get their image part in this header's or footer's part.</summary>
-        Public Shadows Function AppendChild(ByVal NewChild As Node) As Node
-            Dim E = Drawing.Shape.Outer(NewChild.El)
-            El.AppendChild(E)
-            Drawing.Shape.PlaceImages(E, Document)
-            Return NewChild
-        End Function
-    End Class
 End Namespace
 
 Namespace Aspose.Words.Drawing

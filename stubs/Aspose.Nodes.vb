@@ -156,8 +156,11 @@ Namespace Aspose.Words
             End Get
         End Property
 
+        ''' <summary>Appends a child; a new shape comes with its run and w:pict, and pictures in it get their image part in the part this node is in.</summary>
         Public Function AppendChild(ByVal NewChild As Node) As Node
-            El.AppendChild(NewChild.El)
+            Dim E = Drawing.Shape.Outer(NewChild.El)
+            El.AppendChild(E)
+            Drawing.Shape.PlaceImages(E, Document)
             Return NewChild
         End Function
     End Class
