@@ -193,7 +193,9 @@ Namespace Aspose.Words.Fields
             For Each E In Res
                 E.Remove() : Els(0).InsertBeforeSelf(E)
             Next
-            Remove()
+            For Each E In Els.Except(Res)
+                E.Remove()
+            Next
             Return True
         End Function
     End Class

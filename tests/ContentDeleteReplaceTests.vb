@@ -18,7 +18,7 @@ Public Class ContentDeleteReplaceTests
     End Function
 
     ''' <summary>Writes a .docx from body XML (and a header and footer), the last section's properties given.</summary>
-    Private Shared Function MakeXml(ByVal FileName As String, ByVal Body As String, Optional ByVal Header As String = Nothing, Optional ByVal Footer As String = Nothing, Optional ByVal SectPr As String = "") As String
+    Friend Shared Function MakeXml(ByVal FileName As String, ByVal Body As String, Optional ByVal Header As String = Nothing, Optional ByVal Footer As String = Nothing, Optional ByVal SectPr As String = "") As String
         Using Pkg = WordprocessingDocument.Create(FileName, DocumentFormat.OpenXml.WordprocessingDocumentType.Document)
             Dim Main = Pkg.AddMainDocumentPart()
             Dim Refs = ""

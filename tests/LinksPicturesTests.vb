@@ -76,6 +76,17 @@ Public Class LinksPicturesTests
     End Sub
 
     <Fact>
+    Public Sub Item6UnlinkKeepsTheTextOfAHyperlinkField()
+        Dim F = LoadedForm(), D = NewDir()
+        Dim Src = ContentDeleteReplaceTests.MakeXml(Path.Combine(D, "f.docx"), "<w:p><w:r><w:t>另见</w:t></w:r><w:r><w:fldChar w:fldCharType=""begin""/></w:r><w:r><w:instrText> HYPERLINK ""http://o.example/"" </w:instrText></w:r><w:r><w:fldChar w:fldCharType=""separate""/></w:r><w:r><w:t>其他站</w:t></w:r><w:r><w:fldChar w:fldCharType=""end""/></w:r><w:r><w:t>。</w:t></w:r></w:p>")
+        LinkOpts(F, False, Keep:=True)
+        CallPrivate(F, "DCWordHandle", Src, Path.Combine(D, "out.docx"))
+        Dim Doc As New Document(Path.Combine(D, "out.docx"))
+        Assert.Equal("另见其他站。" & vbCr, Doc.Range.Text)
+        Assert.Empty(Doc.Range.Fields)
+    End Sub
+
+    <Fact>
     Public Sub Item6RemoveLinkClearsTextButKeepsPictures()
         Dim F = LoadedForm(), D = NewDir()
         LinkOpts(F, False, RemoveText:=True)
