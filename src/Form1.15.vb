@@ -223,7 +223,8 @@ Label1:
     ''' characters becomes the title and the second the subtitle, and every other paragraph takes the
     ''' ticked font, size, spacing, exact line spacing, justification and left indent. Headers and
     ''' footers are left alone. The indent is the number the ChIndent label shows, one less than its
-    ''' Tag once ticked.
+    ''' Tag once ticked. With ChBoldPara, a body paragraph shorter than 35 characters that begins like
+    ''' 一、 (一) or 一. is made bold.
     ''' </summary>
     Private Function FormatDocument(ByVal sFile As String, ByVal OutFile As String, Optional ByRef doc As Document = Nothing, Optional ByRef builder As DocumentBuilder = Nothing)
         If Not ChStyleSet.Checked Then Exit Function
@@ -281,6 +282,8 @@ Label1:
                 For Each Rn As Run In Para.GetChildNodes(NodeType.Run, True)
                     If ChFont.Checked And CmbFont.SelectedIndex > 0 Then Rn.Font.Name = CmbFont.Text
                     If ChFontSize.Checked Then Rn.Font.Size = Val(TFontSize.Text)
+                    '段首形如一、(一)、一.的短段加粗
+                    If ChBoldPara.Checked And PText.Length < 35 And Regex.IsMatch(PText, "^([一二三四五六七八九十]+[、.．]|[(（][一二三四五六七八九十]+[)）])") Then Rn.Font.Bold = True
                 Next
             End If
         Next

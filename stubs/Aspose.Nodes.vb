@@ -303,6 +303,8 @@ Namespace Aspose.Words
         ''' <summary>Replaces regular-expression matches paragraph by paragraph; the replaced text keeps the format of the run where the match starts.</summary>
         Public Function Replace(ByVal Pattern As System.Text.RegularExpressions.Regex, ByVal Replacement As String) As Integer
             Dim N As Integer = 0
+            ' In the replacement &p starts a new paragraph, &l is a line break and &m a page break.
+            Replacement = Replacement.Replace("&p", vbCr).Replace("&l", vbVerticalTab).Replace("&m", vbFormFeed)
             Dim Paras As IEnumerable(Of W.Paragraph) = If(TypeOf Owner.El Is W.Paragraph, {CType(Owner.El, W.Paragraph)}, Owner.El.Descendants(Of W.Paragraph)().ToList)
             For Each P In Paras
                 ' A run that holds a text box is left out: the box's paragraphs are searched as paragraphs of their own.
@@ -352,9 +354,9 @@ Namespace Aspose.Words
             Next
         End Sub
 
-        ''' <summary>Writes text into a run: vbCr (or vbCrLf)/&amp;p start a new paragraph, vbVerticalTab/&amp;l a line break, vbFormFeed/&amp;m a page break. Returns the run the text ends in.</summary>
+        ''' <summary>Writes text into a run: vbCr (or vbCrLf) starts a new paragraph, vbVerticalTab a line break, vbFormFeed a page break. Returns the run the text ends in.</summary>
         Friend Shared Function SetRunText(ByVal R As W.Run, ByVal S As String) As W.Run
-            S = S.Replace(vbCrLf, vbCr).Replace("&p", vbCr).Replace("&l", vbVerticalTab).Replace("&m", vbFormFeed)
+            S = S.Replace(vbCrLf, vbCr)
             For Each C In R.ChildElements.ToList
                 If TypeOf C Is W.Text OrElse TypeOf C Is W.Break OrElse TypeOf C Is W.TabChar Then C.Remove()
             Next

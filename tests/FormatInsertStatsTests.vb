@@ -69,6 +69,27 @@ Public Class FormatInsertStatsTests
     End Sub
 
     <Fact>
+    Public Sub Item7DelSpaceKeepsAmpersandCodesAsText()
+        Dim F = LoadedForm(), D = NewDir()
+        Dim Src = MakeDocx(Path.Combine(D, "a.docx"), "详见 http://x.example/list?id=3&page=2&lang=zh&m 说明")
+        TickOnly(F, 7)
+        F.ChStyleSet.Checked = True : F.ChBreakRep.Checked = False : F.ChDelblank.Checked = False : F.ChDelSpace.Checked = True : F.ChToTitle.Checked = False
+        CallPrivate(F, "DCWordHandle", Src, Path.Combine(D, "out.docx"))
+        Assert.Equal("详见http://x.example/list?id=3&page=2&lang=zh&m说明" & vbCr, TextOf(Path.Combine(D, "out.docx")))
+    End Sub
+
+    <Fact>
+    Public Sub Item7BoldsShortNumberedParagraphs()
+        Dim F = LoadedForm(), D = NewDir()
+        Dim Src = MakeDocx(Path.Combine(D, "a.docx"), "一、总则", "(二)适用范围", "三. 附则", "四、" & StrDup(35, "长"), "本办法自发布之日起施行。")
+        TickOnly(F, 7)
+        F.ChStyleSet.Checked = True : F.ChBreakRep.Checked = False : F.ChDelSpace.Checked = False : F.ChToTitle.Checked = False : F.ChBoldPara.Checked = True
+        CallPrivate(F, "DCWordHandle", Src, Path.Combine(D, "out.docx"))
+        F.ChBoldPara.Checked = False
+        Assert.Equal({True, True, True, False, False}, Paras(Path.Combine(D, "out.docx")).Select(Function(P) CType(P.Runs(0), Run).Font.Bold).ToArray)
+    End Sub
+
+    <Fact>
     Public Sub Item8ClearsOrSetsProperties()
         Dim F = LoadedForm()
         Dim D = NewDir()
