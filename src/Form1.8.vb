@@ -286,7 +286,7 @@ Partial Public Class Form1
       CmbTitleFont.SelectedIndex = GetSetting("DCDocBatDo", "Default", "CmbTitleFont", 0)
       CmbSubTitleFont.SelectedIndex = GetSetting("DCDocBatDo", "Default", "CmbSubTitleFont", 0)
       CmbTitleFontsize.SelectedIndex = GetSetting("DCDocBatDo", "Default", "CmbTitleFontsize", 0)
-      CmbSubTitleFontsize.SelectedIndex = GetSetting("DCDocBatDo", "Default", "CmbTitleFontsize", 0)
+      CmbSubTitleFontsize.SelectedIndex = GetSetting("DCDocBatDo", "Default", "CmbSubTitleFontsize", 0)
 
       Dim Sis = GetSetting("DCDocBatDo", "Default", "WordChecks", "")
       If Sis <> "" Then
