@@ -28,6 +28,7 @@ Partial Public Class Form1
 
       Dim StrCmd As String = Command().Trim()
       SysTempPath = Environment.GetFolderPath(Environment.SpecialFolder.Favorites)
+      If SysTempPath = "" Then SysTempPath = Environment.GetFolderPath(Environment.SpecialFolder.UserProfile)
       ChrgPath = Environ("Temp")
       Dim P As Long = InStrRev(System.Windows.Forms.Application.ExecutablePath, IO.Path.DirectorySeparatorChar)
       AppPath = Microsoft.VisualBasic.Left(System.Windows.Forms.Application.ExecutablePath, P - 1)
