@@ -198,6 +198,8 @@ Public Class RegistrationTests
         T.Start()
         CallPrivate(L, "BChange_Click", L, EventArgs.Empty)
         T.Dispose()
+        ' FReg ended itself: the window behind it is usable again.
+        Assert.True(LoadedForm().Enabled)
         Assert.Equal("注册信息已成功更新！", Shown.Last)
         Assert.False(ChangeReg)
         Dim P = StoreProps()
