@@ -157,7 +157,7 @@ Reg:    If VLD Then '登录验证成功
             BRecover.Enabled = False : BCharge.Enabled = False : BChange.Enabled = False
             Application.DoEvents()
             System.Threading.Thread.Sleep(4000)
-            Me.Dispose()
+            Me.Close()
             Form1.BLogin.Enabled = False
             Exit Sub
         Else
@@ -229,7 +229,7 @@ Reg:    If VLD Then '登录验证成功
                 Application.DoEvents()
                 If xDSP >= 5 Then Exit Do
             Loop
-            Me.Dispose()
+            Me.Close()
         Else
             Iligaltry += 1
             If Iligaltry > 5 Then

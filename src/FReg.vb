@@ -344,7 +344,7 @@ Public Class FReg
             HasOk = True
             If UnloadMe Then
                 System.Threading.Thread.Sleep(3000)
-                Me.Dispose()
+                Me.Close()
             End If
         End If
     End Sub

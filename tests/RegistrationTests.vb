@@ -13,10 +13,9 @@ Public Class RegistrationTests
     Private ReadOnly Keys As String() = {"DCDocBatDo|User", "DCDocBatDo|Password", "DCDocBatDo|TPSum", "LansaTra|User", "LansaTra|Password", "LansaTra|TPSum", "LansaTra|IligalTry", "LansaTra|serials"}
     Private ReadOnly Saved As New Dictionary(Of String, String)
     Private ReadOnly State As Object()
-    Private ReadOnly WasEnabled As Boolean
 
     Public Sub New()
-        WasEnabled = LoadedForm().Enabled
+        LoadedForm()
         Store = Path.Combine(通用声明.StrDir, "ProgramInfos.dll")
         StoreBytes = File.ReadAllBytes(Store)
         For Each K In Keys
@@ -37,8 +36,6 @@ Public Class RegistrationTests
         Next
         HasRegStr = State(0) : HasRegHere = State(1) : MDTPpr = State(2) : RegDTType = State(3)
         CustRegType = State(4) : CustomRegSum = State(5) : TotalPrice = State(6) : ChangeReg = False
-        ' The dialogs of these forms can leave the shared main form disabled behind them.
-        LoadedForm().Enabled = WasEnabled
     End Sub
 
     Private Function StoreProps() As Properties.BuiltInDocumentProperties
@@ -86,6 +83,8 @@ Public Class RegistrationTests
         CallPrivate(F, "Form1_Load", F, EventArgs.Empty)
         T.Dispose()
         Assert.True(HasRegHere)
+        ' Where the Favorites folder is empty (here) the store's temporary copy goes to an existing folder.
+        Assert.True(Directory.Exists(SysTempPath))
         Assert.Equal({1, 98}, {RegDTType, CInt(TotalPrice)})
         Assert.Equal("", MDTPpr)
         ' The branch that enables BLogin for a registered user.
