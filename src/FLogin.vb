@@ -158,6 +158,7 @@ Reg:    If VLD Then '登录验证成功
             Application.DoEvents()
             System.Threading.Thread.Sleep(4000)
             Me.Close()
+            Me.Dispose()
             Form1.BLogin.Enabled = False
             Exit Sub
         Else
@@ -230,6 +231,7 @@ Reg:    If VLD Then '登录验证成功
                 If xDSP >= 5 Then Exit Do
             Loop
             Me.Close()
+            Me.Dispose()
         Else
             Iligaltry += 1
             If Iligaltry > 5 Then

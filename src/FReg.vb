@@ -345,6 +345,7 @@ Public Class FReg
             If UnloadMe Then
                 System.Threading.Thread.Sleep(3000)
                 Me.Close()
+                Me.Dispose()
             End If
         End If
     End Sub
