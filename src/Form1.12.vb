@@ -182,7 +182,7 @@ Partial Public Class Form1
         Dim Paras() As Node, Texts As New List(Of String), Targets As New List(Of Long)
         Dim Kind As Long, Pos As Long, N As Long, I As Long, K As Long, S As String
         Randomize()
-        Paras = doc.GetChildNodes(NodeType.Paragraph, True).ToArray
+        Paras = doc.GetChildNodes(NodeType.Paragraph, True).Where(Function(P) P.GetAncestor(NodeType.HeaderFooter) Is Nothing).ToArray
         For I = 0 To UBound(RndCopyTexts)
             If RndCopyTexts(I).Trim <> "" Then Texts.Add(RndCopyTexts(I).Trim)
         Next
@@ -313,6 +313,7 @@ Partial Public Class Form1
             Finds = Split(TLookRepBody.Text, vbCrLf)
             Reps = Split(TForRepBody.Text, vbCrLf)
             For Each Para As Paragraph In doc.GetChildNodes(NodeType.Paragraph, True)
+                If Para.GetAncestor(NodeType.HeaderFooter) IsNot Nothing Then Continue For
                 InBox = Para.GetAncestor(NodeType.Shape) IsNot Nothing
                 If ChRepBox.Checked Or Not InBox Then
                     For Ri = 0 To Math.Min(UBound(Finds), UBound(Reps))
@@ -368,6 +369,7 @@ Partial Public Class Form1
 
         If ChDelFirst.Checked Then
             For Each Para As Paragraph In doc.GetChildNodes(NodeType.Paragraph, True)
+                If Para.GetAncestor(NodeType.HeaderFooter) IsNot Nothing Then Continue For
                 If Para.GetText().Trim <> "" Then
                     Para.Remove()
                     Exit For
@@ -377,6 +379,7 @@ Partial Public Class Form1
 
         If ChDelFontsizeLess.Checked Or ChDelLightGray.Checked Or ChClearStyle.Checked Then
             For Each R As Run In doc.GetChildNodes(NodeType.Run, True)
+                If R.GetAncestor(NodeType.HeaderFooter) IsNot Nothing Then Continue For
                 ' Worked out first, so that a failure under Resume Next leaves the run as it is.
                 Small = False : Light = False : Clr = System.Drawing.Color.Empty
                 Clr = R.Font.Color
@@ -400,6 +403,7 @@ Partial Public Class Form1
         If ChDelKeys.Checked Then
             Keys = Split(TDelKeys.Text, vbCrLf)
             For Each Para As Paragraph In doc.GetChildNodes(NodeType.Paragraph, True)
+                If Para.GetAncestor(NodeType.HeaderFooter) IsNot Nothing Then Continue For
                 InBox = Para.GetAncestor(NodeType.Shape) IsNot Nothing
                 If ChTextBox.Checked Or Not InBox Then
                     For Ki = 0 To UBound(Keys)
@@ -428,14 +432,7 @@ Partial Public Class Form1
     ''' first entry "0x0" sets 9999999, so every picture goes.
     ''' </summary>
     Private Function DelPics(ByVal sFile As String, ByVal OutFile As String, Optional ByRef doc As Aspose.Words.Document = Nothing, Optional ByRef builder As DocumentBuilder = Nothing)
-        Dim Shps As New List(Of Node)
-        Shps.AddRange(doc.GetChildNodes(NodeType.Shape, True))
-        For Each Sect As Section In doc.Sections
-            For Each Hf As Aspose.Words.HeaderFooter In Sect.HeadersFooters
-                Shps.AddRange(Hf.GetChildNodes(NodeType.Shape, True))
-            Next
-        Next
-        For Each Shp As Shape In Shps
+        For Each Shp As Shape In doc.GetChildNodes(NodeType.Shape, True)
             If Shp.HasImage And Shp.Width <= DelW And Shp.Height <= DelH Then Shp.Remove()
         Next
     End Function

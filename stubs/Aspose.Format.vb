@@ -155,6 +155,12 @@ Namespace Aspose.Words
     End Class
 
     Partial Public Class Document
+        ''' <summary>Deep, the nodes of every section, its headers and footers included, as a document's tree holds them in Aspose.Words.</summary>
+        Public Overrides Function GetChildNodes(ByVal NodeType As NodeType, ByVal IsDeep As Boolean) As NodeCollection
+            If Not IsDeep Then Return MyBase.GetChildNodes(NodeType, False)
+            Return New NodeCollection(Sections.SelectMany(Function(S) S.GetChildNodes(NodeType, True)).ToList)
+        End Function
+
         Public ReadOnly Property CustomDocumentProperties As Properties.CustomDocumentProperties
             Get
                 Return New Properties.CustomDocumentProperties(Package)

@@ -130,7 +130,7 @@ Namespace Aspose.Words
         End Sub
 
         ''' <summary>Child nodes of the type; deep searches the whole subtree (a shape's inner content included).</summary>
-        Public Function GetChildNodes(ByVal NodeType As NodeType, ByVal IsDeep As Boolean) As NodeCollection
+        Public Overridable Function GetChildNodes(ByVal NodeType As NodeType, ByVal IsDeep As Boolean) As NodeCollection
             Dim L As New List(Of Node)
             For Each E In If(IsDeep, El.Descendants(), El.ChildElements)
                 If Matches(E, NodeType) Then L.Add(Wrap(E, Document))

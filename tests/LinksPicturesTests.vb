@@ -306,6 +306,26 @@ Public Class LinksPicturesTests
     End Sub
 
     <Fact>
+    Public Sub Items24And27ReachHeaderAndFooterPictures()
+        Dim F = LoadedForm(), D = NewDir(), Out = Path.Combine(D, "out")
+        Directory.CreateDirectory(Out)
+        Dim Doc As New Document(), B As New DocumentBuilder(Doc)
+        For Each T In {HeaderFooterType.HeaderPrimary, HeaderFooterType.FooterPrimary}
+            B.MoveTo(Doc.FirstSection.HeadersFooters.Add(T).Paragraphs(0))
+            B.InsertImage(Png(Path.Combine(D, T & ".png"), 90, 70, System.Drawing.Color.Red))
+        Next
+        Doc.Save(Path.Combine(D, "hf.docx"))
+        PicOpts(F, D, F.RDelPics)
+        CallPrivate(F, "DCWordHandle", Path.Combine(D, "hf.docx"), Path.Combine(D, "a.docx"))
+        Assert.Equal(0, New Document(Path.Combine(D, "a.docx")).FirstSection.GetChildNodes(NodeType.Shape, True).Count)
+        TickOnly(F, 27)
+        F.ChSmallSize.Checked = False : F.CmbPicSaveas.SelectedIndex = F.CmbPicSaveas.Items.IndexOf("png")
+        SetField(F, "Abrt", False)
+        CallPrivate(F, "DCWordHandle", Path.Combine(D, "hf.docx"), Out & "\hf.docx", 0L, 0L, 1L)
+        Assert.Equal(2, Directory.GetFiles(Out).Length)
+    End Sub
+
+    <Fact>
     Public Sub Item27ExtractsPicturesOfEveryFileSkippingSmallOnes()
         Dim F = LoadedForm(), D = NewDir(), Out = Path.Combine(D, "out")
         Directory.CreateDirectory(Out)
