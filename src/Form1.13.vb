@@ -487,16 +487,16 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Stores the chosen size in DelW and DelH, using the same split-and-Val parsing as the
-    ''' Validating handler. The first list entry replaces both values with 9999999.
+    ''' Stores the chosen or typed size in DelW and DelH, using the same split-and-Val parsing as the
+    ''' Validating handler. "0x0" replaces both values with 9999999.
     ''' </summary>
-    Private Sub CmbPicSize_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CmbPicSize.SelectedIndexChanged
+    Private Sub CmbPicSize_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CmbPicSize.SelectedIndexChanged, CmbPicSize.TextChanged
         Dim SB() As String = (CmbPicSize.Text & "x").Split("x"c)
         SB(0) = Math.Abs(Val(SB(0)))
         SB(1) = Math.Abs(Val(SB(1)))
         DelW = SB(0)
         DelH = SB(1)
-        If CmbPicSize.SelectedIndex = 0 Then
+        If DelW = 0 And DelH = 0 Then
             DelW = 9999999
             DelH = 9999999
         End If

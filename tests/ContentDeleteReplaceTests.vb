@@ -123,6 +123,21 @@ Public Class ContentDeleteReplaceTests
     End Sub
 
     <Fact>
+    Public Sub Item12UsesTheTypedSize()
+        Dim F = Prep(12)
+        F.CmbPicSize.SelectedIndex = F.CmbPicSize.Items.IndexOf("60x60")
+        F.CmbPicSize.Text = "45x45"
+        Dim D = NewDir()
+        Dim Doc As New Document()
+        Dim B As New DocumentBuilder(Doc)
+        B.InsertImage(Png(D), 50, 50)
+        B.InsertImage(Png(D), 40, 40)
+        Doc.Save(Path.Combine(D, "a.docx"))
+        Assert.Equal({50.0}, Run(F, Path.Combine(D, "a.docx")).GetChildNodes(NodeType.Shape, True).Cast(Of Shape).Select(Function(S) S.Width).ToArray)
+        F.CmbPicSize.SelectedIndex = 0
+    End Sub
+
+    <Fact>
     Public Sub Item13TextRules()
         Dim F = Prep(13)
         F.ChDelFirst.Checked = True : F.ChDelFontsizeLess.Checked = True : F.NFontsizeLess.Value = 6 : F.ChDelLightGray.Checked = True
