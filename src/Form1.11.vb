@@ -380,8 +380,9 @@ Partial Public Class Form1
             End If
         Else
             ' Item 19 starts from the source base name and applies one of three edits. The first
-            ' replaces TDelName regex matches with TNewName. The second inserts TNewName at
-            ' position NNameMid. The third deletes the matches. An invalid pattern throws inside
+            ' replaces TDelName regex matches with TNewName. The second inserts TNewName where
+            ' CmbFileAdd says: in front (文件名首), behind (文件名尾), at position NNameMid (文件名中)
+            ' or on both sides (文件名首尾). The third deletes the matches. An invalid pattern throws inside
             ' Regex.Replace, so the assignment is skipped and the name stays as it was.
             If ChListWord.GetItemCheckState(19) = CheckState.Checked Then
 
@@ -394,7 +395,9 @@ Partial Public Class Form1
                     On Error Resume Next
                     NewFileName = Regex.Replace(NewFileName, TDelName.Text, TNewName.Text)
                 ElseIf ChFilenameAdd.Checked Then
-                    If NNameMid.Value <= 1 Then
+                    If CmbFileAdd.SelectedIndex = 1 Or CmbFileAdd.SelectedIndex = 3 Then NewFileName = NewFileName & TNewName.Text
+                    If CmbFileAdd.SelectedIndex = 1 Then
+                    ElseIf NNameMid.Value <= 1 Or CmbFileAdd.SelectedIndex <> 2 Then
                         NewFileName = TNewName.Text & NewFileName
                     Else
                         ' Insertion is 1-based. "report" with NNameMid 3 and TNewName "X" gives

@@ -305,6 +305,11 @@ Label1:
             ' read with Val, which takes the leading number of the text and uses it as the
             ' PaperSize value.
             If CmbPageSize.SelectedIndex <> CmbPageSize.Items.Count - 1 Then builder.PageSetup.PaperSize = Val(CmbPageSize.Text)
+            ' "16-自定义" takes the width and height typed in TPageSize, "WxH" in centimetres.
+            If Val(CmbPageSize.Text) = 16 Then
+                builder.PageSetup.PageWidth = ConvertUtil.InchToPoint(Val(TPageSize.Text) / 2.54)
+                builder.PageSetup.PageHeight = ConvertUtil.InchToPoint(Val((TPageSize.Text & "x").Split("x")(1)) / 2.54)
+            End If
             ' Index 0 of CmbPaperDirection leaves the orientation unchanged; 1 sets portrait and 2
             ' sets landscape.
             If CmbPaperDirection.SelectedIndex = 1 Then

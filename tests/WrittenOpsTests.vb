@@ -53,6 +53,18 @@ Public Class WrittenOpsTests
     End Sub
 
     <Fact>
+    Public Sub Item16CustomPaperTakesTheTypedSize()
+        Dim F = LoadedForm()
+        Dim D = Prep(F, 16)
+        Dim Src = MakeDocx(Path.Combine(D, "a.docx"), "text")
+        F.ChPageSetup.Checked = True : F.ChOmitEdge.Checked = True : F.CmbPaperDirection.SelectedIndex = 0
+        F.CmbPageSize.SelectedIndex = 16 : F.TPageSize.Text = "18.2x25.7"
+        CallPrivate(F, "DCWordHandle", Src, D & "\a.docx")
+        Dim Ps = New Document(Path.Combine(D, "a.docx")).FirstSection.PageSetup
+        Assert.Equal({515.9, 728.5}, {Ps.PageWidth, Ps.PageHeight})
+    End Sub
+
+    <Fact>
     Public Sub Item17WritesDocDocmHtmlPdfTiffAndXps()
         Dim F = LoadedForm()
         Dim D = Prep(F, 17)
@@ -154,7 +166,7 @@ Public Class WrittenOpsTests
         F.TDelName.Text = "第\d章" : F.NNameMid.Value = 3
         F.ChNameReplace.Checked = True : F.TNewName.Text = "X"
         CallPrivate(F, "DCWordHandle", Src, D & "\第3章draft.docx")
-        F.ChFilenameAdd.Checked = True : F.TNewName.Text = "X"
+        F.ChFilenameAdd.Checked = True : F.TNewName.Text = "X" : F.CmbFileAdd.SelectedIndex = 2
         CallPrivate(F, "DCWordHandle", Src, D & "\第3章draft.docx")
         F.ChFilenameAdd.Checked = False
         CallPrivate(F, "DCWordHandle", Src, D & "\第3章draft.docx")
@@ -164,6 +176,20 @@ Public Class WrittenOpsTests
         CallPrivate(F, "DCWordHandle", Src, Src)
         F.ChOverWR.Checked = False
         Assert.Equal("Xdraft.docx|draft.docx|第3X章draft.docx", Names(D))
+    End Sub
+
+    <Fact>
+    Public Sub Item19AddsTheNewTextWhereCmbFileAddSays()
+        Dim F = LoadedForm()
+        Dim D = Prep(F, 19)
+        Dim Src = MakeDocx(Path.Combine(D, "report.docx"), "text")
+        F.ChFilenameAdd.Checked = True : F.TNewName.Text = "X"
+        For Each I In {0, 1, 3}
+            F.CmbFileAdd.SelectedIndex = I
+            CallPrivate(F, "DCWordHandle", Src, D & "\report.docx")
+        Next
+        F.ChFilenameAdd.Checked = False
+        Assert.Equal("Xreport.docx|XreportX.docx|report.docx|reportX.docx", Names(D))
     End Sub
 
     <Fact>
