@@ -62,8 +62,8 @@ Partial Public Class Form1
         ChCopyMul.Checked = False
         ChCopyMul.Enabled = ChCopyRightImg.Checked
         ' Turning the option on with an empty list opens the add dialog straight away. If the user
-        ' still adds nothing, the option is turned back off, which raises this handler again.
-        If ListBox3.Items.Count = 0 Then
+        ' still adds nothing, the option is turned back off; turning it off opens nothing.
+        If ChCopyRightImg.Checked And ListBox3.Items.Count = 0 Then
             BAddCopyImg_Click(sender, e)
             If ListBox3.Items.Count = 0 Then ChCopyRightImg.Checked = False
         End If
@@ -117,14 +117,13 @@ Partial Public Class Form1
         FO.Multiselect = True
         FO.Title = "添加随机版权图片文件"
         FO.FileName = ""
-        FO.ShowDialog()
+        ' A cancel adds nothing and shows no message.
+        If FO.ShowDialog() <> DialogResult.OK Then Exit Sub
         ' Fi starts at the current list size and grows with each added file, so the status label
         ' shows the running total rather than the new files alone. For example, 3 existing files
         ' plus 2 chosen ones show 4 and then 5.
         Fi = Me.ListBox3.Items.Count
         Dim tData As String
-        ' After Cancel, FileNames is empty because FileName was cleared, so nothing is added, but
-        ' the completion message still appears.
         For Each tData In FO.FileNames
             ListBox3.Items.Add(tData)
             Fi += 1

@@ -95,9 +95,8 @@ Partial Public Class Form1
 
         FO.Multiselect = True
         FO.FileName = ""
-        ' The result is not checked. Because FileName was emptied above, a cancel leaves
-        ' FileNames empty, so nothing is added but the completion message still shows.
-        FO.ShowDialog()
+        ' A cancel adds nothing and shows no message.
+        If FO.ShowDialog() <> DialogResult.OK Then Exit Sub
         Dim FO1 As String
         ' Kept disabled during the loop, since DoEvents lets clicks through and could start a
         ' second add.
