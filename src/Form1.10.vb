@@ -448,10 +448,12 @@ Partial Public Class Form1
         End If
 
         ' MergeListName and MergeDatas get one entry per line of their text boxes, split at
-        ' carriage returns.
+        ' carriage returns. With the empty list accepted above, no file reaches DCWordHandle, so
+        ' the merge runs here once.
         If ChListWord.GetItemCheckState(26) = Windows.Forms.CheckState.Checked Then
             MergeListName = TMergeList.Text.Split(vbCr)
             MergeDatas = TMergeRecords.Text.Split(vbCr)
+            If ListBox1.Items.Count = 0 And ChStep.Checked = False And ChReadAndDo.Checked = False And ChToHyper.Checked = False Then DCMailMerge(LDir.Text, LDot.Text)
 
         End If
 
