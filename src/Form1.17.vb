@@ -524,20 +524,20 @@ Partial Public Class Form1
 
     ''' <summary>
     ''' Rebuilds the records box when it loses focus and stores the record count in its Tag. In
-    ''' hyperlink mode each line is kept whole. Otherwise the fields at indices 0 through
-    ''' TMergeList.Tag are kept, each cut to 50 characters.
+    ''' hyperlink mode each line is kept whole. Otherwise the first TMergeList.Tag fields, split
+    ''' at "\\", are kept, each cut to 50 characters.
     ''' </summary>
     Private Sub TMergeRecords_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles TMergeRecords.Validating
         Dim FiL As String = TMergeRecords.Text.Trim, iM As Long = 0, Records As Long = 0, NM As Integer
         Dim FiLL() As String, DName() As String
-        FiLL = FiL.Split(vbCrLf) : iM = UBound(FiLL)
-        ' TMergeList.Tag is the count set by TMergeList_Validating, used here as the last field
-        ' index to keep.
-        Dim mNm As Integer = TMergeList.Tag, Jx As Long, Kx As Integer
+        FiLL = Split(FiL, vbCrLf) : iM = UBound(FiLL)
+        ' TMergeList.Tag is the field count set by TMergeList_Validating; one less is the last
+        ' field index to keep.
+        Dim mNm As Integer = TMergeList.Tag - 1, Jx As Long, Kx As Integer
         FiL = ""
         '要记录记录数
         For Jx = 0 To iM
-            DName = FiLL(Jx).Split("\")
+            DName = Split(FiLL(Jx), "\\")
             NM = UBound(DName)
             If ChToHyper.Checked Then
                 FiL = FiL & FiLL(Jx).Trim & vbCrLf
@@ -545,7 +545,7 @@ Partial Public Class Form1
             Else
                 If NM >= mNm Then
                     For Kx = 0 To mNm
-                        ' Example: line "A\B\C" with the Tag at 1 keeps indices 0 and 1 and gives
+                        ' Example: line "A\\B\\C" with the Tag at 2 keeps indices 0 and 1 and gives
                         ' "A\\B\\". A line with fewer fields is dropped.
                         FiL = FiL & Strings.Left(DName(Kx), 50) & "\\"
                     Next
@@ -572,7 +572,7 @@ Partial Public Class Form1
     Private Sub TMergeList_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles TMergeList.Validating
         Dim FiL As String = TMergeList.Text.Trim, iM As Integer = 0, Records As Integer = 0, NM As Integer
         Dim FiLL() As String
-        FiLL = FiL.Split(vbCrLf) : iM = UBound(FiLL) : FiL = ""
+        FiLL = Split(FiL, vbCrLf) : iM = UBound(FiLL) : FiL = ""
         If ChToHyper.Checked Then
             '超链接要求最大只能有二十个
             For NM = 0 To iM

@@ -157,7 +157,7 @@ Partial Public Class Form1
          On Error Resume Next
          Dim RndTxt = SrMerge.ReadToEnd
          On Error Resume Next
-         Dim StrCs() = RndTxt.Split("v")
+         Dim StrCs() = Split(RndTxt, "vbCrLf")
          On Error Resume Next
          Me.TMergeList.Text = StrCs(0)
          On Error Resume Next
