@@ -474,9 +474,8 @@ Partial Public Class Form1
         TMergeRecords.Text = ""
         Dim F1 As String = "", Rc As String = "", Records As Long = 0, NM As Long = 0, nf As Integer, HDocName() As String, Idx As Integer
         On Error Resume Next
-        ' Errors are suppressed, and a Tag that is not set converts to zero, which keeps only the
-        ' first field.
-        nf = TMergeName.Tag
+        ' TMergeList.Tag is the field count, as in TMergeRecords_Validating; nf is the last index.
+        nf = TMergeList.Tag - 1
         If Dir(FO.FileName, FileAttribute.Normal) <> "" Then
             Dim sr As New StreamReader(FO.FileName)
             Do
