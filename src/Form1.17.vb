@@ -518,7 +518,7 @@ Partial Public Class Form1
         Dim F1 As String = ""
         ' The label changes only when the chosen path names an existing file, so cancelling keeps
         ' the old template.
-        If Dir(FO.FileName, FileAttribute.Normal) <> "" Then LDot.Text = FO.FileName
+        If Dir(FO.FileName, FileAttribute.Normal) <> "" And FO.FileName <> "" Then LDot.Text = FO.FileName
     End Sub
 
     ''' <summary>

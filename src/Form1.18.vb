@@ -94,7 +94,7 @@ Partial Public Class Form1
         FO.ShowDialog()
         ' Only a path that exists is copied into the label. Cancelling leaves the label's earlier
         ' text in place.
-        If Dir(FO.FileName) <> "" Then
+        If Dir(FO.FileName) <> "" And FO.FileName <> "" Then
             LRepImg.Text = FO.FileName
         End If
         ' If the label still does not name an existing file, image replacement is turned off.
