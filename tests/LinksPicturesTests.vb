@@ -128,17 +128,22 @@ Public Class LinksPicturesTests
         Assert.Equal("http://a.example/x,http://b.example/", Addresses(Doc))
     End Sub
 
-    ''' <summary>Sets item 26's panel; the two lists are split as BCmdDo splits them before the run.</summary>
-    Private Shared Sub MergeOpts(ByVal F As Form1, ByVal ToHyper As Boolean, ByVal List As String, ByVal Records As String, Optional ByVal Img As Boolean = False, Optional ByVal DocRep As Boolean = False, Optional ByVal RepFile As String = "")
-        ' Each change of ChRepAsImg/ChReplaceDoc opens the file picker for LRepImg: it is answered
-        ' with RepFile, as a user picking that file ("" cancels it).
+    ''' <summary>While the returned timer runs, the file picker is answered with FileName, as a user picking that file ("" cancels it).</summary>
+    Private Shared Function Picking(ByVal F As Form1, ByVal FileName As String) As Timer
         Dim T As New Timer With {.Interval = 200}
         AddHandler T.Tick, Sub()
                                For Each Frm In Application.OpenForms.Cast(Of Form).Where(Function(X) X.Modal AndAlso Not TypeOf X Is Form1).ToList
-                                   F.FO.FileName = RepFile : Frm.DialogResult = DialogResult.Cancel
+                                   F.FO.FileName = FileName : Frm.DialogResult = DialogResult.Cancel
                                Next
                            End Sub
         T.Start()
+        Return T
+    End Function
+
+    ''' <summary>Sets item 26's panel; the two lists are split as BCmdDo splits them before the run.</summary>
+    Private Shared Sub MergeOpts(ByVal F As Form1, ByVal ToHyper As Boolean, ByVal List As String, ByVal Records As String, Optional ByVal Img As Boolean = False, Optional ByVal DocRep As Boolean = False, Optional ByVal RepFile As String = "")
+        ' Each change of ChRepAsImg/ChReplaceDoc opens the file picker for LRepImg.
+        Dim T = Picking(F, RepFile)
         TickOnly(F, 26)
         F.ChToHyper.Checked = Not ToHyper : F.ChToHyper.Checked = ToHyper
         F.ChRepAsImg.Checked = Img : F.ChReplaceDoc.Checked = DocRep
@@ -225,6 +230,42 @@ Public Class LinksPicturesTests
         Assert.Equal(CheckState.Unchecked, F.ChListWord.GetItemCheckState(3))
         Assert.Equal(CheckState.Unchecked, F.ChListWord.GetItemCheckState(14))
         Assert.Equal(CheckState.Unchecked, F.ChListWord.GetItemCheckState(27))
+    End Sub
+
+    <Fact>
+    Public Sub Item26WithNoFileListedMergesOnceFromDo()
+        Dim F = LoadedForm(), D = NewDir()
+        MergeOpts(F, False, "姓名", "张三\\")
+        F.ChFields.Checked = False : F.ChStep.Checked = False : F.ChReadAndDo.Checked = False : F.ListBox1.Items.Clear()
+        F.LDot.Text = MakeDocx(Path.Combine(D, "tpl.docx"), "致姓名")
+        F.TDir.Text = D : CallPrivate(F, "TDir_LostFocus", F, EventArgs.Empty)
+        Dim T = AnswerMsgBoxes(DialogResult.Yes)
+        CallPrivate(F, "BCmdDo_Click", F, EventArgs.Empty)
+        T.Dispose() : Application.DoEvents()
+        Assert.Equal("致张三" & vbCr, TextOf(Path.Combine(D, "张三.docx")))
+    End Sub
+
+    <Fact>
+    Public Sub Item26ListsComeBackAfterRestart()
+        Dim F = LoadedForm()
+        MergeOpts(F, False, "姓名" & vbCrLf & "电话号" & vbCrLf, "张三\\555-0100\\" & vbCrLf)
+        CallPrivate(F, "NewAddParams", "")
+        Dim G = StartForm()
+        Assert.Equal(F.TMergeList.Text, G.TMergeList.Text)
+        Assert.Equal(F.TMergeRecords.Text, G.TMergeRecords.Text)
+        G.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub Item26RecordsFromTextFileKeepEveryField()
+        Dim F = LoadedForm(), D = NewDir()
+        MergeOpts(F, False, "姓名" & vbCrLf & "电话号", "")
+        CallPrivate(F, "TMergeList_Validating", F, New System.ComponentModel.CancelEventArgs)
+        File.WriteAllText(Path.Combine(D, "r.txt"), "张三\555-0100" & vbCrLf & "李四\555-0101")
+        Dim T = Picking(F, Path.Combine(D, "r.txt"))
+        CallPrivate(F, "BInputMerge_Click", F, EventArgs.Empty)
+        T.Dispose()
+        Assert.Equal("张三\\555-0100\\" & vbCrLf & "李四\\555-0101\\" & vbCrLf, F.TMergeRecords.Text)
     End Sub
 
     ''' <summary>Two inline pictures, 10 mm and 30 mm wide (20 mm high), the second floating behind the text.</summary>
