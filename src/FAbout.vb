@@ -18,6 +18,6 @@ Public Class FAbout
     End Sub
 
     Private Sub FAbout_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        LTitle.Text = Form1.Text & "  版本 " & Application.ProductVersion
+        LTitle.Text = Form1.Text & "  版本 " & GetType(FAbout).Assembly.GetName.Version.ToString(2)
     End Sub
 End Class

@@ -640,8 +640,10 @@ Partial Public Class Form1
 
             HasDelCopyMoveSuc = 0
             FailNumSuc = 0
-            ' Fi numbers the files found from 1, so NStart skips the ones below it.
+            ' Fi numbers the files found from 1, so NStart skips the ones below it. The list holds
+            ' only what this search finds.
             Fi = 0
+            ListBox1.Items.Clear()
             If CmbInDir.Items.Count <> 0 Then
                 For maxi As Long = 0 To CmbInDir.Items.Count - 1
                     If Abrt = True Then
@@ -653,7 +655,9 @@ Partial Public Class Form1
             Else
                 SearchFile(CmbInDir.Text, False, StartTime)
             End If
-
+            ' A limit reached in the search, not the stop button (which disables itself), leaves
+            ' the files found to be handled.
+            If BStop.Enabled Then Abrt = False
 
             Dim EndTimeStep = Now
 
@@ -674,9 +678,9 @@ Partial Public Class Form1
 
             For Nums As Long = 0 To ListBox1.Items.Count - 1
 
-                ' ShutDown stores the index of the file about to be handled, so the settings
-                ' always hold the position of the current file within RebootList.txt.
-                SaveSetting("DCDocBatDo", "Default", "ShutDown", Nums)
+                ' ShutDown stores the number of the file about to be handled, as Fi and NStart
+                ' count the files found, so a resumed step run searches again from that file.
+                SaveSetting("DCDocBatDo", "Default", "ShutDown", Math.Max(NStart.Value, 1) + Nums)
                 If MergeMode = True Then
                     LSt.Text = "正在文档合并中..." & (Nums + 1) & "/" & NMergeMax.Value
                 Else

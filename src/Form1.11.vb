@@ -458,13 +458,13 @@ Partial Public Class Form1
         End If
 
         ' Protection comes after all content steps, because each of those calls Unprotect and
-        ' would otherwise remove it. Password mode 2 applies read-only protection with ProtectPWD
-        ' even when item 20 is off.
+        ' would otherwise remove it. Password mode 2 applies read-only protection with TPassword
+        ' even when item 20 is off; item 20 alone uses ProtectPWD.
         If (ChListWord.GetItemCheckState(20) = CheckState.Checked) Or CmbPassword.SelectedIndex = 2 Then
             On Error Resume Next
             doc.Unprotect()
             On Error Resume Next
-            doc.Protect(Aspose.Words.ProtectionType.ReadOnly, ProtectPWD)
+            doc.Protect(Aspose.Words.ProtectionType.ReadOnly, If(CmbPassword.SelectedIndex = 2, TPassword.Text, ProtectPWD))
         End If
 
         If ChListWord.GetItemCheckState(26) = CheckState.Checked And ChToHyper.Checked Then
@@ -567,7 +567,7 @@ Partial Public Class Form1
                             If bVagueFile Then
                                 OutFile = DirName & ".docx"
                                 OoxmlOptions = New Aspose.Words.Saving.OoxmlSaveOptions(Aspose.Words.SaveFormat.Docx)
-                                If CmbPassword.SelectedIndex > 0 Then '加密文档
+                                If CmbPassword.SelectedIndex = 1 Then '加密文档
                                     OoxmlOptions.Compliance = _
                                         Aspose.Words.Saving.OoxmlCompliance.Iso29500_2008_Transitional
                                     OoxmlOptions.Password = TPassword.Text
@@ -578,7 +578,7 @@ Partial Public Class Form1
                             Else
                                 OutFile = DirName & ".doc"
                                 OoxmlOptions = New Aspose.Words.Saving.OoxmlSaveOptions(Aspose.Words.SaveFormat.Doc)
-                                If CmbPassword.SelectedIndex > 0 Then '加密文档
+                                If CmbPassword.SelectedIndex = 1 Then '加密文档
                                     OoxmlOptions.Compliance = _
                                         Aspose.Words.Saving.OoxmlCompliance.Iso29500_2008_Transitional
                                     OoxmlOptions.Password = TPassword.Text
@@ -639,7 +639,7 @@ Partial Public Class Form1
                                 New Aspose.Words.Saving.OoxmlSaveOptions(Aspose.Words.SaveFormat.Docm)
                         End If
 
-                        If CmbPassword.SelectedIndex > 0 Then '加密文档
+                        If CmbPassword.SelectedIndex = 1 Then '加密文档
                             OoxmlOptions.Compliance = _
                                 Aspose.Words.Saving.OoxmlCompliance.Iso29500_2008_Transitional
                             OoxmlOptions.Password = TPassword.Text
@@ -657,7 +657,7 @@ Partial Public Class Form1
                 If bVagueFile Then
                     OoxmlOptions = New Aspose.Words.Saving.OoxmlSaveOptions(Aspose.Words.SaveFormat.Docx)
 
-                    If CmbPassword.SelectedIndex > 0 Then '加密文档
+                    If CmbPassword.SelectedIndex = 1 Then '加密文档
                         OoxmlOptions.Compliance = Aspose.Words.Saving.OoxmlCompliance.Iso29500_2008_Transitional
                         OoxmlOptions.Password = TPassword.Text
                     End If
@@ -667,7 +667,7 @@ Partial Public Class Form1
                 Else
                     OoxmlOptions = New Aspose.Words.Saving.OoxmlSaveOptions(Aspose.Words.SaveFormat.Doc)
 
-                    If CmbPassword.SelectedIndex > 0 Then '加密文档
+                    If CmbPassword.SelectedIndex = 1 Then '加密文档
                         OoxmlOptions.Compliance = Aspose.Words.Saving.OoxmlCompliance.Iso29500_2008_Transitional
                         OoxmlOptions.Password = TPassword.Text
                     End If

@@ -58,6 +58,8 @@ Partial Public Class Form1
                 ' progress and speed figures below.
                 Fi = Fi + 1
                 If ChReadAndDo.Checked Then
+                    ' A resumed run skips the files counted before StartI, the one it stopped at.
+                    If Fi < StartI Then Continue For
                     ' The ShutDown setting records the count before processing starts, so an
                     ' interrupted run leaves the file it was working on.
                     SaveSetting("DCDocBatDo", "Default", "ShutDown", CStr(Fi))
@@ -150,9 +152,9 @@ Partial Public Class Form1
                                 Next IDC
                                 sw.Flush() : sw.Close() : sw.Dispose()
                                 For IDC = 0 To ListBox1.Items.Count - 1
-                                    ' Inside a batch, ShutDown holds the zero-based index within
-                                    ' the batch rather than the global count Fi.
-                                    SaveSetting("DCDocBatDo", "Default", "ShutDown", CStr(IDC))
+                                    ' ShutDown holds the file's number as Fi counts it, the batch
+                                    ' ending at Fi.
+                                    SaveSetting("DCDocBatDo", "Default", "ShutDown", CStr(Fi - ListBox1.Items.Count + IDC + 1))
                                     If MergeMode Then
                                         LSt.Text = "正在文档合并中..." & CStr(IDC + 1) & "/" & NMergeMax.Value
                                     Else

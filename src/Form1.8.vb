@@ -53,8 +53,10 @@ Partial Public Class Form1
       StrDir = Microsoft.VisualBasic.Left(StrDir, P - 1)
 
       Dim LTmp = Microsoft.VisualBasic.Left(Environ("windir"), 3)
+      ' Without a Windows folder (this host) the output folder goes to the user's home folder.
+      If LTmp = "" Then LTmp = Environment.GetFolderPath(Environment.SpecialFolder.UserProfile) & IO.Path.DirectorySeparatorChar
       If System.IO.Directory.Exists(LTmp & "文档处理输出") = False Then
-         System.IO.Directory.CreateDirectory(LTmp & "文档处理输出\")
+         System.IO.Directory.CreateDirectory(LTmp & "文档处理输出")
       End If
       LDir.Text = LTmp & "文档处理输出\"
       DeskPath = CreateObject("WScript.Shell").SpecialFolders.Item("desktop")
@@ -479,10 +481,12 @@ Partial Public Class Form1
          Fi = StartI
          If Dir(StrDir & "\RebootList.txt") <> "" Then
             Dim srInDir As New StreamReader(StrDir & "\RebootList.txt", UTF8)
-            Dim StrFile As String
+            Dim StrFile As String, Ln As Long
+            ' The lines before StartI, the index of the file the batch stopped at, were handled.
             Do
                StrFile = srInDir.ReadLine.Trim
-               If Dir(StrFile) <> "" And StrFile <> "" Then ListBox1.Items.Add(StrFile)
+               Ln += 1
+               If Dir(StrFile) <> "" And StrFile <> "" And Ln > StartI Then ListBox1.Items.Add(StrFile)
             Loop Until srInDir.EndOfStream
             srInDir.Close()
             srInDir.Dispose()
@@ -496,6 +500,7 @@ Partial Public Class Form1
       Application.DoEvents()
       BCmdDo_Click(sender, e)
       RebootMode = False
+      StartI = 0
    End Sub
 
 #End Region

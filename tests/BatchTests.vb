@@ -255,24 +255,24 @@ Public Class BatchTests
     End Sub
 
     <Fact>
-    Public Sub OverwriteWithTheModifyPasswordKeepsItForTheNextStart()
+    Public Sub OverwriteWithTheModifyPasswordProtectsWithThePasswordTyped()
         Dim InD = NewDir()
         Dim F = Ready(NewDir())
-        ' The password as the item-20 prompt leaves it (the prompt itself needs a registered item 20).
-        SetField(F, "ProtectPWD", "Pw1")
+        ' No item-20 password: mode 2 protects with the one typed in TPassword.
+        SetField(F, "ProtectPWD", "")
         Dim Src = Docs(InD, "a.docx")
         F.ListBox1.Items.AddRange(Src)
         F.ChOverWR.Checked = True
         F.CmbPassword.SelectedIndex = 2
+        F.TPassword.Text = "userpw"
         Run(F)
-        SetField(F, "ProtectPWD", "")
+        F.CmbPassword.SelectedIndex = 0 : F.TPassword.Text = ""
+        SaveSetting("DCDocBatDo", "Defautl", "CmbPassword", 0)
         Using P = WordprocessingDocument.Open(Src(0), False)
             Dim Prot = P.MainDocumentPart.DocumentSettingsPart.Settings.GetFirstChild(Of W.DocumentProtection)
             Assert.Equal(W.DocumentProtectionValues.ReadOnly, Prot.Edit.Value)
             Assert.False(String.IsNullOrEmpty(Prot.HashValue))
         End Using
-        Assert.Equal("Pw1", GetSetting("DCDocBatDo", "Defautl", "ProtectPWD", ""))
-        F.CmbPassword.SelectedIndex = 0
     End Sub
 
     <Fact>
@@ -302,6 +302,24 @@ Public Class BatchTests
         F.ChMoveFileWordCountLess.Checked = False : F.ChMoveFileContenIExclude.Checked = True
         Assert.False(CallPrivate(F, "ValidateDelCopyMove"))
         F.ChMoveFileContenIExclude.Checked = False
+    End Sub
+
+    <Fact>
+    Public Sub ResumedReadAndDoSkipsWhatWasDoneAndAStepRunHandlesWhatItFinds()
+        Dim Out = NewDir(), InD = NewDir()
+        Dim F = Ready(Out)
+        Docs(InD, "a.docx", "b.docx", "c.docx")
+        F.CmbInDir.Text = InD
+        F.ChReadAndDo.Checked = True
+        ' As the start reads it from ShutDown: the batch stopped at the second file found.
+        SetField(F, "StartI", 2L)
+        Run(F)
+        SetField(F, "StartI", 0L)
+        Assert.Equal(Directory.GetFiles(InD).Skip(1).Select(Function(P) Path.GetFileName(P)).OrderBy(Function(N) N), Directory.GetFiles(Out).Select(Function(P) Path.GetFileName(P)).OrderBy(Function(N) N))
+        F.ChReadAndDo.Checked = False : F.ChStep.Checked = True
+        Run(F)
+        Run(F)
+        Assert.Equal(3, F.ListBox1.Items.Count)
     End Sub
 
     <Fact>
@@ -352,9 +370,11 @@ Public Class BatchTests
             Assert.Equal(3D, G.NInsertMid.Value)
             Assert.Equal(2, G.CmbSaveas.SelectedIndex)
             Assert.Equal(1D, G.NStart.Value)
-            ' The run that followed the start: each listed file unprotected, overwritten, zipped beside itself and removed.
+            ' The run that followed the start goes on from the second file (ShutDown 1): the first is
+            ' left as it was, the second unprotected, overwritten, zipped beside itself and removed.
             Assert.Equal("处理完毕！", Shown.Last)
-            For Each S In Src
+            Assert.Equal(Aspose.Words.ProtectionType.ReadOnly, New Aspose.Words.Document(Src(0)).ProtectionType)
+            For Each S In Src.Skip(1)
                 Assert.False(File.Exists(S))
                 Using Z = New ZipArchive(File.OpenRead(Path.ChangeExtension(S, ".zip")))
                     Dim Tmp = Path.Combine(InD, "check.docx")

@@ -11,6 +11,10 @@ Public Class StartTests
         Assert.False(通用声明.HasBeenCrk)
         Assert.False(通用声明.VLD)
         Assert.Equal(1, F.CmbDateSet.SelectedIndex)
+        ' With no Windows folder here, the default output folder is made in the home folder.
+        Dim Out = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "文档处理输出")
+        Assert.Equal(Out & "\", F.LDir.Text)
+        Assert.True(Directory.Exists(Out))
         F.Dispose()
     End Sub
 
