@@ -396,14 +396,13 @@ Partial Public Class Form1
                     NewFileName = Regex.Replace(NewFileName, TDelName.Text, TNewName.Text)
                 ElseIf ChFilenameAdd.Checked Then
                     If CmbFileAdd.SelectedIndex = 1 Or CmbFileAdd.SelectedIndex = 3 Then NewFileName = NewFileName & TNewName.Text
-                    If CmbFileAdd.SelectedIndex = 1 Then
-                    ElseIf NNameMid.Value <= 1 Or CmbFileAdd.SelectedIndex <> 2 Then
-                        NewFileName = TNewName.Text & NewFileName
-                    Else
+                    If CmbFileAdd.SelectedIndex = 2 And NNameMid.Value > 1 Then
                         ' Insertion is 1-based. "report" with NNameMid 3 and TNewName "X" gives
                         ' Left 2 = "re" plus "X" plus Mid from 3 = "port", so "reXport".
                         NewFileName = Strings.Left(NewFileName, Convert.ToInt32(NNameMid.Value - 1)) & TNewName.Text &
                                       Mid(NewFileName, Convert.ToInt32(NNameMid.Value))
+                    ElseIf CmbFileAdd.SelectedIndex <> 1 Then
+                        NewFileName = TNewName.Text & NewFileName
                     End If
                 Else
                     On Error Resume Next

@@ -279,11 +279,12 @@ Label1:
                     If ChAlignBoth.Checked Then .Alignment = ParagraphAlignment.Justify
                     If ChIndent.Checked Then .CharacterUnitLeftIndent = Val(ChIndent.Tag) - 1
                 End With
+                '段首形如一、(一)、一.的短段加粗
+                Dim BoldPara = ChBoldPara.Checked AndAlso PText.Length < 35 AndAlso Regex.IsMatch(PText, "^([一二三四五六七八九十]+[、.．]|[(（][一二三四五六七八九十]+[)）])")
                 For Each Rn As Run In Para.GetChildNodes(NodeType.Run, True)
                     If ChFont.Checked And CmbFont.SelectedIndex > 0 Then Rn.Font.Name = CmbFont.Text
                     If ChFontSize.Checked Then Rn.Font.Size = Val(TFontSize.Text)
-                    '段首形如一、(一)、一.的短段加粗
-                    If ChBoldPara.Checked And PText.Length < 35 And Regex.IsMatch(PText, "^([一二三四五六七八九十]+[、.．]|[(（][一二三四五六七八九十]+[)）])") Then Rn.Font.Bold = True
+                    If BoldPara Then Rn.Font.Bold = True
                 Next
             End If
         Next
