@@ -53,12 +53,13 @@ Partial Public Class Form1
       StrDir = Microsoft.VisualBasic.Left(StrDir, P - 1)
 
       Dim LTmp = Microsoft.VisualBasic.Left(Environ("windir"), 3)
-      ' Without a Windows folder (this host) the output folder goes to the user's home folder.
+      ' Without a Windows folder (this host) the output folder goes to the user's home folder;
+      ' it stands in for a saved output folder that no longer exists.
       If LTmp = "" Then LTmp = Environment.GetFolderPath(Environment.SpecialFolder.UserProfile) & IO.Path.DirectorySeparatorChar
       If System.IO.Directory.Exists(LTmp & "文档处理输出") = False Then
          System.IO.Directory.CreateDirectory(LTmp & "文档处理输出")
       End If
-      LDir.Text = LTmp & "文档处理输出\"
+      If Not System.IO.Directory.Exists(LDir.Text) Then LDir.Text = LTmp & "文档处理输出\"
       DeskPath = CreateObject("WScript.Shell").SpecialFolders.Item("desktop")
 
 

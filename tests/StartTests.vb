@@ -4,6 +4,10 @@ Public Class StartTests
     <Fact>
     Public Sub LoadFindsItsFolderAndRegistrationStore()
         SaveSetting("DCDocBatDo", "Defautl", "CmbDateSet", 1)
+        ' The output folder saved by the last run was deleted since.
+        Dim Gone = NewDir()
+        Directory.Delete(Gone)
+        SaveSetting("DCDocBatDo", "Defautl", "LDir", Gone)
         Dim F = StartForm()
         SaveSetting("DCDocBatDo", "Defautl", "CmbDateSet", 0)
         Assert.Equal(Path.GetDirectoryName(Application.ExecutablePath), 通用声明.StrDir)
@@ -15,6 +19,13 @@ Public Class StartTests
         Dim Out = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "文档处理输出")
         Assert.Equal(Out & "\", F.LDir.Text)
         Assert.True(Directory.Exists(Out))
+        F.Dispose()
+        ' The folder chosen for the last run comes back at the next start, for its output too.
+        Dim Chosen = NewDir()
+        SaveSetting("DCDocBatDo", "Defautl", "LDir", Chosen)
+        F = StartForm()
+        Assert.Equal(Chosen, F.LDir.Text)
+        Assert.Equal(Chosen, GetField(F, "OutPath"))
         F.Dispose()
     End Sub
 
