@@ -305,8 +305,7 @@ Partial Public Class Form1
     ''' (ChRepHeader) and footers (ChRepFooter). An empty find line or an invalid pattern is skipped.
     ''' </summary>
     Private Function MulReplaceOps(ByVal sFile As String, ByVal OutFile As String, Optional ByRef doc As Aspose.Words.Document = Nothing, Optional ByRef builder As DocumentBuilder = Nothing)
-        Dim Finds() As String, Reps() As String, Ri As Long
-        Dim InBox As Boolean
+        Dim Finds() As String, Reps() As String
         On Error Resume Next
 
         If ChReplace.Checked Then
@@ -314,12 +313,7 @@ Partial Public Class Form1
             Reps = Split(TForRepBody.Text, vbCrLf)
             For Each Para As Paragraph In doc.GetChildNodes(NodeType.Paragraph, True)
                 If Para.GetAncestor(NodeType.HeaderFooter) IsNot Nothing Then Continue For
-                InBox = Para.GetAncestor(NodeType.Shape) IsNot Nothing
-                If ChRepBox.Checked Or Not InBox Then
-                    For Ri = 0 To Math.Min(UBound(Finds), UBound(Reps))
-                        If Finds(Ri) <> "" Then Para.Range.Replace(New Regex(Finds(Ri)), Reps(Ri))
-                    Next
-                End If
+                If ChRepBox.Checked Or Para.GetAncestor(NodeType.Shape) Is Nothing Then ReplaceLines(Para.Range, Finds, Reps)
             Next
         End If
 
@@ -328,15 +322,23 @@ Partial Public Class Form1
             Reps = Split(TForRepHF.Text, vbCrLf)
             For Each Sect As Section In doc.Sections
                 For Each Hf As Aspose.Words.HeaderFooter In Sect.HeadersFooters
-                    If (Hf.IsHeader And ChRepHeader.Checked) Or (Not Hf.IsHeader And ChRepFooter.Checked) Then
-                        For Ri = 0 To Math.Min(UBound(Finds), UBound(Reps))
-                            If Finds(Ri) <> "" Then Hf.Range.Replace(New Regex(Finds(Ri)), Reps(Ri))
-                        Next
-                    End If
+                    If (Hf.IsHeader And ChRepHeader.Checked) Or (Not Hf.IsHeader And ChRepFooter.Checked) Then ReplaceLines(Hf.Range, Finds, Reps)
                 Next
             Next
         End If
     End Function
+
+    ''' <summary>
+    ''' Replaces in Rng the matches of the regular expression on each line of Finds with the same
+    ''' line of Reps, as many pairs as both have; an empty line or an invalid pattern is skipped.
+    ''' </summary>
+    Private Sub ReplaceLines(ByVal Rng As Aspose.Words.Range, ByVal Finds() As String, ByVal Reps() As String)
+        Dim Ri As Long
+        On Error Resume Next
+        For Ri = 0 To Math.Min(UBound(Finds), UBound(Reps))
+            If Finds(Ri) <> "" Then Rng.Replace(New Regex(Finds(Ri)), Reps(Ri))
+        Next
+    End Sub
 
     ''' <summary>
     ''' Applies every deletion rule ticked on item 13's panel: all pages after the first page that
@@ -348,8 +350,8 @@ Partial Public Class Form1
     ''' DelPages.
     ''' </summary>
     Private Function MulDelOps(ByVal sFile As String, ByVal OutFile As String, Optional ByRef doc As Aspose.Words.Document = Nothing, Optional ByRef builder As DocumentBuilder = Nothing)
-        Dim Keys() As String, Ki As Long, Pi As Long, Txt As String, Found As Boolean
-        Dim InBox As Boolean, Clr As System.Drawing.Color, Small As Boolean, Light As Boolean
+        Dim Keys() As String, Pi As Long, Txt As String, Found As Boolean
+        Dim Clr As System.Drawing.Color, Small As Boolean, Light As Boolean
         On Error Resume Next
 
         If ChDelAfter.Checked Then
@@ -404,12 +406,7 @@ Partial Public Class Form1
             Keys = Split(TDelKeys.Text, vbCrLf)
             For Each Para As Paragraph In doc.GetChildNodes(NodeType.Paragraph, True)
                 If Para.GetAncestor(NodeType.HeaderFooter) IsNot Nothing Then Continue For
-                InBox = Para.GetAncestor(NodeType.Shape) IsNot Nothing
-                If ChTextBox.Checked Or Not InBox Then
-                    For Ki = 0 To UBound(Keys)
-                        If Keys(Ki) <> "" Then Para.Range.Replace(New Regex(Keys(Ki)), "")
-                    Next
-                End If
+                If ChTextBox.Checked Or Para.GetAncestor(NodeType.Shape) Is Nothing Then ReplaceLines(Para.Range, Keys, Enumerable.Repeat("", Keys.Length).ToArray)
             Next
         End If
 
@@ -417,11 +414,7 @@ Partial Public Class Form1
             Keys = Split(TDelKeysHF.Text, vbCrLf)
             For Each Sect As Section In doc.Sections
                 For Each Hf As Aspose.Words.HeaderFooter In Sect.HeadersFooters
-                    If (Hf.IsHeader And ChHeadDel.Checked) Or (Not Hf.IsHeader And ChFootDel.Checked) Then
-                        For Ki = 0 To UBound(Keys)
-                            If Keys(Ki) <> "" Then Hf.Range.Replace(New Regex(Keys(Ki)), "")
-                        Next
-                    End If
+                    If (Hf.IsHeader And ChHeadDel.Checked) Or (Not Hf.IsHeader And ChFootDel.Checked) Then ReplaceLines(Hf.Range, Keys, Enumerable.Repeat("", Keys.Length).ToArray)
                 Next
             Next
         End If
