@@ -247,31 +247,10 @@ Namespace Aspose.Words.Fields
     End Class
 
     Public Class FieldCollection
-        Implements IEnumerable(Of Field)
-        Private ReadOnly Items As List(Of Field)
+        Inherits ItemList(Of Field)
 
         Friend Sub New(ByVal Items As List(Of Field))
-            Me.Items = Items
+            MyBase.New(Items)
         End Sub
-
-        Public ReadOnly Property Count As Integer
-            Get
-                Return Items.Count
-            End Get
-        End Property
-
-        Default Public ReadOnly Property Item(ByVal Index As Integer) As Field
-            Get
-                Return Items(Index)
-            End Get
-        End Property
-
-        Public Function GetEnumerator() As IEnumerator(Of Field) Implements IEnumerable(Of Field).GetEnumerator
-            Return Items.GetEnumerator
-        End Function
-
-        Private Function GetEnumerator1() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return Items.GetEnumerator
-        End Function
     End Class
 End Namespace

@@ -165,11 +165,12 @@ Namespace Aspose.Words
         End Function
     End Class
 
-    Public Class NodeCollection
-        Implements IEnumerable(Of Node)
-        Private ReadOnly Items As List(Of Node)
+    ''' <summary>A list of items fixed when it is handed out, as NodeCollection and FieldCollection are.</summary>
+    Public Class ItemList(Of T)
+        Implements IEnumerable(Of T)
+        Protected ReadOnly Items As List(Of T)
 
-        Friend Sub New(ByVal Items As List(Of Node))
+        Friend Sub New(ByVal Items As List(Of T))
             Me.Items = Items
         End Sub
 
@@ -179,22 +180,30 @@ Namespace Aspose.Words
             End Get
         End Property
 
-        Default Public ReadOnly Property Item(ByVal Index As Integer) As Node
+        Default Public ReadOnly Property Item(ByVal Index As Integer) As T
             Get
                 Return Items(Index)
             End Get
         End Property
 
-        Public Function ToArray() As Node()
-            Return Items.ToArray
-        End Function
-
-        Public Function GetEnumerator() As IEnumerator(Of Node) Implements IEnumerable(Of Node).GetEnumerator
+        Public Function GetEnumerator() As IEnumerator(Of T) Implements IEnumerable(Of T).GetEnumerator
             Return Items.GetEnumerator
         End Function
 
         Private Function GetEnumerator1() As IEnumerator Implements IEnumerable.GetEnumerator
             Return Items.GetEnumerator
+        End Function
+    End Class
+
+    Public Class NodeCollection
+        Inherits ItemList(Of Node)
+
+        Friend Sub New(ByVal Items As List(Of Node))
+            MyBase.New(Items)
+        End Sub
+
+        Public Function ToArray() As Node()
+            Return Items.ToArray
         End Function
     End Class
 
