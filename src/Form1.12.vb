@@ -565,19 +565,23 @@ Partial Public Class Form1
 
 
     ''' <summary>
-    ''' Deletes the blank pages, then the body's empty paragraphs: those with no text but spaces,
-    ''' no page break and no drawing. A paragraph that ends a section stays, so sections keep their
-    ''' settings; paragraphs in tables and text boxes stay too.
+    ''' Deletes the blank pages, then the body's empty paragraphs (IsBlankBodyPara).
     ''' </summary>
     Private Function DelBlankParaAndPage(ByVal sFile As String, Optional ByVal OutFile As String = "", Optional ByRef doc As Aspose.Words.Document = Nothing, Optional ByRef builder As DocumentBuilder = Nothing)
-        Dim Txt As String
         RemoveBlankPages(doc, builder)
         For Each Para As Paragraph In doc.GetChildNodes(NodeType.Paragraph, True)
-            Txt = Para.GetText()
-            If Txt.Trim = "" And InStr(Txt, vbFormFeed) = 0 And Para.ParentNode.NodeType = NodeType.Body Then
-                If Not Para.IsEndOfSection And Para.GetChildNodes(NodeType.Shape, True).Count = 0 Then Para.Remove()
-            End If
+            If IsBlankBodyPara(Para) Then Para.Remove()
         Next
+    End Function
+
+    ''' <summary>
+    ''' True for an empty paragraph of the body that may go: no text but spaces, no page break and no
+    ''' drawing. A paragraph that ends a section is not, so sections keep their settings; paragraphs
+    ''' in tables and text boxes are not either.
+    ''' </summary>
+    Private Function IsBlankBodyPara(ByVal Para As Paragraph) As Boolean
+        Dim Txt As String = Para.GetText()
+        Return Txt.Trim = "" AndAlso InStr(Txt, vbFormFeed) = 0 AndAlso Para.ParentNode.NodeType = NodeType.Body AndAlso Not Para.IsEndOfSection AndAlso Para.GetChildNodes(NodeType.Shape, True).Count = 0
     End Function
 
     ''' <summary>

@@ -239,12 +239,9 @@ Label1:
         For Each Para As Paragraph In doc.GetChildNodes(NodeType.Paragraph, True).ToArray
             If Para.GetAncestor(NodeType.HeaderFooter) IsNot Nothing Then Continue For
             '删除空行：正文中的空段落，节末段落、含分页符或图形的段落除外
-            PText = Para.Range.Text
-            If ChDelblank.Checked And PText.Trim = "" And InStr(PText, vbFormFeed) = 0 Then
-                If Para.ParentNode.NodeType = NodeType.Body And Not Para.IsEndOfSection And Para.GetChildNodes(NodeType.Shape, True).Count = 0 Then
-                    Para.Remove()
-                    Continue For
-                End If
+            If ChDelblank.Checked AndAlso IsBlankBodyPara(Para) Then
+                Para.Remove()
+                Continue For
             End If
             '删除半角、全角空格
             If ChDelSpace.Checked Then
