@@ -1065,14 +1065,12 @@ Partial Public Class Form1
     End Function
     ''' <summary>
     ''' Appends a copy of the text watermark, in a paragraph of its own, to the section's header of
-    ''' that type, adding the header where the section has none.
+    ''' that type as InsertImgWatermarkIntoHeader does.
     ''' </summary>
     Private Function InsertWatermarkIntoHeader(ByVal Watermark As Aspose.Words.Drawing.Shape, ByVal Sect As Section, ByVal HeaderType As HeaderFooterType)
         Dim WatermarkPara As New Paragraph(Sect.Document)
         WatermarkPara.AppendChild(Watermark.Clone(True))
-        Dim Header As Aspose.Words.HeaderFooter = Sect.HeadersFooters(HeaderType)
-        If Header Is Nothing Then Header = Sect.HeadersFooters.Add(HeaderType)
-        Header.AppendChild(WatermarkPara)
+        InsertImgWatermarkIntoHeader(WatermarkPara, Sect, HeaderType)
     End Function
 
     ''' <summary>
