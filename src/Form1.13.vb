@@ -123,11 +123,11 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' The dialog result is not checked. If the user cancels, the label takes whatever Color the
-    ''' shared CD dialog already holds, which is usually the previous pick.
+    ''' The label takes the colour picked; a cancelled dialog leaves it as it was, not the colour the
+    ''' shared CD dialog last held.
     ''' </summary>
     Private Sub LColor_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles LColor.DoubleClick
-        CD.ShowDialog()
+        If CD.ShowDialog() <> DialogResult.OK Then Exit Sub
         LColor.BackColor = CD.Color
     End Sub
 
@@ -252,7 +252,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub LColorSY_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles LColorSY.DoubleClick
-        CD.ShowDialog()
+        If CD.ShowDialog() <> DialogResult.OK Then Exit Sub
         LColorSY.BackColor = CD.Color
     End Sub
 
@@ -366,7 +366,8 @@ Partial Public Class Form1
             Dim L As String
             ' The loop body always runs at least once. For an empty file ReadLine returns Nothing
             ' and Trim turns it into "", so Ms stays empty. Blank and whitespace-only lines are
-            ' skipped, and each kept line increases HideN.
+            ' skipped, and HideN counts the kept lines from zero.
+            HideN = 0
             Do
                 On Error Resume Next
                 L = S.ReadLine()
@@ -378,7 +379,7 @@ Partial Public Class Form1
             Loop Until S.EndOfStream
             S.Close()
             S.Dispose()
-            Hides = Ms.Split(vbCrLf)
+            Hides = Split(Ms, vbCrLf)
             ' If no usable line was read, ChRndFrom is unticked. This raises its CheckedChanged
             ' handler again, which disables the file label and re-enables manual entry.
             If Not Ms = "" Then
@@ -389,7 +390,7 @@ Partial Public Class Form1
         Else
             ' After Cancel or an unreadable choice, Hides is rebuilt from the text box and HideN
             ' is set to its upper bound.
-            Hides = TRndAdds.Text.Split(vbCrLf)
+            Hides = Split(TRndAdds.Text, vbCrLf)
             HideN = UBound(Hides)
         End If
 
@@ -405,7 +406,7 @@ Partial Public Class Form1
         If TRndAdds.Text = "" Then
             TRndAdds.Text = "必须指定至少一行待添加的隐藏文字的内容"
         End If
-        Hides = TRndAdds.Text.Split(vbCrLf)
+        Hides = Split(TRndAdds.Text, vbCrLf)
         HideN = UBound(Hides)
     End Sub
 

@@ -40,10 +40,9 @@ Partial Public Class Form1
     End Sub
     '颜色对话
     Private Sub LCopyColor_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles LCopyColor.DoubleClick
-        ' The dialog result is not checked, so after Cancel the label still takes CD.Color, which
-        ' keeps the dialog's last color.
+        ' After Cancel the label keeps its colour, not the one the shared CD dialog last held.
         On Error Resume Next
-        CD.ShowDialog()
+        If CD.ShowDialog() <> DialogResult.OK Then Exit Sub
         LCopyColor.BackColor = CD.Color
     End Sub
 
@@ -73,7 +72,8 @@ Partial Public Class Form1
         Dim D_File As String
         Dim PN As String
         ' The selected path is split into file name and folder, and the shell opens the file with
-        ' its associated program.
+        ' its associated program. A double-click with no entry selected does nothing.
+        If ListBox3.SelectedIndex < 0 Then Exit Sub
         PN = Path.GetFileName(Me.ListBox3.Items.Item(ListBox3.SelectedIndex))
         D_File = Path.GetDirectoryName(Me.ListBox3.Items.Item(ListBox3.SelectedIndex))
         Call ShellExecute(0, "open", PN, "", D_File, 1)
@@ -143,7 +143,7 @@ Partial Public Class Form1
         ' A blank list is replaced with two sample lines, so RndCopyTexts always gets at least one
         ' entry.
         If TCopyTextList.Text.Trim = "" Then TCopyTextList.Text = "版权文字1" & vbCrLf & "版权文字2"
-        RndCopyTexts = TCopyTextList.Text.Trim.Split(vbCrLf)
+        RndCopyTexts = Split(TCopyTextList.Text.Trim, vbCrLf)
     End Sub
 
     Private Sub ChRndCopyRightText_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ChRndCopyRightText.CheckedChanged
@@ -166,8 +166,8 @@ Partial Public Class Form1
         BNewPic.Enabled = RPicReplace.Checked
         ' Dir returns an empty string when the replacement picture file is missing. In that case
         ' the picker opens, and if the file is still missing the choice switches to deleting
-        ' pictures. This check runs both when the radio is checked and when it is unchecked.
-        If Dir(TNewPic.Text) = "" Then
+        ' pictures. This check runs only when the radio is checked.
+        If RPicReplace.Checked And Dir(TNewPic.Text) = "" Then
             BNewPic_Click(sender, e)
             If Dir(TNewPic.Text) = "" Then RDelPics.Checked = True
         End If

@@ -145,4 +145,36 @@ Public Class HiddenAddedTextTests
         Assert.Equal(Img, G.ListBox3.Items(0))
         G.Dispose()
     End Sub
+
+    <Fact>
+    Public Sub Item5LinesFromTheBoxOrAFileSplitCleanlyAndAreCountedOnce()
+        Dim F = LoadedForm(), Txt = Path.Combine(NewDir(), "h.txt")
+        File.WriteAllText(Txt, "一" & vbCrLf & "two" & vbCrLf)
+        F.TRndAdds.Text = "甲" & vbCrLf & "乙"
+        CallPrivate(F, "TRndAdds_Validated", F, EventArgs.Empty)
+        Assert.Equal({"甲", "乙"}, CType(GetField(F, "Hides"), String()))
+        ' The picker is answered with the text file, twice.
+        Dim T As New Timer With {.Interval = 200}
+        AddHandler T.Tick, Sub()
+                               For Each Frm In Application.OpenForms.Cast(Of Form).Where(Function(X) X.Modal AndAlso Not TypeOf X Is Form1).ToList
+                                   F.FO.FileName = Txt : Frm.DialogResult = DialogResult.Cancel
+                               Next
+                           End Sub
+        T.Start()
+        CallPrivate(F, "LRndFrom_DoubleClick", F, EventArgs.Empty)
+        CallPrivate(F, "LRndFrom_DoubleClick", F, EventArgs.Empty)
+        T.Dispose()
+        Assert.Equal({"一", "two", ""}, CType(GetField(F, "Hides"), String()))
+        Assert.Equal(2L, CLng(GetField(F, "HideN")))
+    End Sub
+
+    <Fact>
+    Public Sub Item25TextListSplitsCleanlyAndAnEmptyPictureListIgnoresADoubleClick()
+        Dim F = LoadedForm()
+        F.TCopyTextList.Text = "版权一" & vbCrLf & "版权二"
+        CallPrivate(F, "TCopyTextList_Validating", F.TCopyTextList, New System.ComponentModel.CancelEventArgs)
+        Assert.Equal({"版权一", "版权二"}, CType(GetField(F, "RndCopyTexts"), String()))
+        F.ListBox3.Items.Clear()
+        CallPrivate(F, "ListBox3_DoubleClick", F.ListBox3, EventArgs.Empty)
+    End Sub
 End Class
