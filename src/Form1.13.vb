@@ -238,11 +238,11 @@ Partial Public Class Form1
     Private Sub LMoveDir_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles LMoveDir.DoubleClick
         FD.ShowNewFolderButton = True
         FD.Description = "指定复制/移动文件的输出目录"
-        ' In delete mode no folder is asked for. The dialog result is not checked, so after Cancel
-        ' the label is rewritten with the SelectedPath that FD already held.
+        ' In delete mode no folder is asked for. After Cancel the label keeps its folder, not the
+        ' SelectedPath that the shared FD already held.
         If Not RFileDelete.Checked Then
             On Error Resume Next
-            FD.ShowDialog() '浏览文件写指被移动或复制的文件的目标文件放置目录
+            If FD.ShowDialog() <> DialogResult.OK Then Exit Sub '浏览文件写指被移动或复制的文件的目标文件放置目录
             If FD.SelectedPath <> "" Then
                 LMoveDir.Text = FD.SelectedPath
                 OutMoveCopyPath = LMoveDir.Text

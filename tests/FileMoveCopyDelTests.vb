@@ -122,4 +122,15 @@ Public Class FileMoveCopyDelTests
         Assert.True(File.Exists(Bad))
         Assert.Empty(Directory.GetFiles(Out))
     End Sub
+
+    <Fact>
+    Public Sub CancelledTargetPickerKeepsTheTargetFolder()
+        Dim Target = NewDir()
+        Dim F = Item0("move", Target)
+        F.FD.SelectedPath = NewDir()
+        Dim T = AnswerMsgBoxes(DialogResult.Cancel)
+        CallPrivate(F, "LMoveDir_DoubleClick", F, EventArgs.Empty)
+        T.Dispose()
+        Assert.Equal(Target, F.LMoveDir.Text)
+    End Sub
 End Class
