@@ -58,19 +58,19 @@ Partial Public Class Form1
         If ChRepAsImg.Checked Then
             ChReplaceDoc.Checked = False
         End If
-        ' The label is reset to a placeholder that is not a file path, so Dir returns an empty
-        ' string and the file picker opens. The exception is a file of that name existing in the
-        ' current directory.
-        LRepImg.Text = "目标文件未指定"
-        If Dir(LRepImg.Text) = "" Then
+        ' Only when the box is being checked is the label reset to a placeholder that is not a file
+        ' path, so Dir returns an empty string and the file picker opens. The exception is a file
+        ' of that name existing in the current directory. Unchecking keeps the chosen file.
+        If ChRepAsImg.Checked Then LRepImg.Text = "目标文件未指定"
+        If ChRepAsImg.Checked And Dir(LRepImg.Text) = "" Then
             LRepImg_DoubleClick(sender, e)
         End If
 
         LRepImg.Enabled = ChRepAsImg.Checked Or ChReplaceDoc.Checked Or ChFields.Checked
 
         ' The merge-input button is disabled whenever ChFields, ChReadAndDo or ChRepAsImg is
-        ' checked.
-        BInputMerge.Enabled = Not ChFields.Checked And Not ChReadAndDo.Checked And Not ChRepAsImg.Checked
+        ' checked, and in hyperlink mode.
+        BInputMerge.Enabled = Not ChFields.Checked And Not ChReadAndDo.Checked And Not ChRepAsImg.Checked And Not ChToHyper.Checked
 
     End Sub
     ''' <summary>
@@ -171,18 +171,18 @@ Partial Public Class Form1
     Private Sub ChReplaceDoc_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChReplaceDoc.CheckedChanged
         ' Mirrors ChRepAsImg_CheckedChanged with the roles swapped. Checking this clears
         ' ChRepAsImg and then prompts for a Word document, because LRepImg_DoubleClick tests
-        ' ChReplaceDoc before the image case.
+        ' ChReplaceDoc before the image case. Unchecking prompts for nothing.
         LRepImg.Enabled = ChRepAsImg.Checked Or ChReplaceDoc.Checked
         If ChReplaceDoc.Checked Then
             ChRepAsImg.Checked = False
         End If
-        LRepImg.Text = "目标文件未指定"
-        If Dir(LRepImg.Text) = "" Then
+        If ChReplaceDoc.Checked Then LRepImg.Text = "目标文件未指定"
+        If ChReplaceDoc.Checked And Dir(LRepImg.Text) = "" Then
             LRepImg_DoubleClick(sender, e)
         End If
         LRepImg.Enabled = ChRepAsImg.Checked Or ChReplaceDoc.Checked Or ChFields.Checked
 
-        BInputMerge.Enabled = Not ChFields.Checked And Not ChReadAndDo.Checked And Not ChRepAsImg.Checked
+        BInputMerge.Enabled = Not ChFields.Checked And Not ChReadAndDo.Checked And Not ChRepAsImg.Checked And Not ChToHyper.Checked
     End Sub
 
     Private Sub ChSmallSize_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChSmallSize.CheckedChanged

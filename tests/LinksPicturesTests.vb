@@ -407,4 +407,39 @@ Public Class LinksPicturesTests
         End Using
         F.ChToGray.Checked = False
     End Sub
+
+    <Fact>
+    Public Sub Item26UntickingPictureOrDocumentReplacementOpensNoPickerAndKeepsTheFile()
+        Dim F = LoadedForm(), D = NewDir(), Opened = 0
+        Dim Img = Png(Path.Combine(D, "r.png"), 5, 5, System.Drawing.Color.Red), Doc = MakeDocx(Path.Combine(D, "r.docx"), "r")
+        TickOnly(F, 26)
+        Dim T = Picking(F, "")
+        F.ChToHyper.Checked = False : F.ChToHyper.Checked = True
+        T.Dispose()
+        ' Each picker that opens is counted and answered with the picture or the document.
+        T = New Timer With {.Interval = 200}
+        AddHandler T.Tick, Sub()
+                               For Each Frm In Application.OpenForms.Cast(Of Form).Where(Function(X) X.Modal AndAlso Not TypeOf X Is Form1).ToList
+                                   Opened += 1 : F.FO.FileName = If(F.ChReplaceDoc.Checked, Doc, Img) : Frm.DialogResult = DialogResult.Cancel
+                               Next
+                           End Sub
+        T.Start()
+        F.ChRepAsImg.Checked = True
+        F.ChReplaceDoc.Checked = True
+        F.ChToHyper.Checked = False
+        T.Dispose()
+        Assert.Equal(2, Opened)
+        Assert.Equal(Doc, F.LRepImg.Text)
+    End Sub
+
+    <Fact>
+    Public Sub Item24LeavingReplaceWithAMistypedPictureKeepsTheChosenAction()
+        Dim F = LoadedForm(), D = NewDir()
+        PicOpts(F, D, F.RPicReplace)
+        F.TNewPic.Text = Path.Combine(D, "typo.png")
+        Dim T = Picking(F, "")
+        F.RResetPic.Checked = True
+        T.Dispose()
+        Assert.True(F.RResetPic.Checked)
+    End Sub
 End Class
