@@ -209,10 +209,10 @@ Partial Public Class Form1
         On Error Resume Next
         SameParams = StrPath2.ReadToEnd.ToString
         On Error Resume Next
-        ' RepLookFors.txt holds four sections separated by the letter v: body find, body replace,
-        ' header/footer find, header/footer replace. For example, "avbvcvd" yields "a", "b", "c"
-        ' and "d".
-        SubParams = SameParams.Split("v")
+        ' RepLookFors.txt holds four sections, each followed by a line break and the marker text
+        ' "vbCrLf" as Params15 writes them: body find, body replace, header/footer find,
+        ' header/footer replace.
+        SubParams = Split(SameParams, vbCrLf & "vbCrLf")
         On Error Resume Next
         TLookRepBody.Text = SubParams(0)
         On Error Resume Next

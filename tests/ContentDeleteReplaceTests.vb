@@ -243,4 +243,22 @@ Public Class ContentDeleteReplaceTests
         Assert.Equal("© 2023" & vbCr, HfText(Doc, HeaderFooterType.HeaderPrimary))
         Assert.Equal("© 2024" & vbCr, HfText(Doc, HeaderFooterType.FooterPrimary))
     End Sub
+
+    <Fact>
+    Public Sub Item14ListsComeBackWholeWhenABatchResumes()
+        Dim F = LoadedForm()
+        Dim Lst = Path.Combine(通用声明.StrDir, "RepLookFors.txt")
+        Dim Bak = If(File.Exists(Lst), File.ReadAllBytes(Lst), Nothing)
+        F.TLookRepBody.Text = "苹果" & vbCrLf & "香蕉" : F.TForRepBody.Text = "apple" & vbCrLf & "very"
+        F.TLookRepHF.Text = "v1" : F.TForRepHF.Text = "v2"
+        CallPrivate(F, "Params15", "")
+        ' Under test the load is a resume, which reads the lists again through SaveOrSetParams(True).
+        Dim G As New Form1()
+        Dim T = AnswerMsgBoxes(DialogResult.OK)
+        CallPrivate(G, "Form1_Load", G, EventArgs.Empty)
+        T.Dispose()
+        If Bak IsNot Nothing Then File.WriteAllBytes(Lst, Bak) Else File.Delete(Lst)
+        Assert.Equal({"苹果" & vbCrLf & "香蕉", "apple" & vbCrLf & "very", "v1", "v2"}, {G.TLookRepBody.Text, G.TForRepBody.Text, G.TLookRepHF.Text, G.TForRepHF.Text})
+        G.Dispose()
+    End Sub
 End Class
