@@ -152,6 +152,7 @@ Partial Public Class Form1
         '**********随机插入***********
         Dim TxtFile1 As System.IO.StreamReader = New System.IO.StreamReader(GetParams(55), Encoding.UTF8)  '如果中文乱码修正时，就要加Encoding.Default
         TRndAdds.Text = TxtFile1.ReadToEnd.ToString
+        TxtFile1.Close()
         ChListWord.SetItemChecked(6, Val(GetParams(56)))
         ChCustomHyper.Checked = GetParams(57) : ChContentLink.Checked = GetParams(58) : ChTextLink.Checked = GetParams(59)
         ChPicLink.Checked = GetParams(60) : If GetParams(61) = "1" Then RReplLink.Checked = True Else RClsLink.Checked = True
