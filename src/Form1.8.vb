@@ -261,7 +261,7 @@ Partial Public Class Form1
 
       ProtectPWD = GetSetting("DCDocBatDo", "Defautl", "ProtectPWD", "")
 
-      CmbPageSize.SelectedIndex = 1
+      If CmbPageSize.SelectedIndex < 0 Then CmbPageSize.SelectedIndex = 1
       CmbInsertBreak.SelectedIndex = 1
       CmbInsertBreaks.SelectedIndex = 0
 
