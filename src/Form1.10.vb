@@ -137,7 +137,7 @@ Partial Public Class Form1
                 ' Writer" is skipped. The default printer is preselected.
                 If CmbPrnt.Items.Count = 0 Then
                     MsgBox("未安装实体打印机，功能禁用！", MsgBoxStyle.Critical, "消息")
-                    ChListWord.SetItemCheckState(21, Windows.Forms.CheckState.Checked)
+                    ChListWord.SetItemCheckState(21, Windows.Forms.CheckState.Unchecked)
 
                     Dim PrntDoc As New PrintDocument
 
