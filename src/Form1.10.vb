@@ -1078,6 +1078,7 @@ Partial Public Class Form1
         BStop.Enabled = True
 
         BInDir.Enabled = True
+        BDelIndir.Enabled = True
 
         ' Disables the stop button and resets its colour from the red set at the start.
         BStop.Enabled = False
