@@ -294,7 +294,7 @@ Partial Public Class Form1
         BStop.Enabled = True
         MergeMode = False
         Dim StartTime As Date = Now
-        PrinterCheck = False
+        If ChListWord.GetItemCheckState(21) <> Windows.Forms.CheckState.Checked Then PrinterCheck = False
 
         BInDir.Enabled = False
         BDelIndir.Enabled = False
