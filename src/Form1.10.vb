@@ -163,8 +163,8 @@ Partial Public Class Form1
 
             End If
 
-            ' PrinterCheck tells the cleanup after the run to kill the monitor started here. From
-            ' this statement on, runtime errors are ignored for the rest of the method.
+            ' PrinterCheck tells the cleanup after the run to kill the monitor started here. Runtime
+            ' errors are ignored while the monitor is copied, started and polled.
             PrinterCheck = True
             On Error Resume Next
 
@@ -196,6 +196,7 @@ Partial Public Class Form1
 
             End While
             End If
+            On Error GoTo 0
 
         End If
 
