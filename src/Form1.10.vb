@@ -819,7 +819,8 @@ Partial Public Class Form1
             SaveSetting("DCDocBatDo", "Default", "ContinueDoOk", "")
             SaveSetting("DCDocBatDo", "Default", "ContinueDoMode", 1)
 
-            ' Fi is the starting index: StartI in reboot mode, otherwise 0.
+            ' RebootMode was cleared above, so Fi starts at 0 here; on a resume SearchFile skips the
+            ' files numbered below StartI.
             If RebootMode = True Then
                 Fi = StartI
             Else
