@@ -137,7 +137,7 @@ Partial Public Class Form1
                 ' Writer" is skipped. The default printer is preselected.
                 If CmbPrnt.Items.Count = 0 Then
                     MsgBox("未安装实体打印机，功能禁用！", MsgBoxStyle.Critical, "消息")
-                    ChListWord.SetItemCheckState(21, Windows.Forms.CheckState.Checked)
+                    ChListWord.SetItemCheckState(21, Windows.Forms.CheckState.Unchecked)
 
                     Dim PrntDoc As New PrintDocument
 
@@ -163,8 +163,8 @@ Partial Public Class Form1
 
             End If
 
-            ' PrinterCheck tells the cleanup after the run to kill the monitor started here. From
-            ' this statement on, runtime errors are ignored for the rest of the method.
+            ' PrinterCheck tells the cleanup after the run to kill the monitor started here. Runtime
+            ' errors are ignored while the monitor is copied, started and polled.
             PrinterCheck = True
             On Error Resume Next
 
@@ -196,6 +196,7 @@ Partial Public Class Form1
 
             End While
             End If
+            On Error GoTo 0
 
         End If
 
@@ -294,7 +295,7 @@ Partial Public Class Form1
         BStop.Enabled = True
         MergeMode = False
         Dim StartTime As Date = Now
-        PrinterCheck = False
+        If ChListWord.GetItemCheckState(21) <> Windows.Forms.CheckState.Checked Then PrinterCheck = False
 
         BInDir.Enabled = False
         BDelIndir.Enabled = False
@@ -818,7 +819,8 @@ Partial Public Class Form1
             SaveSetting("DCDocBatDo", "Default", "ContinueDoOk", "")
             SaveSetting("DCDocBatDo", "Default", "ContinueDoMode", 1)
 
-            ' Fi is the starting index: StartI in reboot mode, otherwise 0.
+            ' RebootMode was cleared above, so Fi starts at 0 here; on a resume SearchFile skips the
+            ' files numbered below StartI.
             If RebootMode = True Then
                 Fi = StartI
             Else
@@ -1078,6 +1080,7 @@ Partial Public Class Form1
         BStop.Enabled = True
 
         BInDir.Enabled = True
+        BDelIndir.Enabled = True
 
         ' Disables the stop button and resets its colour from the red set at the start.
         BStop.Enabled = False
