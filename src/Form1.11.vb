@@ -129,7 +129,7 @@ Partial Public Class Form1
         Dim FName As String
         Dim NameMag As String = Path.GetFileName(sFile)
         Dim Di As Double
-        Dim bVagueFile As Boolean, bMoveOk As Boolean, hasError As Boolean
+        Dim bVagueFile As Boolean, bMoveOk As Boolean, hasError As Boolean, bKillOri As Boolean
         Dim VagueFilePath As String
         Dim mOriFileDate As Date
 
@@ -358,19 +358,19 @@ Partial Public Class Form1
                     If Not R1(Pi).Trim = "" And Not R1(Pi).Trim = vbCr Then
                         NewFileName = Strings.Left(R1(Pi).Trim, 50)
                         NewFileName = Replace(NewFileName, vbCr, "")
-                        NewFileName = Regex.Replace(NewFileName, "[\""\<\>\\\|\/\*\?\:]", "").Trim
+                        NewFileName = Regex.Replace(NewFileName, "[\""\<\>\\\|\/\*\?\:\x00-\x1f]", "").Trim
                         Exit For
                     End If
                 Next
             End If
 
-            ' With overwrite on, the source is deleted before the save and both paths are
-            ' redirected into the source folder. For example, "C:\in\a.docx" with name "Report"
+            ' With overwrite on, both paths are redirected into the source folder, and the
+            ' source is deleted after a successful save (bKillOri). For example, "C:\in\a.docx" with name "Report"
             ' becomes "C:\in\Report.docx". Otherwise only the name part of OutFile changes, and
             ' its folder stays.
             If ChOverWR.Checked Then
                 On Error Resume Next
-                Kill(sFile)
+                bKillOri = True
                 FPos = InStrRev(sFile, Path.DirectorySeparatorChar)
                 sFile = Strings.Left(sFile, FPos) & NewFileName & FName
                 OutFile = sFile
@@ -411,7 +411,7 @@ Partial Public Class Form1
 
                 If ChOverWR.Checked Then
                     On Error Resume Next
-                    Kill(sFile)
+                    bKillOri = True
                     FPos = InStrRev(sFile, Path.DirectorySeparatorChar)
                     sFile = Strings.Left(sFile, FPos) & NewFileName & FName
                     OutFile = sFile
@@ -599,6 +599,7 @@ Partial Public Class Form1
                                 Exit Do
                             End If
                         Loop
+                        hasError = Err.Number <> 0
 
                         On Error Resume Next
                         Directory.Delete(DirName, True)
@@ -690,6 +691,8 @@ Partial Public Class Form1
                 Exit Do
             End If
         Loop
+        ' A save that failed, disk full given up included, keeps the original below.
+        hasError = hasError Or Err.Number <> 0
 
         On Error Resume Next
         ' Restores the source file's last-write time onto the output, read at 36, when CmbDateSet
@@ -697,9 +700,10 @@ Partial Public Class Form1
         If CmbDateSet.SelectedIndex = 1 Then
             File.SetLastWriteTime(OutFile, mOriFileDate)
         End If
-        ' Deletes the original by the path kept at 35. It goes to the Recycle Bin when ChToBin is
-        ' checked, showing only error dialogs, and is otherwise removed permanently with Kill.
-        If ChDelOri.Checked Then
+        ' Deletes the original by the path kept at 35 once the save has succeeded. It goes to the
+        ' Recycle Bin when ChToBin is checked, showing only error dialogs, and is otherwise removed
+        ' permanently with Kill.
+        If ChDelOri.Checked And Not hasError Then
             If ChToBin.Checked Then
                 Do
                     On Error Resume Next
@@ -726,6 +730,8 @@ Partial Public Class Form1
                 Kill(VagueFilePath)
             End If
         End If
+        ' Overwrite with a new name (items 3 and 19): the source goes unless the output took its place.
+        If bKillOri And Not hasError And StrComp(OutFile, VagueFilePath, CompareMethod.Text) <> 0 Then Kill(VagueFilePath)
 
         ' Collects the output path for a later zip, one line per file, only when zipping per batch
         ' rather than per file. Dir skips outputs that were never written, such as a failed save.

@@ -224,4 +224,37 @@ Public Class WrittenOpsTests
         Assert.Equal(vbCr & "B-dr_X_aft_a-Z" & vbCr & "body" & vbCr, TextOf(Path.Combine(D, "B-dr_X_aft_a-Z.docx")))
         F.ChNameAdd.Checked = False : F.ChNameRepDel.Checked = True : F.CmbAfterRename.SelectedIndex = 0
     End Sub
+
+    <Fact>
+    Public Sub OverwriteAndDeleteOriginalKeepTheSourceWhenTheSaveFails()
+        Dim F = LoadedForm()
+        Dim D = Prep(F, 3)
+        Dim Src = MakeDocx(Path.Combine(D, "src.docx"), "Report", "body")
+        ' A folder stands where the renamed output would go, so the save fails.
+        Directory.CreateDirectory(Path.Combine(D, "Report.docx"))
+        F.ChOverWR.Checked = True
+        CallPrivate(F, "DCWordHandle", Src, Src)
+        Assert.Equal("Report" & vbCr & "body" & vbCr, TextOf(Src))
+        Directory.Delete(Path.Combine(D, "Report.docx"))
+        CallPrivate(F, "DCWordHandle", Src, Src)
+        F.ChOverWR.Checked = False
+        Assert.Equal("Report.docx", Names(D))
+        ' Delete-original: an output folder that is gone keeps the source, a good save removes it.
+        Prep(F, 18) : F.ChDelOri.Checked = True : F.ChToBin.Checked = False
+        Src = Path.Combine(D, "Report.docx")
+        CallPrivate(F, "DCWordHandle", Src, D & "\gone\a.docx")
+        Assert.True(File.Exists(Src))
+        CallPrivate(F, "DCWordHandle", Src, D & "\a.docx")
+        F.ChDelOri.Checked = False
+        Assert.Equal("a.docx", Names(D))
+    End Sub
+
+    <Fact>
+    Public Sub Item3LeavesALineBreakOutOfTheName()
+        Dim F = LoadedForm()
+        Dim D = Prep(F, 3)
+        Dim Src = MakeDocx(Path.Combine(D, "src.docx"), "Annual" & vbVerticalTab & "Report", "body")
+        CallPrivate(F, "DCWordHandle", Src, D & "\out.docx")
+        Assert.Equal("AnnualReport.docx|src.docx", Names(D))
+    End Sub
 End Class
