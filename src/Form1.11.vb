@@ -364,10 +364,10 @@ Partial Public Class Form1
                 Next
             End If
 
-            ' With overwrite on, both paths are redirected into the source folder, and the
-            ' source is deleted after a successful save (bKillOri). For example, "C:\in\a.docx" with name "Report"
-            ' becomes "C:\in\Report.docx". Otherwise only the name part of OutFile changes, and
-            ' its folder stays.
+            ' With overwrite on, both paths are redirected into the source folder, and the source
+            ' is deleted after a successful save (bKillOri). For example, "C:\in\a.docx" with name
+            ' "Report" becomes "C:\in\Report.docx". Otherwise only the name part of OutFile changes,
+            ' and its folder stays.
             If ChOverWR.Checked Then
                 On Error Resume Next
                 bKillOri = True
