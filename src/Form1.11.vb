@@ -730,8 +730,9 @@ Partial Public Class Form1
                 Kill(VagueFilePath)
             End If
         End If
-        ' Overwrite with a new name (items 3 and 19): the source goes unless the output took its place.
-        If bKillOri And Not hasError And StrComp(OutFile, VagueFilePath, CompareMethod.Text) <> 0 Then Kill(VagueFilePath)
+        ' Overwrite with a new name (items 3 and 19): the source goes unless the output took its place
+        ' (the same file as the file system names it, so "a.docx" renamed "A" on Windows stays).
+        If bKillOri And Not hasError And Dir(OutFile) <> Dir(VagueFilePath) Then Kill(VagueFilePath)
 
         ' Collects the output path for a later zip, one line per file, only when zipping per batch
         ' rather than per file. Dir skips outputs that were never written, such as a failed save.

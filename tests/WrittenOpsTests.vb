@@ -237,6 +237,8 @@ Public Class WrittenOpsTests
         Assert.Equal("Report" & vbCr & "body" & vbCr, TextOf(Src))
         Directory.Delete(Path.Combine(D, "Report.docx"))
         CallPrivate(F, "DCWordHandle", Src, Src)
+        ' The same name again: the output takes the source's place and stays.
+        CallPrivate(F, "DCWordHandle", Path.Combine(D, "Report.docx"), Path.Combine(D, "Report.docx"))
         F.ChOverWR.Checked = False
         Assert.Equal("Report.docx", Names(D))
         ' Delete-original: an output folder that is gone keeps the source, a good save removes it.
