@@ -362,6 +362,9 @@ Partial Public Class Form1
                         Exit For
                     End If
                 Next
+                ' A document with no text to name it by (pictures only) keeps its own name, unless
+                ' item 19's rule below gives one.
+                If NewFileName = "" And ChListWord.GetItemCheckState(19) = CheckState.Unchecked Then NewFileName = DocName
             End If
 
             ' With overwrite on, both paths are redirected into the source folder, and the source

@@ -252,11 +252,13 @@ Public Class WrittenOpsTests
     End Sub
 
     <Fact>
-    Public Sub Item3LeavesALineBreakOutOfTheName()
+    Public Sub Item3LeavesALineBreakOutAndABlankDocumentKeepsItsName()
         Dim F = LoadedForm()
         Dim D = Prep(F, 3)
         Dim Src = MakeDocx(Path.Combine(D, "src.docx"), "Annual" & vbVerticalTab & "Report", "body")
         CallPrivate(F, "DCWordHandle", Src, D & "\out.docx")
-        Assert.Equal("AnnualReport.docx|src.docx", Names(D))
+        ' A document without text keeps its name.
+        CallPrivate(F, "DCWordHandle", MakeDocx(Path.Combine(NewDir(), "blank.docx"), ""), D & "\out.docx")
+        Assert.Equal("AnnualReport.docx|blank.docx|src.docx", Names(D))
     End Sub
 End Class
