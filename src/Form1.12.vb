@@ -776,9 +776,9 @@ Partial Public Class Form1
         Dim tmp As Long = Math.Max(InStrRev(InputFile, "\"), InStrRev(InputFile, "/")) : Dim Dpath As String = Strings.Left(InputFile, tmp)
         InputFile = Mid(InputFile, tmp + 1)
         ' The extension starts at the last dot, so "C:\d\report.v1.docx" gives Dpath "C:\d\", base
-        ' "report.v1" and EXT ".docx"; the file name must contain a dot for Mid and Left to get
-        ' valid positions.
-        tmp = InStrRev(InputFile, ".") : Dim EXT As String = Mid(InputFile, tmp)
+        ' "report.v1" and EXT ".docx"; a name without a dot is all base, with EXT "".
+        tmp = InStrRev(InputFile, ".") : If tmp = 0 Then tmp = Len(InputFile) + 1
+        Dim EXT As String = Mid(InputFile, tmp)
         InputFile = Strings.Left(InputFile, tmp - 1)
         Dim SrcName As String = InputFile
         ' Pattern replacements run first, and only while ChNameRepDel is checked; SrcName keeps the

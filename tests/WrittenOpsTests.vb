@@ -224,4 +224,13 @@ Public Class WrittenOpsTests
         Assert.Equal(vbCr & "B-dr_X_aft_a-Z" & vbCr & "body" & vbCr, TextOf(Path.Combine(D, "B-dr_X_aft_a-Z.docx")))
         F.ChNameAdd.Checked = False : F.ChNameRepDel.Checked = True : F.CmbAfterRename.SelectedIndex = 0
     End Sub
+
+    <Fact>
+    Public Sub Item23RenamesANameWithoutADot()
+        Dim F = LoadedForm()
+        SetField(F, "ReplDelNameOps", Nothing)
+        F.ChNameRepDel.Checked = True : F.TNameAdd.Text = "^draft///final"
+        Assert.Equal("/in/v1.0/final_a", CallPrivate(F, "RenameFile", "/in/v1.0/draft_a"))
+        Assert.Equal("/in/final.docx", CallPrivate(F, "RenameFile", "/in/draft.docx"))
+    End Sub
 End Class
