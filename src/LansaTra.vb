@@ -7,7 +7,7 @@ Module 通用声明
     Public RegTxtList() As Boolean   '该注册码已激活所有的类型
     Public RegExcelList() As String   '该注册码已激活所有的类型
     Public VIPVld As Boolean '高端客户认证是否通过,这是专有的VIP客户
-    Private Declare Function URLDownloadToFile Lib "urlmon" Alias "URLDownloadToFileA" (ByVal pCaller As Long, ByVal szURL As String, ByVal szFileName As String, ByVal dwReserved As Long, ByVal lpfnCB As Long) As Long
+    Private Declare Function URLDownloadToFile Lib "urlmon" Alias "URLDownloadToFileA" (ByVal pCaller As IntPtr, ByVal szURL As String, ByVal szFileName As String, ByVal dwReserved As Integer, ByVal lpfnCB As IntPtr) As Integer
     Private Declare Function DeleteUrlCacheEntry Lib "wininet" Alias "DeleteUrlCacheEntryA" (ByVal lpszUrlName As String) As Long
     Public Declare Function ShellExecute Lib "shell32.dll" Alias "ShellExecuteA" (ByVal hwnd As Long, ByVal lpOperation As String, ByVal lpFile As String, ByVal lpParameters As String, ByVal lpDirectory As String, ByVal nShowCmd As Long) As Long
     Public Const AppTitle As String = "LansaTra" '软件名
@@ -41,7 +41,7 @@ Module 通用声明
     Public Function mDownloadFile(ByVal url As String, ByVal LocalFilename As String) As Boolean
         Call DeleteUrlCacheEntry(url)
         On Error Resume Next
-        Dim lngRetVal As Integer
+        Dim lngRetVal As Integer = -1 'a call that faults leaves it non-zero, a failed download
         lngRetVal = URLDownloadToFile(0, url, LocalFilename, 0, 0)
         If lngRetVal = 0 Then
             mDownloadFile = True
