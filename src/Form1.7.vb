@@ -77,7 +77,7 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Runs as the form is disposed. It ends the helper processes found by name, removes the
+    ''' Runs as the form is disposed, and from FormClosing before its End. It ends the helper processes found by name, removes the
     ''' BackHandle folder under AppPath, and clears the ContinueDoMode setting.
     ''' </summary>
     Private Sub Form1_Disposed(sender As Object, e As System.EventArgs) Handles Me.Disposed
@@ -193,9 +193,11 @@ Partial Public Class Form1
             sr.Dispose()
             On Error Resume Next
             ' The temporary file is removed with errors ignored. End then stops the process at
-            ' once on every path that reaches it.
+            ' once on every path that reaches it, so the Disposed cleanup (the helper processes)
+            ' runs first; FormClosed's work is done above.
             Kill(StrDir & "\Info.txt")
         End If
+        Form1_Disposed(sender, e)
         End
 
 
