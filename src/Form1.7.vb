@@ -77,8 +77,9 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Runs as the form is disposed, and from FormClosing before its End. It ends the helper processes found by name, removes the
-    ''' BackHandle folder under AppPath, and clears the ContinueDoMode setting.
+    ''' Runs as the form is disposed, and from FormClosing before its End. It ends the helper
+    ''' processes found by name, removes the BackHandle folder under AppPath, and clears the
+    ''' ContinueDoMode setting.
     ''' </summary>
     Private Sub Form1_Disposed(sender As Object, e As System.EventArgs) Handles Me.Disposed
         Dim processes As Process()
