@@ -261,4 +261,13 @@ Public Class WrittenOpsTests
         CallPrivate(F, "DCWordHandle", MakeDocx(Path.Combine(NewDir(), "blank.docx"), ""), D & "\out.docx")
         Assert.Equal("AnnualReport.docx|blank.docx|src.docx", Names(D))
     End Sub
+
+    <Fact>
+    Public Sub Item23RenamesANameWithoutADot()
+        Dim F = LoadedForm()
+        SetField(F, "ReplDelNameOps", Nothing)
+        F.ChNameRepDel.Checked = True : F.TNameAdd.Text = "^draft///final"
+        Assert.Equal("/in/v1.0/final_a", CallPrivate(F, "RenameFile", "/in/v1.0/draft_a"))
+        Assert.Equal("/in/final.docx", CallPrivate(F, "RenameFile", "/in/draft.docx"))
+    End Sub
 End Class
