@@ -456,7 +456,7 @@ Label1:
             Loop Until Ss = Len(sChar)
             ' A leading or trailing '-' or ',' is cut off, one character at each end.
             If InStr("-,", Strings.Left(sChar, 1)) Then sChar = Mid(sChar, 2)
-            If InStr("-,", Strings.Right(sChar, 1)) Then sChar = Strings.Left(sChar, Len(sChar) - 1)
+            If sChar <> "" AndAlso InStr("-,", Strings.Right(sChar, 1)) Then sChar = Strings.Left(sChar, Len(sChar) - 1)
             TPrntCustom.Text = sChar
             Dim lc As Long
             ' Only the number after the first '-' is tested. For "3-5-7", Val("5-7") gives 5, S
