@@ -542,7 +542,7 @@ Label1:
         If Not Visible Then Exit Sub
         Dim Sa() As String, S As String, M As Long, I As Integer, Sb() As String
         S = TNameAdd.Text.Trim
-        Sa = S.Split(vbCrLf)
+        Sa = Split(S, vbCrLf)
         M = UBound(Sa)
         TNameAdd.Text = ""
         For I = 0 To M
@@ -556,7 +556,7 @@ Label1:
         Next
         ' The normalised lines are kept in ReplDelNameOps, so this handler must run before
         ' renaming uses them.
-        ReplDelNameOps = TNameAdd.Text.Split(vbCrLf)
+        ReplDelNameOps = Split(TNameAdd.Text, vbCrLf)
     End Sub
 
     Private Sub ChNameRepDel_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChNameRepDel.CheckedChanged

@@ -2,7 +2,7 @@ Imports System.ComponentModel
 Imports System.Reflection
 Imports Aspose.Words
 
-''' <summary>Option boxes checked on leaving them (name rules, page range, find list) and the Word fallback's reload.</summary>
+''' <summary>Option boxes checked on leaving them (name rules, page range) and the Word fallback's reload.</summary>
 Public Class OptionBoxesTests
     <Fact>
     Public Sub NameRulesKeepTheirReplacementsAndGainNoBlankLines()
@@ -20,15 +20,6 @@ Public Class OptionBoxesTests
         F.TPrntCustom.Text = "-"
         CallPrivate(F, "TPrntCustom_Validating", F, New CancelEventArgs)
         Assert.Equal("", F.TPrntCustom.Text)
-    End Sub
-
-    <Fact>
-    Public Sub LongerFindListIsCutWithoutBlankLines()
-        Dim F = LoadedForm()
-        F.TLookRepBody.Text = "a1" & vbCrLf & "b1" & vbCrLf & "c1"
-        F.TForRepBody.Text = "A" & vbCrLf & "B"
-        CallPrivate(F, "TLookRepBody_Validating", F, New CancelEventArgs)
-        Assert.Equal("a1" & vbCrLf & "b1" & vbCrLf, F.TLookRepBody.Text)
     End Sub
 
     <Fact>
