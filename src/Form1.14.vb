@@ -323,9 +323,9 @@ Partial Public Class Form1
             TForRepBody.Text = "替换1" & vbCrLf & "替换2"
         End If
 
-        sTemp = TLookRepBody.Text.Split(vbCrLf)
+        sTemp = Split(TLookRepBody.Text, vbCrLf)
         iUTemp = UBound(sTemp)
-        sReTemp = TForRepBody.Text.Split(vbCrLf)
+        sReTemp = Split(TForRepBody.Text, vbCrLf)
         iReUTemp = UBound(sReTemp)
 
         If iReUTemp < iUTemp Then
@@ -353,9 +353,9 @@ Partial Public Class Form1
             TForRepBody.Text = "替换1" & vbCrLf & "替换2"
         End If
 
-        sTemp = TLookRepBody.Text.Split(vbCrLf)
+        sTemp = Split(TLookRepBody.Text, vbCrLf)
         iUTemp = UBound(sTemp)
-        sReTemp = TForRepBody.Text.Split(vbCrLf)
+        sReTemp = Split(TForRepBody.Text, vbCrLf)
         iReUTemp = UBound(sReTemp)
 
         If iReUTemp < iUTemp Then
@@ -382,9 +382,9 @@ Partial Public Class Form1
             TForRepHF.Text = "替换1" & vbCrLf & "替换2"
         End If
 
-        sTemp = TLookRepHF.Text.Split(vbCrLf)
+        sTemp = Split(TLookRepHF.Text, vbCrLf)
         iUTemp = UBound(sTemp)
-        sReTemp = TForRepHF.Text.Split(vbCrLf)
+        sReTemp = Split(TForRepHF.Text, vbCrLf)
         iReUTemp = UBound(sReTemp)
 
         If iUTemp > iReUTemp Then
@@ -412,9 +412,9 @@ Partial Public Class Form1
             TForRepHF.Text = "替换1" & vbCrLf & "替换2"
         End If
 
-        sTemp = TLookRepHF.Text.Split(vbCrLf)
+        sTemp = Split(TLookRepHF.Text, vbCrLf)
         iUTemp = UBound(sTemp)
-        sReTemp = TForRepHF.Text.Split(vbCrLf)
+        sReTemp = Split(TForRepHF.Text, vbCrLf)
         iReUTemp = UBound(sReTemp)
 
         If iReUTemp < iUTemp Then
