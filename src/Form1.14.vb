@@ -455,9 +455,9 @@ Partial Public Class Form1
 #Region "Word低速度处理"
     ''' <summary>
     ''' Runs the Word-dependent steps for one file, then reloads the result into Aspose.Words. Doc
-    ''' and Builder are ByRef, so the caller receives a fresh Document read from the temp copy and a
-    ''' DocumentBuilder bound to it; any Doc passed in is replaced. OutFile, Doc and Builder are
-    ''' passed to DelPages and HypersEdit before that reload.
+    ''' and Builder are ByRef, so when Word saved the file the caller receives a fresh Document read
+    ''' from the temp copy and a DocumentBuilder bound to it; otherwise Doc stays as passed in.
+    ''' OutFile, Doc and Builder are passed to DelPages and HypersEdit before that reload.
     ''' </summary>
     Private Function WordLowSpeedHandle(ByVal sFile As String, Optional ByVal OutFile As String = "", Optional ByRef Doc As Aspose.Words.Document = Nothing, Optional ByRef Builder As DocumentBuilder = Nothing) As Boolean
 
@@ -538,23 +538,24 @@ Partial Public Class Form1
         If Strings.Right(sFile, 4).ToLower = ".doc" Then
             ' A file whose last four characters are ".doc" in any case goes to Temp.doc; all
             ' others, including ".docx", go to Temp.docx. Saving the Word copy and loading it with
-            ' Aspose.Words is what carries the line-break changes into the later processing.
+            ' Aspose.Words is what carries the line-break changes into the later processing; when
+            ' no file is open in Word or the save fails, the temp copy is not read.
             On Error Resume Next
             PrntDoc.SaveAs(StrDir & "\Temp.doc")
             PrntDoc.Close()
             PrntDoc = Nothing
 
-            Doc = New Document(StrDir & "\Temp.doc")
+            If Err.Number = 0 Then Doc = New Document(StrDir & "\Temp.doc")
         Else
             On Error Resume Next
             PrntDoc.SaveAs(StrDir & "\Temp.docx")
             PrntDoc.Close()
             PrntDoc = Nothing
 
-            Doc = New Document(StrDir & "\Temp.docx")
+            If Err.Number = 0 Then Doc = New Document(StrDir & "\Temp.docx")
         End If
-        ' The builder is recreated against the new Doc, since one made for the earlier document
-        ' would edit a Document the caller no longer holds.
+        ' The builder is recreated against Doc, since one made for the earlier document would edit
+        ' a Document the caller no longer holds.
         Builder = New DocumentBuilder(Doc)
 
     End Function
