@@ -584,8 +584,8 @@ Label1:
 
     Private Sub LNameAddColor_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles LNameAddColor.DoubleClick
         On Error Resume Next
-        CD.ShowDialog()
-        ' LNameAddColor takes CD.Color only when CD.ShowDialog raised no error.
+        If CD.ShowDialog() <> DialogResult.OK Then Exit Sub
+        ' LNameAddColor takes CD.Color only when the dialog was closed with OK and raised no error.
         If Err.Number = 0 Then LNameAddColor.BackColor = CD.Color
 
     End Sub
