@@ -456,7 +456,7 @@ Label1:
             Loop Until Ss = Len(sChar)
             ' A leading or trailing '-' or ',' is cut off, one character at each end.
             If InStr("-,", Strings.Left(sChar, 1)) Then sChar = Mid(sChar, 2)
-            If InStr("-,", Strings.Right(sChar, 1)) Then sChar = Strings.Left(sChar, Len(sChar) - 1)
+            If sChar <> "" AndAlso InStr("-,", Strings.Right(sChar, 1)) Then sChar = Strings.Left(sChar, Len(sChar) - 1)
             TPrntCustom.Text = sChar
             Dim lc As Long
             ' Only the number after the first '-' is tested. For "3-5-7", Val("5-7") gives 5, S
@@ -542,7 +542,7 @@ Label1:
         If Not Visible Then Exit Sub
         Dim Sa() As String, S As String, M As Long, I As Integer, Sb() As String
         S = TNameAdd.Text.Trim
-        Sa = S.Split(vbCrLf)
+        Sa = Split(S, vbCrLf)
         M = UBound(Sa)
         TNameAdd.Text = ""
         For I = 0 To M
@@ -556,7 +556,7 @@ Label1:
         Next
         ' The normalised lines are kept in ReplDelNameOps, so this handler must run before
         ' renaming uses them.
-        ReplDelNameOps = TNameAdd.Text.Split(vbCrLf)
+        ReplDelNameOps = Split(TNameAdd.Text, vbCrLf)
     End Sub
 
     Private Sub ChNameRepDel_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChNameRepDel.CheckedChanged
@@ -584,8 +584,8 @@ Label1:
 
     Private Sub LNameAddColor_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles LNameAddColor.DoubleClick
         On Error Resume Next
-        CD.ShowDialog()
-        ' LNameAddColor takes CD.Color only when CD.ShowDialog raised no error.
+        If CD.ShowDialog() <> DialogResult.OK Then Exit Sub
+        ' LNameAddColor takes CD.Color only when the dialog was closed with OK and raised no error.
         If Err.Number = 0 Then LNameAddColor.BackColor = CD.Color
 
     End Sub
