@@ -33,9 +33,9 @@ Partial Public Class Form1
     Private Sub BInDir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BInDir.Click
         FD.ShowNewFolderButton = False : FD.Description = "指定输入目录"
         ' From here on any runtime error is skipped and execution carries on with the next
-        ' statement.
+        ' statement. A cancel adds nothing (not the folder the shared FD last held).
         On Error Resume Next
-        FD.ShowDialog()
+        If FD.ShowDialog() <> DialogResult.OK Then Exit Sub
         ' The picked path is compared item by item; an equal entry ends the handler, otherwise the
         ' path is appended and becomes the selection.
         If FD.SelectedPath <> "" Then
@@ -651,8 +651,7 @@ Partial Public Class Form1
         Dim Para As Paragraph, I As Long, R As Long
         ' Hides is filled when the item's panel is shown or the list is edited or loaded; until then
         ' it is taken from TRndAdds the same way.
-        If Hides Is Nothing Then Hides = TRndAdds.Text.Split(vbCr) : HideN = UBound(Hides)
-        ' Splitting on CR leaves each line's LF in front of the next; Trim drops it.
+        If Hides Is Nothing Then Hides = Split(TRndAdds.Text, vbCrLf) : HideN = UBound(Hides)
         For I = 0 To UBound(Hides)
             If Hides(I).Trim <> "" Then Texts.Add(Hides(I).Trim)
         Next
@@ -1293,9 +1292,9 @@ Partial Public Class Form1
                 LSt.Text = "提示：仅截取目标段落的前面30个字符"
             Case 5
                 GrpOps4.Visible = True : GrpOps4.Left = 6 : GrpOps4.Top = 19
-                ' Unless ChRndFrom is checked, the text box lines are split on carriage returns
+                ' Unless ChRndFrom is checked, the text box lines are split on line breaks
                 ' into Hides, and HideN holds the last index, so three lines give HideN = 2.
-                If Not ChRndFrom.Checked Then Hides = TRndAdds.Text.Split(vbCr) : HideN = UBound(Hides)
+                If Not ChRndFrom.Checked Then Hides = Split(TRndAdds.Text, vbCrLf) : HideN = UBound(Hides)
             Case 7
                 GrpOps17.Visible = True : GrpOps17.Left = 6 : GrpOps17.Top = 19
             Case 8

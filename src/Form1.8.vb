@@ -315,7 +315,7 @@ Partial Public Class Form1
       End If
 
       OutPath = LDir.Text
-      RndCopyTexts = TCopyTextList.Text.Trim.Split(vbCrLf)
+      RndCopyTexts = Split(TCopyTextList.Text.Trim, vbCrLf)
 
       WordInstall = GetSetting("DCDocBatDo", "Default", "WordInstall", "0") = "1"
       If Not WordInstall Then

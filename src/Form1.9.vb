@@ -21,10 +21,10 @@ Partial Public Class Form1
     Private Sub BOutdir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BOutdir.Click
         FD.ShowNewFolderButton = True
         FD.Description = "指定输出目录"
-        ' Errors raised by the dialog are skipped, and an empty selected path leaves both the
-        ' label and OutPath unchanged.
+        ' Errors raised by the dialog are skipped, and a cancel or an empty selected path leaves
+        ' both the label and OutPath unchanged (not the folder the shared FD last held).
         On Error Resume Next
-        FD.ShowDialog()
+        If FD.ShowDialog() <> DialogResult.OK Then Exit Sub
         If FD.SelectedPath <> "" Then
             LDir.Text = FD.SelectedPath
             OutPath = LDir.Text & "\"

@@ -124,13 +124,18 @@ Public Class FileMoveCopyDelTests
     End Sub
 
     <Fact>
-    Public Sub CancelledTargetPickerKeepsTheTargetFolder()
+    Public Sub CancelledFolderPickersKeepTheirFolders()
         Dim Target = NewDir()
         Dim F = Item0("move", Target)
         F.FD.SelectedPath = NewDir()
+        Dim Out = F.LDir.Text, Ins = F.CmbInDir.Items.Count
         Dim T = AnswerMsgBoxes(DialogResult.Cancel)
         CallPrivate(F, "LMoveDir_DoubleClick", F, EventArgs.Empty)
+        CallPrivate(F, "BOutdir_Click", F, EventArgs.Empty)
+        CallPrivate(F, "BInDir_Click", F, EventArgs.Empty)
         T.Dispose()
         Assert.Equal(Target, F.LMoveDir.Text)
+        Assert.Equal(Out, F.LDir.Text)
+        Assert.Equal(Ins, F.CmbInDir.Items.Count)
     End Sub
 End Class

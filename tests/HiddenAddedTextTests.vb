@@ -153,6 +153,8 @@ Public Class HiddenAddedTextTests
         F.TRndAdds.Text = "甲" & vbCrLf & "乙"
         CallPrivate(F, "TRndAdds_Validated", F, EventArgs.Empty)
         Assert.Equal({"甲", "乙"}, CType(GetField(F, "Hides"), String()))
+        SetField(F, "Hides", Nothing) : F.ChRndFrom.Checked = False : F.ChListWord.SelectedIndex = 5
+        Assert.Equal({"甲", "乙"}, CType(GetField(F, "Hides"), String()))
         ' The picker is answered with the text file, twice.
         Dim T As New Timer With {.Interval = 200}
         AddHandler T.Tick, Sub()
