@@ -430,13 +430,14 @@ Partial Public Class Form1
             Dim extdot As Integer, SCHM1 As String
             extdot = InStrRev(LDot.Text, ".")
             If Dir(LDot.Text, FileAttribute.Normal) <> "" Then
-                SCHM1 = Mid(LDot.Text, extdot).Trim.ToLower '扩展名
+                SCHM1 = Mid(LDot.Text, Math.Max(extdot, 1)).Trim.ToLower '扩展名
                 ' A template type is rejected here because, in field-merge mode, LDot_DoubleClick
                 ' offers only .doc and .docx.
                 If InStr(SCHM1, ".dot") Then LDot.Text = "邮件合并模板文档未指定(双击指定)" : LDot_DoubleClick(sender, e)
                 extdot = InStrRev(LRepImg.Text, ".")
-                SCHM1 = Mid(LRepImg.Text, extdot).Trim.ToLower '扩展名
-                ' The data source extension must appear in this list. If the user still picks no
+                SCHM1 = Mid(LRepImg.Text, Math.Max(extdot, 1)).Trim.ToLower '扩展名
+                ' The data source extension must appear in this list; a name without a dot (the
+                ' label when none is chosen) is taken whole and does not. If the user still picks no
                 ' existing file, field merge is switched back off.
                 If InStr("*.xls;*.xlsx;*.mdb;*.dbf;*.accdb", SCHM1) = 0 Then
                     LRepImg.Text = "邮件合并数据源文档未指定(双击指定)" : LRepImg_DoubleClick(sender, e)
