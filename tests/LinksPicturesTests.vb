@@ -268,6 +268,18 @@ Public Class LinksPicturesTests
         Assert.Equal("张三\\555-0100\\" & vbCrLf & "李四\\555-0101\\" & vbCrLf, F.TMergeRecords.Text)
     End Sub
 
+    <Fact>
+    Public Sub Item26FieldMergeWithNoDataSourceChosenAsksForOne()
+        Dim F = LoadedForm(), D = NewDir()
+        MergeOpts(F, False, "{姓名}", "")
+        F.LDot.Text = MakeDocx(Path.Combine(D, "tpl.docx"), "致") : F.LRepImg.Text = "邮件合并数据源文档未指定(双击指定)"
+        Dim T = Picking(F, "")
+        F.ChFields.Checked = True
+        T.Dispose()
+        Assert.False(F.ChFields.Checked)
+        Assert.Equal("邮件合并数据源文档未指定(双击指定)", F.LRepImg.Text)
+    End Sub
+
     ''' <summary>Two inline pictures, 10 mm and 30 mm wide (20 mm high), the second floating behind the text.</summary>
     Private Shared Function PicDoc(ByVal D As String) As String
         Dim Doc As New Document(), B As New DocumentBuilder(Doc)
