@@ -246,7 +246,7 @@ Partial Public Class Form1
     End Sub
     ''' <summary>
     ''' Writes one zip archive through the vjslib java.util.zip streams. The inputs come either from
-    ''' a UTF-8 list file, one path per line, or from every entry in aFilePath. Each entry is stored
+    ''' a UTF-8 list file, one path per line, or from every file in aFilePath. Each entry is stored
     ''' under its bare file name, so the inputs must not contain two files with the same name.
     ''' </summary>
     Private Sub ZipperFoldFiles(ByVal aFilePath As String, ByVal aArchiveName As String, Optional ByVal FilesList As String = "", Optional ByVal DelSrc As Boolean = False, Optional ByVal ToBin As Boolean = False)
@@ -257,7 +257,7 @@ Partial Public Class Form1
         Dim bRelPath As Boolean = True, TotFile As Long, AFile As String, NTot As Long
         Dim ArcNm As String = aArchiveName
         '获取文件夹下所有文件
-        AllFiles = Directory.GetFileSystemEntries(aFilePath)
+        AllFiles = Directory.GetFiles(aFilePath)
         Dim ZOut As java.util.zip.ZipOutputStream
         Dim ExFi, EFi As String
         Dim ZipByte() As SByte, ZipFi As java.io.FileInputStream, ZFo As java.util.zip.ZipEntry
@@ -278,6 +278,8 @@ Partial Public Class Form1
         End If
         ' Creating the output stream overwrites any existing archive of that name.
         FSOut = New java.io.FileOutputStream(ArcNm)
+        ' A failed read or write closes the open streams before the error goes on to the caller.
+        On Error GoTo CloseStreams
         ZOut = New java.util.zip.ZipOutputStream(FSOut)
         For Each ArcFi In GetList
             AFile = ArcFi
@@ -299,9 +301,13 @@ Partial Public Class Form1
             Loop
             ZipFi.close()
             ZOut.closeEntry()
-            ' Each source is deleted as soon as its own entry is closed, before the whole archive
-            ' is finished.
-            If DelSrc Then
+            LSt.Text = "状态：文件包压缩中...." & TotFile & "/" & NTot : Application.DoEvents()
+        Next
+        ZOut.close() : FSOut.close()
+        ' The sources are deleted only after the archive streams are closed, so the zip is
+        ' complete before any file goes.
+        If DelSrc Then
+            For Each AFile In GetList
                 If ToBin Then
                     On Error Resume Next
                     ' Goes to the Recycle Bin and shows only error dialogs. A failure is
@@ -311,10 +317,12 @@ Partial Public Class Form1
                     On Error Resume Next
                     Kill(AFile)
                 End If
-            End If
-            LSt.Text = "状态：文件包压缩中...." & TotFile & "/" & NTot : Application.DoEvents()
-        Next
-        ZOut.close() : FSOut.close()
+            Next
+        End If
+        Exit Sub
+CloseStreams:
+        If ZipFi IsNot Nothing Then ZipFi.close()
+        FSOut.close() : Throw Err.GetException()
     End Sub
 
     ''' <summary>
@@ -343,6 +351,8 @@ Partial Public Class Form1
             Next
         End If
         FSOut = New java.io.FileOutputStream(ArcNm)
+        ' A failed read or write closes the open streams before the error goes on to the caller.
+        On Error GoTo CloseStreams
         ZOut = New java.util.zip.ZipOutputStream(FSOut)
         For Each ArcFi In GetList
             EFi = Path.GetFileName(ArcFi)
@@ -371,6 +381,10 @@ Partial Public Class Form1
                 Kill(SrcFile)
             End If
         End If
+        Exit Sub
+CloseStreams:
+        If ZipFi IsNot Nothing Then ZipFi.close()
+        FSOut.close() : Throw Err.GetException()
     End Sub
 
     Public Sub Unzip(ByVal strZipFileName As String, ByVal strUnzipFileName As String, Optional ByVal strPassword As String = "")

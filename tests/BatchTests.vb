@@ -389,4 +389,24 @@ Public Class BatchTests
             G.Dispose()
         End Try
     End Sub
+
+    <Fact>
+    Public Sub ZipOfAFolderWithASubfolderHoldsItsFiles()
+        Dim D = NewDir(), Zip = Path.Combine(NewDir(), "z.zip")
+        Docs(D, "a.docx") : Directory.CreateDirectory(Path.Combine(D, "sub"))
+        CallPrivate(LoadedForm(), "ZipperFoldFiles", D, Zip)
+        Using Z = New ZipArchive(File.OpenRead(Zip))
+            Assert.Equal({"a.docx"}, Z.Entries.Select(Function(E) E.FullName))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ZipWithDeleteKeepsTheSourcesWhenAnEntryFails()
+        Dim D = NewDir(), Src = Docs(D, "a.docx", "b.docx"), List = Path.Combine(D, "list.txt")
+        File.WriteAllLines(List, Src)
+        Using Held = New FileStream(Src(1), FileMode.Open, FileAccess.ReadWrite, FileShare.None)
+            Assert.ThrowsAny(Of Exception)(Sub() CallPrivate(LoadedForm(), "ZipperFoldFiles", D, Path.Combine(D, "z.zip"), List, True))
+        End Using
+        Assert.True(File.Exists(Src(0)) And File.Exists(Src(1)))
+    End Sub
 End Class
