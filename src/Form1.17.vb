@@ -140,7 +140,8 @@ Partial Public Class Form1
                             ' cleared, so ListBox1 never holds more than NMax entries.
                             If ChStep.Checked And ListBox1.Items.Count >= NMax.Value Then
                                 '生成大文件分批处理中的临时列表文档
-                                SaveSetting("DCDocBatDo", "Default", "NStart", CStr(ListBox1.Items.Count)) '记录最新处理的文件数
+                                ' NStart holds Fi, the files counted so far, so a later run starts there.
+                                SaveSetting("DCDocBatDo", "Default", "NStart", CStr(Fi)) '记录最新处理的文件数
                                 StartLine = ListBox1.Items.Count
                                 StTm = Now '开始时间
                                 ' RebootList.txt in StrDir is overwritten with the current batch
@@ -592,10 +593,10 @@ CloseStreams:
         If ChToHyper.Checked Then
             '超链接要求最大只能有二十个
             For NM = 0 To iM
-                FiL = FiL & Strings.Left(FiLL(NM), 30) & vbCrLf
-                ' The exit test comes before the count, so the Tag never goes above 20 in
-                ' hyperlink mode.
+                ' The exit test comes before the entry and the count, so no more than 20 entries
+                ' are kept and the Tag never goes above 20 in hyperlink mode.
                 If NM > 19 Then Exit For
+                FiL = FiL & Strings.Left(FiLL(NM), 30) & vbCrLf
                 Records = Records + 1
             Next
         Else
