@@ -140,7 +140,8 @@ Partial Public Class Form1
                             ' cleared, so ListBox1 never holds more than NMax entries.
                             If ChStep.Checked And ListBox1.Items.Count >= NMax.Value Then
                                 '生成大文件分批处理中的临时列表文档
-                                SaveSetting("DCDocBatDo", "Default", "NStart", CStr(ListBox1.Items.Count)) '记录最新处理的文件数
+                                ' NStart holds Fi, the files counted so far, so a later run starts there.
+                                SaveSetting("DCDocBatDo", "Default", "NStart", CStr(Fi)) '记录最新处理的文件数
                                 StartLine = ListBox1.Items.Count
                                 StTm = Now '开始时间
                                 ' RebootList.txt in StrDir is overwritten with the current batch
@@ -246,7 +247,7 @@ Partial Public Class Form1
     End Sub
     ''' <summary>
     ''' Writes one zip archive through the vjslib java.util.zip streams. The inputs come either from
-    ''' a UTF-8 list file, one path per line, or from every entry in aFilePath. Each entry is stored
+    ''' a UTF-8 list file, one path per line, or from every file in aFilePath. Each entry is stored
     ''' under its bare file name, so the inputs must not contain two files with the same name.
     ''' </summary>
     Private Sub ZipperFoldFiles(ByVal aFilePath As String, ByVal aArchiveName As String, Optional ByVal FilesList As String = "", Optional ByVal DelSrc As Boolean = False, Optional ByVal ToBin As Boolean = False)
@@ -257,7 +258,7 @@ Partial Public Class Form1
         Dim bRelPath As Boolean = True, TotFile As Long, AFile As String, NTot As Long
         Dim ArcNm As String = aArchiveName
         '获取文件夹下所有文件
-        AllFiles = Directory.GetFileSystemEntries(aFilePath)
+        AllFiles = Directory.GetFiles(aFilePath)
         Dim ZOut As java.util.zip.ZipOutputStream
         Dim ExFi, EFi As String
         Dim ZipByte() As SByte, ZipFi As java.io.FileInputStream, ZFo As java.util.zip.ZipEntry
@@ -278,6 +279,8 @@ Partial Public Class Form1
         End If
         ' Creating the output stream overwrites any existing archive of that name.
         FSOut = New java.io.FileOutputStream(ArcNm)
+        ' A failed read or write closes the open streams before the error goes on to the caller.
+        On Error GoTo CloseStreams
         ZOut = New java.util.zip.ZipOutputStream(FSOut)
         For Each ArcFi In GetList
             AFile = ArcFi
@@ -299,9 +302,13 @@ Partial Public Class Form1
             Loop
             ZipFi.close()
             ZOut.closeEntry()
-            ' Each source is deleted as soon as its own entry is closed, before the whole archive
-            ' is finished.
-            If DelSrc Then
+            LSt.Text = "状态：文件包压缩中...." & TotFile & "/" & NTot : Application.DoEvents()
+        Next
+        ZOut.close() : FSOut.close()
+        ' The sources are deleted only after the archive streams are closed, so the zip is
+        ' complete before any file goes.
+        If DelSrc Then
+            For Each AFile In GetList
                 If ToBin Then
                     On Error Resume Next
                     ' Goes to the Recycle Bin and shows only error dialogs. A failure is
@@ -311,10 +318,12 @@ Partial Public Class Form1
                     On Error Resume Next
                     Kill(AFile)
                 End If
-            End If
-            LSt.Text = "状态：文件包压缩中...." & TotFile & "/" & NTot : Application.DoEvents()
-        Next
-        ZOut.close() : FSOut.close()
+            Next
+        End If
+        Exit Sub
+CloseStreams:
+        If ZipFi IsNot Nothing Then ZipFi.close()
+        FSOut.close() : Throw Err.GetException()
     End Sub
 
     ''' <summary>
@@ -343,6 +352,8 @@ Partial Public Class Form1
             Next
         End If
         FSOut = New java.io.FileOutputStream(ArcNm)
+        ' A failed read or write closes the open streams before the error goes on to the caller.
+        On Error GoTo CloseStreams
         ZOut = New java.util.zip.ZipOutputStream(FSOut)
         For Each ArcFi In GetList
             EFi = Path.GetFileName(ArcFi)
@@ -371,6 +382,10 @@ Partial Public Class Form1
                 Kill(SrcFile)
             End If
         End If
+        Exit Sub
+CloseStreams:
+        If ZipFi IsNot Nothing Then ZipFi.close()
+        FSOut.close() : Throw Err.GetException()
     End Sub
 
     Public Sub Unzip(ByVal strZipFileName As String, ByVal strUnzipFileName As String, Optional ByVal strPassword As String = "")
@@ -430,13 +445,14 @@ Partial Public Class Form1
             Dim extdot As Integer, SCHM1 As String
             extdot = InStrRev(LDot.Text, ".")
             If Dir(LDot.Text, FileAttribute.Normal) <> "" Then
-                SCHM1 = Mid(LDot.Text, extdot).Trim.ToLower '扩展名
+                SCHM1 = Mid(LDot.Text, Math.Max(extdot, 1)).Trim.ToLower '扩展名
                 ' A template type is rejected here because, in field-merge mode, LDot_DoubleClick
                 ' offers only .doc and .docx.
                 If InStr(SCHM1, ".dot") Then LDot.Text = "邮件合并模板文档未指定(双击指定)" : LDot_DoubleClick(sender, e)
                 extdot = InStrRev(LRepImg.Text, ".")
-                SCHM1 = Mid(LRepImg.Text, extdot).Trim.ToLower '扩展名
-                ' The data source extension must appear in this list. If the user still picks no
+                SCHM1 = Mid(LRepImg.Text, Math.Max(extdot, 1)).Trim.ToLower '扩展名
+                ' The data source extension must appear in this list; a name without a dot (the
+                ' label when none is chosen) is taken whole and does not. If the user still picks no
                 ' existing file, field merge is switched back off.
                 If InStr("*.xls;*.xlsx;*.mdb;*.dbf;*.accdb", SCHM1) = 0 Then
                     LRepImg.Text = "邮件合并数据源文档未指定(双击指定)" : LRepImg_DoubleClick(sender, e)
@@ -577,10 +593,10 @@ Partial Public Class Form1
         If ChToHyper.Checked Then
             '超链接要求最大只能有二十个
             For NM = 0 To iM
-                FiL = FiL & Strings.Left(FiLL(NM), 30) & vbCrLf
-                ' The exit test comes before the count, so the Tag never goes above 20 in
-                ' hyperlink mode.
+                ' The exit test comes before the entry and the count, so no more than 20 entries
+                ' are kept and the Tag never goes above 20 in hyperlink mode.
                 If NM > 19 Then Exit For
+                FiL = FiL & Strings.Left(FiLL(NM), 30) & vbCrLf
                 Records = Records + 1
             Next
         Else
