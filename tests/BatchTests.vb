@@ -38,6 +38,20 @@ Public Class BatchTests
         Return T
     End Function
 
+    ''' <summary>Runs a handler while its folder dialog is answered OK on the folder FD holds, as a user picks it.</summary>
+    Private Shared Sub PickFolder(ByVal F As Form1, ByVal Folder As String, ByVal Handler As String)
+        F.FD.SelectedPath = Folder
+        Dim T As New Timer With {.Interval = 100}
+        AddHandler T.Tick, Sub()
+                               For Each Frm In Application.OpenForms.Cast(Of Form).Where(Function(X) X.Modal AndAlso Not TypeOf X Is Form1).ToList
+                                   Frm.DialogResult = DialogResult.OK
+                               Next
+                           End Sub
+        T.Start()
+        CallPrivate(F, Handler, F, EventArgs.Empty)
+        T.Dispose()
+    End Sub
+
     Private Shared Function Controls(ByVal C As Control) As List(Of Control)
         Dim L As New List(Of Control) From {C}
         For Each K As Control In C.Controls
@@ -107,10 +121,9 @@ Public Class BatchTests
         F.TIn.Text = " " & InD & " "
         CallPrivate(F, "TIn_LostFocus", F, EventArgs.Empty)
         CallPrivate(F, "TIn_LostFocus", F, EventArgs.Empty)
+        PickFolder(F, Other, "BInDir_Click")
         Dim Shown As New List(Of String)
         Dim T = Answering(Shown)
-        F.FD.SelectedPath = Other
-        CallPrivate(F, "BInDir_Click", F, EventArgs.Empty)
         Assert.Equal({InD, Other}, F.CmbInDir.Items.Cast(Of String))
         CallPrivate(F, "BDelIndir_Click", F, EventArgs.Empty)
         Assert.Equal({InD}, F.CmbInDir.Items.Cast(Of String))
@@ -125,9 +138,8 @@ Public Class BatchTests
         Assert.Contains(Path.Combine(InD, "sub", "c.docx"), F.ListBox1.Items.Cast(Of String))
         Assert.Equal("文件数：3", F.LSt.Text)
         ' The output folder picked in the dialog.
-        F.FD.SelectedPath = Other
-        CallPrivate(F, "BOutdir_Click", F, EventArgs.Empty)
         T.Dispose()
+        PickFolder(F, Other, "BOutdir_Click")
         Assert.Equal(Other, F.LDir.Text)
         Assert.Equal(Other & "\", GetField(F, "OutPath"))
         ' Two files picked at once in the file dialog are added to the three.
