@@ -52,6 +52,18 @@ Friend Module Harness
         Return T
     End Function
 
+    ''' <summary>While the returned timer runs, the file picker is answered with FileName, as a user picking that file ("" cancels it).</summary>
+    Friend Function Picking(ByVal F As Form1, ByVal FileName As String) As Timer
+        Dim T As New Timer With {.Interval = 200}
+        AddHandler T.Tick, Sub()
+                               For Each Frm In Application.OpenForms.Cast(Of Form).Where(Function(X) X.Modal AndAlso Not TypeOf X Is Form1).ToList
+                                   F.FO.FileName = FileName : Frm.DialogResult = DialogResult.Cancel
+                               Next
+                           End Sub
+        T.Start()
+        Return T
+    End Function
+
     ''' <summary>Unticks every item, then ticks those given, as a user would.</summary>
     Friend Sub TickOnly(ByVal F As Form1, ByVal ParamArray Items() As Integer)
         For I = 0 To F.ChListWord.Items.Count - 1

@@ -156,13 +156,7 @@ Public Class HiddenAddedTextTests
         SetField(F, "Hides", Nothing) : F.ChRndFrom.Checked = False : F.ChListWord.SelectedIndex = 5
         Assert.Equal({"甲", "乙"}, CType(GetField(F, "Hides"), String()))
         ' The picker is answered with the text file, twice.
-        Dim T As New Timer With {.Interval = 200}
-        AddHandler T.Tick, Sub()
-                               For Each Frm In Application.OpenForms.Cast(Of Form).Where(Function(X) X.Modal AndAlso Not TypeOf X Is Form1).ToList
-                                   F.FO.FileName = Txt : Frm.DialogResult = DialogResult.Cancel
-                               Next
-                           End Sub
-        T.Start()
+        Dim T = Picking(F, Txt)
         CallPrivate(F, "LRndFrom_DoubleClick", F, EventArgs.Empty)
         CallPrivate(F, "LRndFrom_DoubleClick", F, EventArgs.Empty)
         T.Dispose()

@@ -128,18 +128,6 @@ Public Class LinksPicturesTests
         Assert.Equal("http://a.example/x,http://b.example/", Addresses(Doc))
     End Sub
 
-    ''' <summary>While the returned timer runs, the file picker is answered with FileName, as a user picking that file ("" cancels it).</summary>
-    Private Shared Function Picking(ByVal F As Form1, ByVal FileName As String) As Timer
-        Dim T As New Timer With {.Interval = 200}
-        AddHandler T.Tick, Sub()
-                               For Each Frm In Application.OpenForms.Cast(Of Form).Where(Function(X) X.Modal AndAlso Not TypeOf X Is Form1).ToList
-                                   F.FO.FileName = FileName : Frm.DialogResult = DialogResult.Cancel
-                               Next
-                           End Sub
-        T.Start()
-        Return T
-    End Function
-
     ''' <summary>Sets item 26's panel; the two lists are split as BCmdDo splits them before the run.</summary>
     Private Shared Sub MergeOpts(ByVal F As Form1, ByVal ToHyper As Boolean, ByVal List As String, ByVal Records As String, Optional ByVal Img As Boolean = False, Optional ByVal DocRep As Boolean = False, Optional ByVal RepFile As String = "")
         ' Each change of ChRepAsImg/ChReplaceDoc opens the file picker for LRepImg.
