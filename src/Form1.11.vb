@@ -123,20 +123,20 @@ Partial Public Class Form1
 
         Dim doc As Aspose.Words.Document = Nothing
         Dim builder As Aspose.Words.DocumentBuilder = Nothing
-        Dim GoOn As Boolean = False, HasFanning As Boolean
+        Dim GoOn As Boolean = False, HasDelete As Boolean
         Dim OoxmlOptions As Aspose.Words.Saving.OoxmlSaveOptions
         Dim DocName As String
-        Dim FName As String
-        Dim NameMag As String = Path.GetFileName(sFile)
+        Dim FExt As String
+        Dim NameWithExt As String = Path.GetFileName(sFile)
         Dim Di As Double
-        Dim bVagueFile As Boolean, bMoveOk As Boolean, hasError As Boolean, bKillOri As Boolean
-        Dim VagueFilePath As String
+        Dim bDocxFile As Boolean, bMoveOk As Boolean, hasError As Boolean, bKillOri As Boolean
+        Dim OriFilePath As String
         Dim mOriFileDate As Date
 
-        ' Keeps the original path because renaming at 224 or 257 can rewrite sFile. The deletion
-        ' at 502 and 521 uses this copy.
-        VagueFilePath = sFile
-        ' Read before anything is saved, so that 496 can stamp the source file's time onto the
+        ' Keeps the original path because renaming for item 3 or 19 can rewrite sFile. Deleting
+        ' the original at the end uses this copy.
+        OriFilePath = sFile
+        ' Read before anything is saved, so that the source file's time can be stamped onto the
         ' output when CmbDateSet index 1 is chosen.
         mOriFileDate = File.GetLastWriteTime(sFile)
 
@@ -154,7 +154,7 @@ Partial Public Class Form1
 
         ' Item 26 without ChToHyper runs one merge over the LDir folder with the LDot template and
         ' no loaded document, then aborts the batch. With ChToHyper checked, the merge runs per
-        ' document at 301 instead.
+        ' document instead.
         If _
             ChListWord.GetItemCheckState(26) = CheckState.Checked And ChToHyper.Checked = False Then
             MailMerge = True
@@ -172,26 +172,26 @@ Partial Public Class Form1
             ChListWord.GetItemCheckState(21) = CheckState.Checked Then PrntOrMerge(sFile) : Return GoOn
 
         ' Base name without the last extension. For example, "a.b.docx" gives FPos 4 and DocName
-        ' "a.b". Step 19 at 273 reuses this value.
-        FPos = InStrRev(NameMag, ".")
-        DocName = Strings.Left(NameMag, FPos - 1)
+        ' "a.b". Item 19 reuses this value.
+        FPos = InStrRev(NameWithExt, ".")
+        DocName = Strings.Left(NameWithExt, FPos - 1)
         BackDo = False
         HasFanToJ = False
 
         NewFileName = ""
-        ' FName keeps the dot, so ".docx" has length 5 and sets bVagueFile, while ".doc" has
+        ' FExt keeps the dot, so ".docx" has length 5 and sets bDocxFile, while ".doc" has
         ' length 4 and does not. That flag later picks Docx or Doc format when saving.
         FPos = InStrRev(sFile, ".")  '检测文件的扩展名
-        FName = Mid(sFile, FPos)
-        bVagueFile = FName.Length > 4
+        FExt = Mid(sFile, FPos)
+        bDocxFile = FExt.Length > 4
 
         ' FileMoveCopyDel gets doc and builder as well. If doc is still Nothing afterwards, it is
-        ' loaded at 90. When HasFanning comes back True the file has been handled there, so the
+        ' loaded below. When HasDelete comes back True the file has been handled there, so the
         ' counter is incremented and no editing or saving follows. The failure count appears in
         ' the status only when bMoveOk is set.
         If ChListWord.GetItemCheckState(0) = CheckState.Checked Then
-            bMoveOk = FileMoveCopyDel(sFile, HasFanning, OutPath, doc, builder, FailNum)
-            If HasFanning Then
+            bMoveOk = FileMoveCopyDel(sFile, HasDelete, OutPath, doc, builder, FailNum)
+            If HasDelete Then
                 HasDelCopyMove += 1
                 If bMoveOk Then Me.LSt.Text = "正在处理中..." & Pi + 1 & "/" & Total & "；已删除/移动/复制" & HasDelCopyMove & "；异常文档数：" & FailNum : Return GoOn
                 Me.LSt.Text = "正在处理中..." & Pi + 1 & "/" & Total & "；已删除/移动/复制" & HasDelCopyMove
@@ -240,7 +240,7 @@ Partial Public Class Form1
         End If
 
         ' A nonzero FormatStyle runs the background step once per batch, this time with the loaded
-        ' document. Unlike item 27 at 41, it does not abort, and processing of this file goes on.
+        ' document. Unlike item 27, it does not abort, and processing of this file goes on.
         If FormatStyle <> 0 Then '处理文档背景
             If Not BackHasDone Then BackDocHandle(sFile, OutFile, CmdLine, doc, builder)
             BackHasDone = True
@@ -263,7 +263,7 @@ Partial Public Class Form1
 
         On Error Resume Next
         ' Item 18 only removes protection. The document is saved unprotected unless item 20 or
-        ' password mode 2 protects it again at 294.
+        ' password mode 2 protects it again.
         If ChListWord.GetItemCheckState(18) = CheckState.Checked Then doc.Unprotect()
 
         If ChListWord.GetItemCheckState(12) = CheckState.Checked Then '删除图片
@@ -375,11 +375,11 @@ Partial Public Class Form1
                 On Error Resume Next
                 bKillOri = True
                 FPos = InStrRev(sFile, Path.DirectorySeparatorChar)
-                sFile = Strings.Left(sFile, FPos) & NewFileName & FName
+                sFile = Strings.Left(sFile, FPos) & NewFileName & FExt
                 OutFile = sFile
             Else
                 FPos = InStrRev(OutFile, "\")
-                OutFile = Strings.Left(OutFile, FPos) & NewFileName & FName
+                OutFile = Strings.Left(OutFile, FPos) & NewFileName & FExt
             End If
         Else
             ' Item 19 starts from the source base name and applies one of three edits. The first
@@ -416,12 +416,12 @@ Partial Public Class Form1
                     On Error Resume Next
                     bKillOri = True
                     FPos = InStrRev(sFile, Path.DirectorySeparatorChar)
-                    sFile = Strings.Left(sFile, FPos) & NewFileName & FName
+                    sFile = Strings.Left(sFile, FPos) & NewFileName & FExt
                     OutFile = sFile
                 Else
 
                     FPos = InStrRev(OutFile, "\")
-                    OutFile = Strings.Left(OutFile, FPos) & NewFileName & FName
+                    OutFile = Strings.Left(OutFile, FPos) & NewFileName & FExt
                 End If
             End If
         End If
@@ -439,10 +439,10 @@ Partial Public Class Form1
         If ChListWord.GetItemCheckState(19) = CheckState.Checked And NewFileName = "" Then
             DocName = Regex.Replace(DocName, TDelName.Text, "")
             FPos = InStrRev(OutFile, ".")
-            FName = Mid(OutFile, FPos)
+            FExt = Mid(OutFile, FPos)
             FPos = InStrRev(OutFile, "\")
             OutFile = Strings.Left(OutFile, FPos)
-            OutFile = OutFile & DocName & FName
+            OutFile = OutFile & DocName & FExt
         End If
 
         If ChListWord.GetItemCheckState(23) = CheckState.Checked Then
@@ -530,7 +530,7 @@ Partial Public Class Form1
                             If Err.Number = 61 Then
                                 Dim result As Microsoft.VisualBasic.MsgBoxResult = _
                                     MsgBox(Microsoft.VisualBasic.Left(OutFile, 1) & "盘磁盘空间不足，请释放空间后重试保存！",
-                                           MsgBoxStyle.Critical Or MsgBoxStyle.YesNo Or MsgBoxStyle.OkCancel, "消息")
+                                           MsgBoxStyle.Critical Or MsgBoxStyle.RetryCancel, "消息")
                                 If (result = MsgBoxResult.Retry) Then
                                 Else
                                     ' hasError2 is never cleared, so after one abandoned page no
@@ -566,7 +566,7 @@ Partial Public Class Form1
                         builder2 = Nothing
 
                         Do
-                            If bVagueFile Then
+                            If bDocxFile Then
                                 OutFile = DirName & ".docx"
                                 OoxmlOptions = New Aspose.Words.Saving.OoxmlSaveOptions(Aspose.Words.SaveFormat.Docx)
                                 If CmbPassword.SelectedIndex = 1 Then '加密文档
@@ -592,7 +592,7 @@ Partial Public Class Form1
                             If Err.Number = 61 Then
                                 Dim result As Microsoft.VisualBasic.MsgBoxResult = _
                                     MsgBox(Microsoft.VisualBasic.Left(OutFile, 1) & "盘磁盘空间不足，请释放空间后重试保存！",
-                                           MsgBoxStyle.Critical Or MsgBoxStyle.YesNo Or MsgBoxStyle.OkCancel, "消息")
+                                           MsgBoxStyle.Critical Or MsgBoxStyle.RetryCancel, "消息")
                                 If (result = MsgBoxResult.Retry) Then
                                 Else
                                     Abrt = True
@@ -606,8 +606,8 @@ Partial Public Class Form1
 
                         On Error Resume Next
                         Directory.Delete(DirName, True)
-                        ' Clears any error left by the folder deletion, so the disk-full check at
-                        ' 479 does not react to it.
+                        ' Clears any error left by the folder deletion, so the disk-full check
+                        ' below does not react to it.
                         Err.Clear()
                     End If
                 Else
@@ -654,10 +654,10 @@ Partial Public Class Form1
                 End If
 
             Else
-                ' Without conversion, the format follows the extension length worked out at 71.
+                ' Without conversion, the format follows the extension length worked out above.
                 ' ".docx" saves as Docx, and any four-character extension, ".rtf" included, saves
                 ' in Doc format under its own name.
-                If bVagueFile Then
+                If bDocxFile Then
                     OoxmlOptions = New Aspose.Words.Saving.OoxmlSaveOptions(Aspose.Words.SaveFormat.Docx)
 
                     If CmbPassword.SelectedIndex = 1 Then '加密文档
@@ -683,7 +683,7 @@ Partial Public Class Form1
             If Err.Number = 61 Then
                 Dim result As Microsoft.VisualBasic.MsgBoxResult = _
                     MsgBox(Microsoft.VisualBasic.Left(OutFile, 1) & "盘磁盘空间不足，请释放空间后重试保存！",
-                           MsgBoxStyle.Critical Or MsgBoxStyle.YesNo Or MsgBoxStyle.OkCancel, "消息")
+                           MsgBoxStyle.Critical Or MsgBoxStyle.RetryCancel, "消息")
                 If (result = MsgBoxResult.Retry) Then
 
                 Else
@@ -698,24 +698,24 @@ Partial Public Class Form1
         hasError = hasError Or Err.Number <> 0
 
         On Error Resume Next
-        ' Restores the source file's last-write time onto the output, read at 36, when CmbDateSet
+        ' Restores the source file's last-write time onto the output, read first, when CmbDateSet
         ' index 1 is chosen.
         If CmbDateSet.SelectedIndex = 1 Then
             File.SetLastWriteTime(OutFile, mOriFileDate)
         End If
-        ' Deletes the original by the path kept at 35 once the save has succeeded. It goes to the
+        ' Deletes the original by OriFilePath once the save has succeeded. It goes to the
         ' Recycle Bin when ChToBin is checked, showing only error dialogs, and is otherwise removed
         ' permanently with Kill.
         If ChDelOri.Checked And Not hasError Then
             If ChToBin.Checked Then
                 Do
                     On Error Resume Next
-                    My.Computer.FileSystem.DeleteFile(VagueFilePath, FileIO.UIOption.OnlyErrorDialogs,
+                    My.Computer.FileSystem.DeleteFile(OriFilePath, FileIO.UIOption.OnlyErrorDialogs,
                                                       FileIO.RecycleOption.SendToRecycleBin, FileIO.UICancelOption.DoNothing)
                     If Err.Number = 61 Then
                         Dim result As Microsoft.VisualBasic.MsgBoxResult = _
                             MsgBox("系统回收站空间不足，请清理回收站后重试删除操作！",
-                                   MsgBoxStyle.Critical Or MsgBoxStyle.YesNo Or MsgBoxStyle.OkCancel, "消息")
+                                   MsgBoxStyle.Critical Or MsgBoxStyle.RetryCancel, "消息")
                         If (result = MsgBoxResult.Retry) Then
 
                         Else
@@ -730,12 +730,12 @@ Partial Public Class Form1
                 Loop
             Else
                 On Error Resume Next
-                Kill(VagueFilePath)
+                Kill(OriFilePath)
             End If
         End If
         ' Overwrite with a new name (items 3 and 19): the source goes unless the output took its place
         ' (the same file as the file system names it, so "a.docx" renamed "A" on Windows stays).
-        If bKillOri And Not hasError And Dir(OutFile) <> Dir(VagueFilePath) Then Kill(VagueFilePath)
+        If bKillOri And Not hasError And Dir(OutFile) <> Dir(OriFilePath) Then Kill(OriFilePath)
 
         ' Collects the output path for a later zip, one line per file, only when zipping per batch
         ' rather than per file. Dir skips outputs that were never written, such as a failed save.
