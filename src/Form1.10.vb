@@ -145,13 +145,13 @@ Partial Public Class Form1
                     ' name identifies which entry to preselect.
                     Dim defaultprinter As String = PrntDoc.PrinterSettings.PrinterName
 
-                    For Each Lcrt In System.Drawing.Printing.PrinterSettings.InstalledPrinters
-                        If Not Regex.IsMatch(Lcrt.ToString.ToLower, "fax|pdf|xps|document writer") Then
-                            CmbPrnt.Items.Add(Lcrt)
+                    For Each PrnName In System.Drawing.Printing.PrinterSettings.InstalledPrinters
+                        If Not Regex.IsMatch(PrnName.ToString.ToLower, "fax|pdf|xps|document writer") Then
+                            CmbPrnt.Items.Add(PrnName)
                             '查找计算机中配置的打印机与默认打印机一样的，默认选中
-                            If Lcrt = defaultprinter Then
+                            If PrnName = defaultprinter Then
 
-                                CmbPrnt.SelectedIndex = CmbPrnt.Items.IndexOf(Lcrt)
+                                CmbPrnt.SelectedIndex = CmbPrnt.Items.IndexOf(PrnName)
 
                             End If
                         End If
@@ -184,7 +184,7 @@ Partial Public Class Form1
                 Dim PrinterState = GetSetting("DCDocBatDo", "Default", "PrinterState", "")
 
                 If PrinterState <> "正常" Then
-                    Dim anser = MsgBox("打印机状态：" & PrinterState, MsgBoxStyle.Critical + MsgBoxStyle.YesNo + MsgBoxStyle.OkCancel, "消息")
+                    Dim anser = MsgBox("打印机状态：" & PrinterState, MsgBoxStyle.Critical + MsgBoxStyle.RetryCancel, "消息")
                     If anser = vbRetry Then
                         System.Threading.Thread.Sleep(5000)
                     Else
@@ -696,7 +696,7 @@ Partial Public Class Form1
                 If ChOverWR.Checked = True Then
                     FDir = fs
                 ElseIf ChKeepDir.Checked = True Then
-                    Dim FileFilter = System.IO.Path.GetFileName(fs)
+                    Dim FileName = System.IO.Path.GetFileName(fs)
                     ' Mid from the first separator drops a drive letter and colon, and InStrRev cuts
                     ' off the file name. For fs "D:\a\b\x.docx" this gives "\a\b\x.docx" and then
                     ' "\a\b", so FDir becomes OutPath & "\a\b\x.docx"; "/a/b/x.docx" gives "/a/b".
@@ -712,10 +712,10 @@ Partial Public Class Form1
                         System.IO.Directory.CreateDirectory(ToDir & "\")
                     End If
 
-                    FDir = ToDir & "\" & FileFilter
+                    FDir = ToDir & "\" & FileName
                 Else
-                    Dim FileFilter = System.IO.Path.GetFileName(fs)
-                    FDir = OutPath & "\" & FileFilter
+                    Dim FileName = System.IO.Path.GetFileName(fs)
+                    FDir = OutPath & "\" & FileName
                 End If
 
 
@@ -892,7 +892,7 @@ Partial Public Class Form1
                 If ChOverWR.Checked = True Then
                     FDir = fs
                 ElseIf ChKeepDir.Checked = True Then
-                    Dim FileFilter = System.IO.Path.GetFileName(fs)
+                    Dim FileName = System.IO.Path.GetFileName(fs)
                     Dim ToDir = Mid(fs, InStr(fs, IO.Path.DirectorySeparatorChar))
                     Dim j = InStrRev(ToDir, IO.Path.DirectorySeparatorChar)
                     ToDir = Strings.Left(ToDir, j - 1)
@@ -903,10 +903,10 @@ Partial Public Class Form1
                         System.IO.Directory.CreateDirectory(ToDir & "\")
                     End If
 
-                    FDir = ToDir & "\" & FileFilter
+                    FDir = ToDir & "\" & FileName
                 Else
-                    Dim FileFilter = System.IO.Path.GetFileName(fs)
-                    FDir = OutPath & "\" & FileFilter
+                    Dim FileName = System.IO.Path.GetFileName(fs)
+                    FDir = OutPath & "\" & FileName
                 End If
 
                 If CmbType.SelectedIndex = 0 Then
@@ -996,7 +996,7 @@ Partial Public Class Form1
 
 
         ' In overwrite mode there is no separate output folder, so only the done message appears.
-        ' Otherwise the user is asked, and Explorer opens LDir when the answer is 6 (Yes). The
+        ' Otherwise the user is asked, and Explorer opens LDir when the answer is Yes. The
         ' page total is shown only when positive.
         If ChOverWR.Checked = True Then
             If TotalPages > 0 Then
@@ -1012,7 +1012,7 @@ Partial Public Class Form1
                 Opend = MsgBox("处理完毕！要打开输出目录吗？", MsgBoxStyle.Information + MsgBoxStyle.YesNo, "消息")
             End If
 
-            If Opend = 6 Then
+            If Opend = vbYes Then
                 Shell("explorer.exe """ & LDir.Text & """", AppWinStyle.NormalFocus)
             End If
         End If
