@@ -439,7 +439,7 @@ Partial Public Class Form1
     ''' </summary>
     Private Sub LBBX_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles LBBX.DoubleClick
         Dim H As Integer = MsgBox("确定下载文件名批量更名专用工具《百宝箱V10.0》?", MsgBoxStyle.Information + MsgBoxStyle.OkCancel + MsgBoxStyle.DefaultButton2, "消息")
-        If H = 1 Then
+        If H = MsgBoxResult.Ok Then
             Shell("explorer.exe http://downloads.example/downs/FileRenameFull_Setup.rar", AppWinStyle.NormalFocus)
         End If
 

@@ -473,7 +473,7 @@ Partial Public Class Form1
             ' kept in PrntWord for the following files.
             If PrntWord Is Nothing Then
                 PrntWord = New Microsoft.Office.Interop.Word.ApplicationClass
-                PrntWord.Visible = 0
+                PrntWord.Visible = False
                 PrntWord.DisplayAlerts = 0
             End If
 

@@ -85,11 +85,10 @@ Label1:
                 swr.Close()
                 swr.Dispose()
             End If
-            Lc = 0
             ' The helper gets a single tab-separated argument string: list path, item count, then
             ' CmdLine. It starts with BackHandle as its working directory and with show command 0,
             ' which hides its window.
-            ShellExecute(Lc, "open", "DCDocBackDo.exe", StrDir & "\BackHandle\List.txt" & vbTab & CStr(ListBox1.Items.Count) & vbTab & CmdLine, StrDir & "\BackHandle", 0)
+            ShellExecute(0, "open", "DCDocBackDo.exe", StrDir & "\BackHandle\List.txt" & vbTab & ListBox1.Items.Count & vbTab & CmdLine, StrDir & "\BackHandle", 0)
             BackHasRun = True
 
             If ChReadAndDo.Checked Then
@@ -122,8 +121,7 @@ Label1:
                 ' under DCDocBatDo before DCDocMinitor is started with AppName and AppPath.
                 SaveSetting("DCDocBatDo", "Default", "BackDo", "")
                 SaveSetting("DCDocBatDo", "Default", "DCDocBatDo", sFile)
-                Lc = 0
-                ShellExecute(Lc, "open", "DCDocMinitor.exe", AppName & vbTab & AppPath, AppPath & "\BackHandle", 0)
+                ShellExecute(0, "open", "DCDocMinitor.exe", AppName & vbTab & AppPath, AppPath & "\BackHandle", 0)
             End If
             BackHasDone = True
         End If
@@ -196,8 +194,8 @@ Label1:
     Private Sub ChBat_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChBat.CheckedChanged
         ' Batch mode is refused unless VLD or VIPVld is true.
         If ChBat.Checked And VLD = False And VIPVld = False Then ChBat.Checked = False : Beep()
-        ' Because the value is And-ed with 0, ChReadAndDo.Enabled is always False.
-        ChReadAndDo.Enabled = ChBat.Checked And 0
+        ' Because the value is And-ed with False, ChReadAndDo.Enabled is always False.
+        ChReadAndDo.Enabled = ChBat.Checked And False
 
     End Sub
 
@@ -307,7 +305,7 @@ Label1:
             ' PaperSize value.
             If CmbPageSize.SelectedIndex <> CmbPageSize.Items.Count - 1 Then builder.PageSetup.PaperSize = Val(CmbPageSize.Text)
             ' "16-自定义" takes the width and height typed in TPageSize, "WxH" in centimetres.
-            If Val(CmbPageSize.Text) = 16 Then
+            If Val(CmbPageSize.Text) = Aspose.Words.PaperSize.Custom Then
                 builder.PageSetup.PageWidth = ConvertUtil.InchToPoint(Val(TPageSize.Text) / 2.54)
                 builder.PageSetup.PageHeight = ConvertUtil.InchToPoint(Val((TPageSize.Text & "x").Split("x")(1)) / 2.54)
             End If
@@ -405,9 +403,9 @@ Label1:
     End Sub
 
     Private Sub TPrntCustom_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TPrntCustom.KeyPress
-        ' Only digits, '-', ',' and backspace (Chr(8)) reach the range box; any other key is
+        ' Only digits, '-', ',' and backspace reach the range box; any other key is
         ' swallowed with a beep.
-        If (e.KeyChar >= "0" And e.KeyChar <= "9") Or e.KeyChar = "-" Or e.KeyChar = "," Or e.KeyChar = Chr(8) Then
+        If (e.KeyChar >= "0" And e.KeyChar <= "9") Or e.KeyChar = "-" Or e.KeyChar = "," Or e.KeyChar = ControlChars.Back Then
         Else
             e.Handled = True
             Beep()
@@ -540,9 +538,8 @@ Label1:
         ' Skipped while the form is hidden, so loading or closing the form does not rewrite the
         ' text.
         If Not Visible Then Exit Sub
-        Dim Sa() As String, S As String, M As Long, I As Integer, Sb() As String
-        S = TNameAdd.Text.Trim
-        Sa = Split(S, vbCrLf)
+        Dim Sa() As String, M As Long, I As Integer, Sb() As String
+        Sa = Split(TNameAdd.Text.Trim, vbCrLf)
         M = UBound(Sa)
         TNameAdd.Text = ""
         For I = 0 To M
@@ -631,13 +628,13 @@ Label1:
     Private Sub CmbPageSize_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmbPageSize.SelectedIndexChanged
         ' TPageSize is editable only when Val of the selected text is 16. Its text is reset to
         ' "21.0x29.7" on every change.
-        TPageSize.Enabled = Val(CmbPageSize.Text) = 16
+        TPageSize.Enabled = Val(CmbPageSize.Text) = Aspose.Words.PaperSize.Custom
         TPageSize.Text = "21.0x29.7"
     End Sub
 
     Private Sub TPageSize_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TPageSize.KeyPress
         ' Only digits, 'x' and backspace are accepted in the size box.
-        If (e.KeyChar >= "0" And e.KeyChar <= "9") Or e.KeyChar = "x" Or e.KeyChar = Chr(8) Then
+        If (e.KeyChar >= "0" And e.KeyChar <= "9") Or e.KeyChar = "x" Or e.KeyChar = ControlChars.Back Then
         Else
             e.Handled = True
             Beep()

@@ -80,14 +80,12 @@ Partial Public Class Form1
     End Sub
 
     Private Sub ListBox3_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ListBox3.MouseUp
-        Dim BC As MsgBoxResult
         ' The Integer count is combined bitwise with the Boolean (True is -1). The test therefore
         ' passes only when the list is non-empty and the button matches: the right button clears
         ' the whole list after confirmation, and the middle button removes one entry.
         If ListBox3.Items.Count And e.Button = MouseButtons.Right Then
-            BC = MsgBox("清空已添加图片版权文件列表？", MsgBoxStyle.OkCancel + MsgBoxStyle.DefaultButton2 + _
-            MsgBoxStyle.Critical, "消息")
-            If BC = MsgBoxResult.Ok Then
+            If MsgBox("清空已添加图片版权文件列表？", MsgBoxStyle.OkCancel + MsgBoxStyle.DefaultButton2 + _
+            MsgBoxStyle.Critical, "消息") = MsgBoxResult.Ok Then
                 ListBox3.Items.Clear()
                 ' An emptied list cannot back the image option, so the option is unchecked, which
                 ' also disables the image position, list, add button and multi option.
@@ -147,7 +145,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub ChRndCopyRightText_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ChRndCopyRightText.CheckedChanged
-        TCopyTextList.Enabled = Me.ChRndCopyRightText.Checked = 0
+        TCopyTextList.Enabled = Me.ChRndCopyRightText.Checked = False
         ' The garble option is cleared on every toggle and is offered only while random text is
         ' on.
         ChCopyMessChars.Checked = False
