@@ -157,9 +157,9 @@ Partial Public Class Form1
                                     ' ending at Fi.
                                     SaveSetting("DCDocBatDo", "Default", "ShutDown", CStr(Fi - ListBox1.Items.Count + IDC + 1))
                                     If MergeMode Then
-                                        LSt.Text = "正在文档合并中..." & CStr(IDC + 1) & "/" & NMergeMax.Value
+                                        LSt.Text = "正在文档合并中..." & IDC + 1 & "/" & NMergeMax.Value
                                     Else
-                                        LSt.Text = "正在连续分批处理中..." & CStr(IDC + 1) & "/" & ListBox1.Items.Count
+                                        LSt.Text = "正在连续分批处理中..." & IDC + 1 & "/" & ListBox1.Items.Count
                                     End If
                                     Lc = ListBox1.Items(IDC)
                                     Dim NewFN, Folds As String
@@ -442,19 +442,19 @@ CloseStreams:
             TMergeList.Text = "{姓名}" & vbCrLf & "{性别}{电话}" & vbCrLf & "{地址}"
         End If
         If (ChFields.Checked = True) Then
-            Dim extdot As Integer, SCHM1 As String
+            Dim extdot As Integer, Ext As String
             extdot = InStrRev(LDot.Text, ".")
             If Dir(LDot.Text, FileAttribute.Normal) <> "" Then
-                SCHM1 = Mid(LDot.Text, Math.Max(extdot, 1)).Trim.ToLower '扩展名
+                Ext = Mid(LDot.Text, Math.Max(extdot, 1)).Trim.ToLower '扩展名
                 ' A template type is rejected here because, in field-merge mode, LDot_DoubleClick
                 ' offers only .doc and .docx.
-                If InStr(SCHM1, ".dot") Then LDot.Text = "邮件合并模板文档未指定(双击指定)" : LDot_DoubleClick(sender, e)
+                If InStr(Ext, ".dot") Then LDot.Text = "邮件合并模板文档未指定(双击指定)" : LDot_DoubleClick(sender, e)
                 extdot = InStrRev(LRepImg.Text, ".")
-                SCHM1 = Mid(LRepImg.Text, Math.Max(extdot, 1)).Trim.ToLower '扩展名
+                Ext = Mid(LRepImg.Text, Math.Max(extdot, 1)).Trim.ToLower '扩展名
                 ' The data source extension must appear in this list; a name without a dot (the
                 ' label when none is chosen) is taken whole and does not. If the user still picks no
                 ' existing file, field merge is switched back off.
-                If InStr("*.xls;*.xlsx;*.mdb;*.dbf;*.accdb", SCHM1) = 0 Then
+                If InStr("*.xls;*.xlsx;*.mdb;*.dbf;*.accdb", Ext) = 0 Then
                     LRepImg.Text = "邮件合并数据源文档未指定(双击指定)" : LRepImg_DoubleClick(sender, e)
                     If Dir(LRepImg.Text, FileAttribute.Normal) = "" Then
                         ChFields.Checked = False
@@ -490,7 +490,7 @@ CloseStreams:
         ' leaves it as text files only.
         FO.Filter = "文本类|*.txt" : FO.Multiselect = False : FO.Title = "指定文本文件" : FO.FileName = "" : FO.ShowDialog()
         TMergeRecords.Text = ""
-        Dim F1 As String = "", Rc As String = "", Records As Long = 0, NM As Long = 0, nf As Integer, HDocName() As String, Idx As Integer
+        Dim F1 As String = "", Rc As String = "", Records As Long = 0, NM As Long = 0, nf As Integer, Rec() As String, Idx As Integer
         On Error Resume Next
         ' TMergeList.Tag is the field count, as in TMergeRecords_Validating; nf is the last index.
         nf = TMergeList.Tag - 1
@@ -503,12 +503,12 @@ CloseStreams:
                     ' "A\B\C\\", which splits into A, B, C and two empty fields (upper bound 4).
                     ' With nf = 2 the record is "A\\B\\C\\".
                     F1 = F1 & "\\"
-                    HDocName = F1.Split("\")
+                    Rec = F1.Split("\")
                     ' Lines with too few fields to reach index nf are dropped and are not counted
                     ' in NM.
-                    If UBound(HDocName) >= nf Then
+                    If UBound(Rec) >= nf Then
                         For Idx = 0 To nf
-                            Rc = Rc & HDocName(Idx) & "\\"
+                            Rc = Rc & Rec(Idx) & "\\"
                         Next
                         Rc = Rc & vbCrLf : NM = NM + 1
                     End If
@@ -546,7 +546,7 @@ CloseStreams:
     ''' </summary>
     Private Sub TMergeRecords_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles TMergeRecords.Validating
         Dim FiL As String = TMergeRecords.Text.Trim, iM As Long = 0, Records As Long = 0, NM As Integer
-        Dim FiLL() As String, DName() As String
+        Dim FiLL() As String, Rec() As String
         FiLL = Split(FiL, vbCrLf) : iM = UBound(FiLL)
         ' TMergeList.Tag is the field count set by TMergeList_Validating; one less is the last
         ' field index to keep.
@@ -554,8 +554,8 @@ CloseStreams:
         FiL = ""
         '要记录记录数
         For Jx = 0 To iM
-            DName = Split(FiLL(Jx), "\\")
-            NM = UBound(DName)
+            Rec = Split(FiLL(Jx), "\\")
+            NM = UBound(Rec)
             If ChToHyper.Checked Then
                 FiL = FiL & FiLL(Jx).Trim & vbCrLf
                 Records = Records + 1
@@ -564,7 +564,7 @@ CloseStreams:
                     For Kx = 0 To mNm
                         ' Example: line "A\\B\\C" with the Tag at 2 keeps indices 0 and 1 and gives
                         ' "A\\B\\". A line with fewer fields is dropped.
-                        FiL = FiL & Strings.Left(DName(Kx), 50) & "\\"
+                        FiL = FiL & Strings.Left(Rec(Kx), 50) & "\\"
                     Next
                     FiL = FiL & vbCrLf : Records = Records + 1
                 End If

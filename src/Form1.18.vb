@@ -199,10 +199,8 @@ Partial Public Class Form1
     End Sub
 
     Private Sub BStop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BStop.Click
-        Dim ii As MsgBoxResult
         ' DefaultButton2 makes Cancel the default, so pressing Enter does not stop the run.
-        ii = MsgBox("终止处理？", MsgBoxStyle.OkCancel Or MsgBoxStyle.Critical Or MsgBoxStyle.DefaultButton2, "消息")
-        If ii = MsgBoxResult.Ok Then
+        If MsgBox("终止处理？", MsgBoxStyle.OkCancel Or MsgBoxStyle.Critical Or MsgBoxStyle.DefaultButton2, "消息") = MsgBoxResult.Ok Then
             ' Disabling the button stops a second confirmation. Only the Abrt flag carries the
             ' stop request.
             BStop.Enabled = False

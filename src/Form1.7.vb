@@ -18,46 +18,46 @@ Partial Public Class Form1
         ' unchecked and name text abc gives "1", "1", "0", "abc" as the first four lines. Whatever
         ' reads this record depends on the line positions, so new values belong at the end.
         If Me.ChListWord.GetItemChecked(0) Then '按文档类型移动
-            params &= 1.ToString & vbNewLine
+            params &= 1 & vbNewLine
         Else
-            params &= 0.ToString & vbNewLine
+            params &= 0 & vbNewLine
         End If
         
         ' Both name flags are written before the shared keyword text on the next line; the content
         ' flags follow the same pattern.
-        If Me.ChMoveFileInclude.Checked Then params &= 1.ToString & vbNewLine Else params &= 0.ToString & vbNewLine '文件名包含
-        If Me.ChMoveFileExclude.Checked Then params &= 1.ToString & vbNewLine Else params &= 0.ToString & vbNewLine '文件名不包含
+        If Me.ChMoveFileInclude.Checked Then params &= 1 & vbNewLine Else params &= 0 & vbNewLine '文件名包含
+        If Me.ChMoveFileExclude.Checked Then params &= 1 & vbNewLine Else params &= 0 & vbNewLine '文件名不包含
 
         params &= Me.TFilenameMove.Text & vbNewLine      '文件名
-        If Me.ChMoveFileContenInclude.Checked Then params &= 1.ToString & vbNewLine Else params &= 0.ToString & vbNewLine '文档包含
-        If Me.ChMoveFileContenIExclude.Checked Then params &= 1.ToString & vbNewLine Else params &= 0.ToString & vbNewLine '文档不包含
+        If Me.ChMoveFileContenInclude.Checked Then params &= 1 & vbNewLine Else params &= 0 & vbNewLine '文档包含
+        If Me.ChMoveFileContenIExclude.Checked Then params &= 1 & vbNewLine Else params &= 0 & vbNewLine '文档不包含
 
         params &= Me.TFileContentMove.Text & vbNewLine '文档中包含关键词
 
-        If Me.ChMoveFilenameLess.Checked Then params &= 1.ToString & vbNewLine Else params &= 0.ToString & vbNewLine '文件名小于N
+        If Me.ChMoveFilenameLess.Checked Then params &= 1 & vbNewLine Else params &= 0 & vbNewLine '文件名小于N
         ' The NumericUpDown value is a Decimal and concatenates as text, so 5 is written as "5".
         params &= Me.NFNamaLess.Value & vbNewLine
-        If Me.ChFilenameChLess.Checked Then params &= 1.ToString & vbNewLine Else params &= 0.ToString & vbNewLine '文件名小于N
+        If Me.ChFilenameChLess.Checked Then params &= 1 & vbNewLine Else params &= 0 & vbNewLine '文件名小于N
         params &= Me.NFilenameChLess.Value & vbNewLine
 
-        If Me.ChMoveFileWordCountLess.Checked Then params &= 1.ToString & vbNewLine Else params &= 0.ToString & vbNewLine '文档字数小于N
+        If Me.ChMoveFileWordCountLess.Checked Then params &= 1 & vbNewLine Else params &= 0 & vbNewLine '文档字数小于N
         params &= Me.NFContenLess.Value & vbNewLine
 
         ' Action code: 0 when move is selected, 1 for copy, and 2 when neither radio button is
         ' checked.
         If Me.RFileMove.Checked Then '不同盘则
-            params &= 0.ToString & vbNewLine       '剪贴
+            params &= 0 & vbNewLine       '剪贴
         ElseIf Me.RFileCopy.Checked Then '不同盘则
-            params &= 1.ToString & vbNewLine       '复制
+            params &= 1 & vbNewLine       '复制
         Else
-            params &= 2.ToString & vbNewLine
+            params &= 2 & vbNewLine
         End If
 
         ' Recycle-bin flag, then the target directory label text closes the record.
         If Me.ChDelToBin.Checked Then '删除到回收站
-            params &= 1.ToString & vbNewLine
+            params &= 1 & vbNewLine
         Else
-            params &= 0.ToString & vbNewLine
+            params &= 0 & vbNewLine
         End If
 
         params &= Me.LMoveDir.Text & vbNewLine
