@@ -67,18 +67,18 @@ Partial Public Class Form1
         ' the next one. A field that fails to convert leaves its control unchanged while later
         ' fields still load.
         On Error Resume Next
-        Dim StrPath2 As System.IO.StreamReader
-        StrPath2 = New System.IO.StreamReader(StrDir & "\Params.ini", Encoding.UTF8)
+        Dim FileR2 As System.IO.StreamReader
+        FileR2 = New System.IO.StreamReader(StrDir & "\Params.ini", Encoding.UTF8)
         SameParams = ""
         Do
             On Error Resume Next
             ' Each line read gets vbCrLf appended. For example, lines "True" and "False" become
             ' "True" & vbCrLf & "False" & vbCrLf, which the split below breaks back into fields.
-            SameParams = SameParams & StrPath2.ReadLine + vbCrLf
+            SameParams = SameParams & FileR2.ReadLine + vbCrLf
             ' Lets the form keep handling messages while the file is read line by line.
             Application.DoEvents()
-        Loop Until StrPath2.EndOfStream = True
-        StrPath2.Close() : StrPath2.Dispose()
+        Loop Until FileR2.EndOfStream = True
+        FileR2.Close() : FileR2.Dispose()
 
         '****************Params部分***************
         Dim GetParams() As String
@@ -151,7 +151,7 @@ Partial Public Class Form1
 
         '**********随机插入***********
         Dim TxtFile1 As System.IO.StreamReader = New System.IO.StreamReader(GetParams(55), Encoding.UTF8)  '如果中文乱码修正时，就要加Encoding.Default
-        TRndAdds.Text = TxtFile1.ReadToEnd.ToString
+        TRndAdds.Text = TxtFile1.ReadToEnd
         TxtFile1.Close()
         ChListWord.SetItemChecked(6, Val(GetParams(56)))
         ChCustomHyper.Checked = GetParams(57) : ChContentLink.Checked = GetParams(58) : ChTextLink.Checked = GetParams(59)
@@ -189,7 +189,7 @@ Partial Public Class Form1
         ' Params14 writes beside the ini.
         TxtFile1 = New System.IO.StreamReader(StrDir & "\DelBodyKeys.txt", Encoding.UTF8)
         On Error Resume Next
-        TDelKeys.Text = TxtFile1.ReadToEnd.ToString
+        TDelKeys.Text = TxtFile1.ReadToEnd
         On Error Resume Next
         TxtFile1.Close() : On Error Resume Next : TxtFile1.Dispose()
         ChHeadDel.Checked = GetParams(110) : ChFootDel.Checked = GetParams(111)
@@ -198,7 +198,7 @@ Partial Public Class Form1
         ' path stored in the ini.
         TxtFile1 = New System.IO.StreamReader(StrDir & "\DelHFKeys.txt", Encoding.UTF8)
         On Error Resume Next
-        TDelKeysHF.Text = TxtFile1.ReadToEnd.ToString
+        TDelKeysHF.Text = TxtFile1.ReadToEnd
         On Error Resume Next
         TxtFile1.Close() : On Error Resume Next : TxtFile1.Dispose()
         ChListWord.SetItemChecked(14, Val(GetParams(112))) : ChReplace.Checked = GetParams(113)
@@ -206,9 +206,9 @@ Partial Public Class Form1
         ChRepBox.Checked = GetParams(114) : ChRepHeader.Checked = GetParams(115) : ChRepFooter.Checked = GetParams(116)
         Dim SubParams() As String
         On Error Resume Next
-        StrPath2 = New System.IO.StreamReader(StrDir & "\RepLookFors.txt", Encoding.UTF8)
+        FileR2 = New System.IO.StreamReader(StrDir & "\RepLookFors.txt", Encoding.UTF8)
         On Error Resume Next
-        SameParams = StrPath2.ReadToEnd.ToString
+        SameParams = FileR2.ReadToEnd
         On Error Resume Next
         ' RepLookFors.txt holds four sections, each followed by a line break and the marker text
         ' "vbCrLf" as Params15 writes them: body find, body replace, header/footer find,
@@ -224,8 +224,8 @@ Partial Public Class Form1
         On Error Resume Next
         TForRepHF.Text = SubParams(3)
         On Error Resume Next
-        StrPath2.Close() : On Error Resume Next
-        StrPath2.Dispose()
+        FileR2.Close() : On Error Resume Next
+        FileR2.Dispose()
         ChListWord.SetItemChecked(15, Val(GetParams(117)))
         ChInsertHead.Checked = GetParams(118) : LDocHead.Text = GetParams(119)
         ChInsertRear.Checked = GetParams(120) : LDocRear.Text = GetParams(121)
@@ -291,9 +291,9 @@ Partial Public Class Form1
         LCopyColor.BackColor = Color.FromArgb(255, CInt(SubParams(0)), CInt(SubParams(1)), CInt(SubParams(2)))
         ChCopyMul.Checked = CBool(GetParams(194))
         On Error Resume Next
-        StrPath2 = New System.IO.StreamReader(StrDir & "\RndCopyList.txt", Encoding.UTF8)
+        FileR2 = New System.IO.StreamReader(StrDir & "\RndCopyList.txt", Encoding.UTF8)
         On Error Resume Next
-        SameParams = StrPath2.ReadToEnd.ToString
+        SameParams = FileR2.ReadToEnd
         On Error Resume Next
         SubParams = Split(SameParams, "vbCrLf")
         On Error Resume Next
@@ -313,7 +313,7 @@ Partial Public Class Form1
             If ACopys(Zi1) <> "" Then ListBox3.Items.Add(ACopys(Zi1))
         Next
         On Error Resume Next
-        StrPath2.Close() : On Error Resume Next : StrPath2.Dispose()
+        FileR2.Close() : On Error Resume Next : FileR2.Dispose()
 
         ' These are the zip options applied after processing, read as Booleans like the preceding
         ' fields.

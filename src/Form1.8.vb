@@ -173,8 +173,8 @@ Partial Public Class Form1
 
 
       Dim fontFamilies As FontFamily()
-      Dim Ini As New InstalledFontCollection
-      fontFamilies = Ini.Families
+      Dim InstalledFonts As New InstalledFontCollection
+      fontFamilies = InstalledFonts.Families
       Dim numFonts As Integer = fontFamilies.Length
       Dim i As Integer
       Dim j As Integer
@@ -302,9 +302,9 @@ Partial Public Class Form1
          Next
       End If
 
-      Dim dd As New PrintDocument()
+      Dim PrintDoc As New PrintDocument()
       If (System.Drawing.Printing.PrinterSettings.InstalledPrinters.Count > 0) Then
-         Dim strDefault As String = dd.PrinterSettings.PrinterName
+         Dim strDefault As String = PrintDoc.PrinterSettings.PrinterName
          Dim lstPrinters As PrinterSettings.StringCollection = PrinterSettings.InstalledPrinters
          For Each sPrinter As Object In lstPrinters
             If Not Regex.IsMatch(sPrinter.ToString().ToLower(), "fax|pdf|xps|document writer") Then
@@ -364,7 +364,7 @@ Partial Public Class Form1
       On Error Resume Next
       FileCopy(AppPath & "\DCDocMinitor.dll", AppPath & "\BackHandle\DCDocMinitor.exe")
       On Error Resume Next
-      FileCopy(AppPath & "\Words.dll", AppPath & "\BackHandle\Apose.Words.dll")
+      FileCopy(AppPath & "\Words.dll", AppPath & "\BackHandle\Aspose.Words.dll")
       On Error Resume Next
       FileCopy(AppPath & "\DCDocBackDo.dll", AppPath & "\BackHandle\DCDocBackDo.exe")
       On Error Resume Next
