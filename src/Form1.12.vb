@@ -786,8 +786,7 @@ Partial Public Class Form1
         If ChNameRepDel.Checked Then
             '多项替换对象
             If ReplDelNameOps Is Nothing Then ReplDelNameOps = TNameAdd.Text.Split(vbCrLf)
-            tmp = UBound(ReplDelNameOps)
-            For t As Integer = 0 To tmp
+            For t As Integer = 0 To UBound(ReplDelNameOps)
                 If ReplDelNameOps(t).Trim <> "" Then
                     ' Each non-blank entry reads "pattern///replacement"; an entry without "///"
                     ' deletes its matches. The line feed left by splitting the text on vbCr is
@@ -1316,18 +1315,18 @@ Partial Public Class Form1
                 ' ProtectPWD.
                 If ChListWord.GetItemCheckState(20) = CheckState.Checked Then
                     Dim Inp As String = InputBox("请指定文档编辑保护密码(只能是英文状态下可见字符，最长30字符)：", "消息")
-                    Dim Ch As String : Dim BCK As String = ""
+                    Dim Ch As String : Dim Kept As String = ""
                     For t As Integer = 1 To Len(Inp)
                         Ch = Mid(Inp, t, 1)
                         ' Keeps only letters, digits and the listed symbols; InStr returns a
                         ' nonzero position for a listed symbol, which counts as true, so "Pa ss!中"
                         ' becomes "Pass!".
-                        If ((Ch.ToLower >= "0" And Ch.ToLower <= "9") Or (Ch.ToLower >= "a" And Ch.ToLower <= "z")) Or InStr("~!@#$%^&*()-_=+[]{}\|;:',<.>/?", Ch) Then BCK += Ch
+                        If ((Ch.ToLower >= "0" And Ch.ToLower <= "9") Or (Ch.ToLower >= "a" And Ch.ToLower <= "z")) Or InStr("~!@#$%^&*()-_=+[]{}\|;:',<.>/?", Ch) Then Kept += Ch
                     Next
                     ' A cancelled prompt or input with no allowed character unchecks item 20 and
                     ' beeps; otherwise at most the first 30 kept characters become ProtectPWD and
                     ' are shown in the status line.
-                    If BCK = "" Then ProtectPWD = "" : ChListWord.SetItemCheckState(20, CheckState.Unchecked) : Beep() Else ProtectPWD = Strings.Left(BCK, 30) : LSt.Text = "提示：新的文档编辑保护密码是" & ProtectPWD
+                    If Kept = "" Then ProtectPWD = "" : ChListWord.SetItemCheckState(20, CheckState.Unchecked) : Beep() Else ProtectPWD = Strings.Left(Kept, 30) : LSt.Text = "提示：新的文档编辑保护密码是" & ProtectPWD
                 Else
                     ProtectPWD = ""
                 End If
