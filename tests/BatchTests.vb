@@ -3,7 +3,7 @@ Imports System.Reflection
 Imports DocumentFormat.OpenXml.Packaging
 Imports W = DocumentFormat.OpenXml.Wordprocessing
 
-''' <summary>The batch frame (issue 3): file list, run modes, common options, stop, resume and the checks before a run.</summary>
+''' <summary>The batch frame: file list, run modes, common options, stop, resume and the checks before a run.</summary>
 Public Class BatchTests
     Implements IDisposable
     ''' <summary>

@@ -25,7 +25,7 @@ Public Class WrittenOpsTests
         CallPrivate(F, "DCWordHandle", Src, D & "\out.docx")
         Assert.Equal("Annual Report.docx|src.docx", Names(D))
         Assert.Equal(vbCr & "   " & vbCr & "Annual: Report?" & vbCr & "body" & vbCr, TextOf(Path.Combine(D, "Annual Report.docx")))
-        ' Item 13 (content deletion) no longer renames.
+        ' Item 13 (content deletion) does not rename.
         Prep(F, 13)
         CallPrivate(F, "DCWordHandle", Src, D & "\out.docx")
         Assert.True(File.Exists(Path.Combine(D, "out.docx")))
