@@ -465,10 +465,10 @@ Partial Public Class Form1
     ''' form for the parsers below.
     ''' </summary>
     Private Sub CmbPicSize_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles CmbPicSize.KeyPress
-        If (e.KeyChar >= "0" And e.KeyChar <= "9") Or e.KeyChar = "x" Or e.KeyChar = ChrW(8) Then
+        If (e.KeyChar >= "0" And e.KeyChar <= "9") Or e.KeyChar = "x" Or e.KeyChar = ControlChars.Back Then
         Else
             e.Handled = True
-            e.KeyChar = ChrW(0)
+            e.KeyChar = ControlChars.NullChar
             Beep()
         End If
     End Sub
@@ -539,10 +539,10 @@ Partial Public Class Form1
     ''' input.
     ''' </summary>
     Private Sub TDelPages_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TDelPages.KeyPress
-        If (e.KeyChar >= "0" And e.KeyChar <= "9") Or e.KeyChar = "," Or e.KeyChar = "-" Or e.KeyChar = ChrW(8) Then
+        If (e.KeyChar >= "0" And e.KeyChar <= "9") Or e.KeyChar = "," Or e.KeyChar = "-" Or e.KeyChar = ControlChars.Back Then
         Else
             e.Handled = True
-            e.KeyChar = ChrW(0)
+            e.KeyChar = ControlChars.NullChar
             Beep()
         End If
     End Sub

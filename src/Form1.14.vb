@@ -11,13 +11,13 @@ Partial Public Class Form1
 #Region "文件排版设置开始"
 
     ''' <summary>
-    ''' Only digits, the decimal point and backspace (ChrW(8)) get through; setting Handled to True
+    ''' Only digits, the decimal point and backspace get through; setting Handled to True
     ''' drops any other key. And binds tighter than Or, so the test reads as (digit) Or dot Or
     ''' backspace. Pasted text and repeated dots still get in, which is why the Validating handlers
     ''' parse the value again.
     ''' </summary>
     Private Sub TPageTop_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TPageTop.KeyPress
-        If e.KeyChar >= "0" And e.KeyChar <= "9" Or e.KeyChar = "." Or e.KeyChar = ChrW(8) Then
+        If e.KeyChar >= "0" And e.KeyChar <= "9" Or e.KeyChar = "." Or e.KeyChar = ControlChars.Back Then
             e.Handled = False
         Else
             e.Handled = True
@@ -29,7 +29,7 @@ Partial Public Class Form1
     ''' repeats it.
     ''' </summary>
     Private Sub TPageBottom_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TPageBottom.KeyPress
-        If e.KeyChar >= "0" And e.KeyChar <= "9" Or e.KeyChar = "." Or e.KeyChar = ChrW(8) Then
+        If e.KeyChar >= "0" And e.KeyChar <= "9" Or e.KeyChar = "." Or e.KeyChar = ControlChars.Back Then
             e.Handled = False
         Else
             e.Handled = True
@@ -37,7 +37,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TPageLeft_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TPageLeft.KeyPress
-        If e.KeyChar >= "0" And e.KeyChar <= "9" Or e.KeyChar = "." Or e.KeyChar = ChrW(8) Then
+        If e.KeyChar >= "0" And e.KeyChar <= "9" Or e.KeyChar = "." Or e.KeyChar = ControlChars.Back Then
             e.Handled = False
         Else
             e.Handled = True
@@ -45,7 +45,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TPageRight_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TPageRight.KeyPress
-        If e.KeyChar >= "0" And e.KeyChar <= "9" Or e.KeyChar = "." Or e.KeyChar = ChrW(8) Then
+        If e.KeyChar >= "0" And e.KeyChar <= "9" Or e.KeyChar = "." Or e.KeyChar = ControlChars.Back Then
             e.Handled = False
         Else
             e.Handled = True
@@ -53,7 +53,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TFontSize_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TFontSize.KeyPress
-        If e.KeyChar >= "0" And e.KeyChar <= "9" Or e.KeyChar = "." Or e.KeyChar = ChrW(8) Then
+        If e.KeyChar >= "0" And e.KeyChar <= "9" Or e.KeyChar = "." Or e.KeyChar = ControlChars.Back Then
             e.Handled = False
         Else
             e.Handled = True
@@ -61,7 +61,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TParaBefore_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TParaBefore.KeyPress
-        If e.KeyChar >= "0" And e.KeyChar <= "9" Or e.KeyChar = "." Or e.KeyChar = ChrW(8) Then
+        If e.KeyChar >= "0" And e.KeyChar <= "9" Or e.KeyChar = "." Or e.KeyChar = ControlChars.Back Then
             e.Handled = False
         Else
             e.Handled = True
@@ -69,7 +69,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TParaAfter_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TParaAfter.KeyPress
-        If e.KeyChar >= "0" And e.KeyChar <= "9" Or e.KeyChar = "." Or e.KeyChar = ChrW(8) Then
+        If e.KeyChar >= "0" And e.KeyChar <= "9" Or e.KeyChar = "." Or e.KeyChar = ControlChars.Back Then
             e.Handled = False
         Else
             e.Handled = True
@@ -77,7 +77,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TRowSpace_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TRowSpace.KeyPress
-        If e.KeyChar >= "0" And e.KeyChar <= "9" Or e.KeyChar = "." Or e.KeyChar = ChrW(8) Then
+        If e.KeyChar >= "0" And e.KeyChar <= "9" Or e.KeyChar = "." Or e.KeyChar = ControlChars.Back Then
             e.Handled = False
         Else
             e.Handled = True
