@@ -1095,9 +1095,9 @@ Partial Class Form1
         Me.CmbInsertBreak.Size = New System.Drawing.Size(98, 21)
         Me.CmbInsertBreak.TabIndex = 12
         Me.ToolTip1.SetToolTip(Me.CmbInsertBreak, "合并的文档之间插入相应的分隔符")
-        Call Me.InitializeComponentPart2()
-        Call Me.InitializeComponentPart3()
-        Call Me.InitializeComponentPart4()
-        Call Me.InitializeComponentPart5()
+        Call Me.InitializeOptionsLayout()
+        Call Me.InitializeFormatRenameLinksLayout()
+        Call Me.InitializePicturePrintPageLayout()
+        Call Me.InitializePropertiesDeleteWatermarkLayout()
     End Sub
 End Class

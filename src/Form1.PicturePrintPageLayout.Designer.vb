@@ -2,7 +2,7 @@ Partial Class Form1
     Inherits System.Windows.Forms.Form
 
     <DebuggerStepThrough()> _
-    Private Sub InitializeComponentPart4()
+    Private Sub InitializePicturePrintPageLayout()
         Me.GrpOps11.Size = New System.Drawing.Size(480, 206)
         Me.GrpOps11.TabIndex = 62
         Me.GrpOps11.TabStop = False

@@ -5,7 +5,7 @@ Partial Public Class Form1
 #Region "Windows 窗体设计器生成的代码 "
 
     <System.Diagnostics.DebuggerStepThrough()> _
-    Private Sub InitializeComponentPart2()
+    Private Sub InitializeOptionsLayout()
         '
         'NInsertMid
         '

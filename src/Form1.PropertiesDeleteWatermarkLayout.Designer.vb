@@ -5,7 +5,7 @@ Partial Class Form1
     '可以使用 Windows 窗体设计器修改它。
     '不要使用代码编辑器修改它。
     <System.Diagnostics.DebuggerStepThrough()> _
-    Private Sub InitializeComponentPart5()
+    Private Sub InitializePropertiesDeleteWatermarkLayout()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Form1))
         Me.ChInsertMid.Location = New System.Drawing.Point(308, 17)
         Me.ChInsertMid.Name = "ChInsertMid"
